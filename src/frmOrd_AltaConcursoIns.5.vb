@@ -255,11 +255,11 @@ Partial Public Class frmOrd_AltaConcursoIns
 
         If Len(txtFac.Text) = 0 Then
             Beep()
-            errProv.SetError(txtFac, "Este campo requiere información")
+            ErrorProv.SetError(txtFac, "Este campo requiere información")
             txtFac.Focus()
             Return False                        'Parar
         Else
-            errProv.SetError(txtFac, "")         'Aceptar
+            ErrorProv.SetError(txtFac, "")         'Aceptar
         End If
 
         ' Unchecked, one IVA table from txtTabIva applies to every line and must exist in OpeIva.
@@ -267,11 +267,11 @@ Partial Public Class frmOrd_AltaConcursoIns
             Leer_Iva()
             If bolExisteIva = False Then        'No hay tabla de iva
                 Beep()
-                errProv.SetError(txtIva, "No existe la tabla de iva")
+                ErrorProv.SetError(txtIva, "No existe la tabla de iva")
                 txtIva.Focus()
                 Return False                        'Parar
             Else
-                errProv.SetError(txtIva, "")         'Aceptar
+                ErrorProv.SetError(txtIva, "")         'Aceptar
             End If
         Else
             ' Per-item rates are used in this mode, so the header rate is zeroed.

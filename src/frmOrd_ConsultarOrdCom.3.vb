@@ -6,8 +6,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
 
 #Region " Declaraciones "
 
-    Dim strCveIns, strTxt, strOrdCom, strOrdPor, strAgeX, strDesEsp, strDesLey,
-        strFechaEntG, strHorEnt As String
+    Dim strCveIns As String
 
 #End Region
 

@@ -92,14 +92,6 @@ Namespace SelraRix
 #End Region
 
         ''' <summary>
-        ''' These are separate SqlConnection fields. Without MARS, a SqlConnection allows only one
-        ''' open SqlDataReader at a time, so a reader must be closed before another command runs on
-        ''' the same connection. Reading two result sets side by side needs two connections.
-        ''' </summary>
-        Dim cnnBDOpe, cnnBDOpeMoc, cnnBDOpeAge, cnnBDOpePrv, cnnBDOpeMov, cnnBDOpeIni, _
-        cnnBDOpeCom, cnnBDOpeDoc, cnnBDOpeCdx, cnnBDOpeCdx2, cnnBDOpeCdxIns, cnnBDOpePorIva, cnnBDOpefolio, _
-        cnnBDCnt, cnnBDCnt2, cnnBDCntCdx, cnnBDCntNomCta, cnnBDCntfolio As SqlConnection
-        ''' <summary>
         ''' Each data family below gets its own adapter, command, reader and SQL string at form
         ''' level. A reader left open in one handler still holds its connection when the next
         ''' handler runs.
@@ -166,24 +158,22 @@ Namespace SelraRix
         ''' In VB a single As clause types every name in the list, so all of these are Boolean. They
         ''' start as False and are not reset automatically between documents.
         ''' </summary>
-        Dim bolExisteDoc, bolNuevoCdx, bolError, bolExisteAlm, bolExisteIva, bolExistePrv, _
-        bolExisteIns, bolExisteCiu As Boolean
+        Dim bolExisteDoc, bolError, _
+        bolExisteCiu As Boolean
         Dim intMensaje As Integer, Respuesta As Object
         Dim intI, intReg, intDoc, intKont, intPre0, intPre1 As Integer
         ''' <summary>
-        ''' MsgErr() is a String array declared without bounds. It is Nothing until ReDim or an
-        ''' assignment gives it elements, so indexing it before then throws. The other names here
-        ''' are plain String fields that start as Nothing, not "".
+        ''' Plain String fields that start as Nothing, not "".
         ''' </summary>
-        Dim strGrupo, strTemporal, strCiu, strTip, strMon, _
-        strClave, strClaveIns, strSfa, strSta, MsgErr(), strZfac As String
+        Dim strGrupo, strTemporal, strCiu, _
+        strSfa As String
         ''' <summary>
         ''' Decimal is base-10, so money values stay exact. For example, 3 × 12.50 gives 37.50 with
         ''' no binary rounding drift. All these fields start at 0 and keep their last value between
         ''' operations until code resets them.
         ''' </summary>
-        Dim decIva, decPiv, decTca, decCan, decUni, decExt, decTotSub, _
-        decTotIva, decTotTot, decCto As Decimal
+        Dim decIva, _
+        decCto As Decimal
         ''' <summary>
         ''' Two As clauses split this list. The first three names are String and the last three are
         ''' Decimal.
@@ -195,7 +185,7 @@ Namespace SelraRix
         ''' </summary>
         Dim dr1, dr2, dr3 As DataRow
 
-        Dim strCtaAlm, strCtaIva, strCtaPrv, strCtaPrv2, strNomAlm, strNomIva, strNomPrv, strNomPrv2, strPrm, strCta, _
+        Dim strCtaAlm, strCtaIva, strCtaPrv, strCtaPrv2, strNomIva, strNomPrv, strNomPrv2, strPrm, strCta, _
             strNom, strRef, strCon As String
         Dim decDeb, decHab, decDebe, decHaber, decDif As Decimal
 
@@ -206,7 +196,7 @@ Namespace SelraRix
         Dim strNomCta As String
 
         Dim strCtaM123, strCtaContab, strDesc, _
-        strDescX, strCtaContabAnt, strCtaContabX, strClavePol As String
+        strDescX, strCtaContabAnt, strCtaContabX As String
 
         Dim bolExisteNivInf, bolExisteCnt, bolExisteRegistro, bolExisteAge As Boolean
 

@@ -1,0 +1,38 @@
+Imports SelraRix
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Lo que el arranque deja puesto tras las verificaciones de licencia: las variables globales de
+''' Module1 con las conexiones al reemplazo de SQL Server en 127.0.0.1.
+''' </summary>
+Public Module Entorno
+    Public ReadOnly PuertoSql As String = If(Environment.GetEnvironmentVariable("SELRARIX_SQL_PORT"), "14330")
+
+    ''' <summary>Cada licencia es un juego de bases propio (BDOpe_&lt;licencia&gt;_&lt;año&gt;).</summary>
+    Public Sub Preparar(Optional ByVal strLicencia As String = "000001")
+        modSvrSql = "127.0.0.1," & PuertoSql
+        modPswSql = "sa"
+        modClaveLicencia = strLicencia
+        modAno = CStr(Today.Year)
+        modstrBDOpe = "BDOpe_" & modClaveLicencia & "_" & modAno
+        modstrcnnBDOpe = Cadena(modstrBDOpe)
+        modstrCnnBDSEG = Cadena("BDSeg")
+        modstrcnnBDCnt = Cadena("BDCnt_" & modClaveLicencia & "_" & modAno)
+        modClaveUsuario = "0001" : modClaveUsuarioAcceso = "0001"
+        modNombreUsuario = "SUPERVISOR" : modNombreUsuarioAcceso = "SUPERVISOR"
+        modOpciones = StrDup(200, "1")
+    End Sub
+
+    Public Function Cadena(ByVal strCatalogo As String) As String
+        Return "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=" & strCatalogo & ";POOLING=FALSE"
+    End Function
+
+    ''' <summary>Corre un SQL en el catálogo dado y regresa la primera columna del primer renglón.</summary>
+    Public Function Consulta(ByVal strCnn As String, ByVal strSql As String) As Object
+        Using cnn As New System.Data.SqlClient.SqlConnection(strCnn)
+            cnn.Open()
+            Return New System.Data.SqlClient.SqlCommand(strSql, cnn).ExecuteScalar()
+        End Using
+    End Function
+End Module

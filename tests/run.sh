@@ -1,0 +1,16 @@
+#!/usr/bin/env bash
+# Builds the program and its tests, starts the stand-ins the tests use on 127.0.0.1, runs the
+# tests under Xvfb and stops the stand-ins again.
+set -uo pipefail
+cd "$(dirname "$0")/.."
+export MONO_IOMAP=all
+dotnet build -nologo -v q tests/SelraRix.Tests/SelraRix.Tests.vbproj || exit 1
+pids=()
+trap 'kill "${pids[@]}" 2>/dev/null' EXIT
+runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
+xvfb-run -a mono "$runner/xunit.console.exe" tests/SelraRix.Tests/bin/Debug/net48/SelraRix.Tests.dll -noshadow | tee /tmp/selrarix-tests.log
+rc=${PIPESTATUS[0]}
+sum=$(grep -oP 'Total: \K[0-9]+, Errors: [0-9]+, Failed: [0-9]+' /tmp/selrarix-tests.log | tail -1)
+total=${sum%%,*}; failed=$(grep -oP 'Failed: \K[0-9]+' <<<"$sum"); errors=$(grep -oP 'Errors: \K[0-9]+' <<<"$sum")
+echo "$(( ${total:-0} - ${failed:-0} )) passed, $(( ${failed:-0} + ${errors:-0} )) failed"
+exit $rc
