@@ -240,7 +240,7 @@ Partial Public Class frmOrd_ConsultarComparativo
             bolInter = False
             ' The PDF must already exist at this path before sending, since it is attached by file
             ' name.
-            strPath1 = mPathOrdCom & mFac & " " & mFec & " " & mCli & ".pdf"
+            strPath1 = mPathOrdCom & Today.Year.ToString & "\" & mFac & " " & mFec & " " & mCli & ".pdf"
             Try
                 mCopia = mCopia.Trim
             Catch ex As Exception

@@ -60,7 +60,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         ''' <summary>Writes the report's lines as plain text (tab between columns) to fileName.</summary>
         Public Sub ExportToDisk(ByVal formatType As ExportFormatType, ByVal fileName As String)
-            Using sw As New StreamWriter(fileName, False, System.Text.Encoding.UTF8)
+            Using sw As New StreamWriter(fileName, False, New System.Text.UTF8Encoding(False))
                 For Each strCeldas As String() In Renglones()
                     sw.WriteLine(String.Join(vbTab, strCeldas))
                 Next

@@ -1,0 +1,205 @@
+Imports System.IO
+Imports SelraRix
+
+''' <summary>
+''' frmOrd_ImpReportes abierto como lo abren sus llamadores: modRep, modDataView (con las columnas
+''' de la vista del llamador) y las globales del reporte; se revisa lo que llega al visor.
+''' </summary>
+Public Class ReportesTests
+    Private Shared Function Vista(ByVal strColumnas As String, ParamArray renglones()() As Object) As DataView
+        Dim tab As New DataTable
+        For Each strCol As String In strColumnas.Split(","c)
+            tab.Columns.Add(strCol)
+        Next
+        For Each objRen As Object() In renglones
+            tab.Rows.Add(objRen)
+        Next
+        Return tab.DefaultView
+    End Function
+
+    Private Shared Function Abrir(ByVal intRep As Integer, ByVal dav As DataView) As frmOrd_ImpReportes
+        modRep = intRep
+        modDataView = dav
+        modNombreEmpresa = "EMPRESA PRUEBA"
+        Dim frm As New frmOrd_ImpReportes
+        frm.Show()
+        Return frm
+    End Function
+
+    ''' <summary>Los renglones del visor, celda por celda.</summary>
+    Private Shared Function Celdas(ByVal frm As frmOrd_ImpReportes) As List(Of String())
+        Dim lst As New List(Of String())
+        For Each row As DataGridViewRow In CType(frm.crvReportes.Controls(0), DataGridView).Rows
+            lst.Add(row.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray)
+        Next
+        Return lst
+    End Function
+
+    Private Shared Function Parametro(ByVal frm As frmOrd_ImpReportes, ByVal strNombre As String) As String
+        Return Celdas(frm).First(Function(c) c(0) = strNombre)(1)
+    End Function
+
+    ''' <summary>Los valores de una columna de datos, tras el renglón de nombres de columna.</summary>
+    Private Shared Function Columna(ByVal frm As frmOrd_ImpReportes, ByVal strColumna As String) As String()
+        Dim lst As List(Of String()) = Celdas(frm)
+        Dim intEnc As Integer = lst.FindIndex(Function(c) c.All(Function(s) s = "")) + 1
+        Dim intCol As Integer = Array.IndexOf(lst(intEnc), strColumna)
+        Return lst.Skip(intEnc + 1).Select(Function(c) c(intCol)).ToArray
+    End Function
+
+    <Fact>
+    Public Sub Concursos_y_sus_proveedores()
+        ' 10: renglones de un concurso (vwMco), AltaConcursoIns
+        modMoneda = "DOLARES" : modDecIva = 16 : modStaRei = "" : modClavePol = ""
+        Dim frm = Abrir(10, Vista("aCon,aCve,aIns,aDes,aTxt,aCan,aUco,aUni,aExt,aIva", _
+            New Object() {"000007", "2026000007", "INS01", "", "TORNILLO", 5, "PZA", 2, 10, 1.6}))
+        Assert.Equal("CONCURSO", frm.Text)
+        Assert.Equal("EMPRESA PRUEBA", Parametro(frm, "NombreEmpresa"))
+        Assert.Equal("DOLARES", Parametro(frm, "Moneda"))
+        Assert.Equal("16", Parametro(frm, "Iva"))
+        Assert.Equal({"TORNILLO"}, Columna(frm, "aTxt"))
+        frm.Close()
+        ' 12: proveedores del concurso (vwPco), ConsultarConcPrv
+        modStaRei = "R" : modFiltros = "Del 01/01/2026 a 31/01/2026"
+        frm = Abrir(12, Vista("aCve,aPos,aPrv,aNom,aFoc,aEma,aCiu,aCon,aFec", _
+            New Object() {"2026000007", "01", "00010", "ACEROS SA", "", "", "", "000007", ""}, _
+            New Object() {"2026000007", "02", "00020", "FIERROS SA", "", "", "", "000007", ""}))
+        Assert.Equal("R", Parametro(frm, "Reimpresion"))
+        Assert.Equal(modFiltros, Parametro(frm, "Filtros"))
+        Assert.Equal({"ACEROS SA", "FIERROS SA"}, Columna(frm, "aNom"))
+        frm.Close()
+        ' 13: los de todos los concursos, ya filtrados por el llamador
+        Dim dav = Vista("aCve,aPos,aPrv,aNom,aCon", New Object() {"2026000007", "01", "00010", "ACEROS SA", "000007"}, _
+                        New Object() {"2026000008", "01", "00030", "PINTURAS SA", "000008"})
+        dav.RowFilter = "aCon = '000008'"
+        frm = Abrir(13, dav)
+        Assert.Equal("PROVEEDORES EN CONCURSOS", frm.Text)
+        Assert.Equal({"PINTURAS SA"}, Columna(frm, "aNom"))
+        frm.Close()
+        ' 18: análisis de concursos (vwCon), ManBorConc
+        frm = Abrir(18, Vista("aCon,aCve,aFol,aFec,aOpt,aAct,aDif,aPor", New Object() {"000007", "2026000007", "000007", "", 900, 1000, -100, 10}))
+        Assert.Equal("ANALISIS DE CONCURSOS", frm.Text)
+        Assert.Equal({"900"}, Columna(frm, "aOpt"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Cotizaciones()
+        ' 15: una cotización (vwMct), AltaCotiza
+        modMoneda = "PESOS" : modDecIva = 8 : modDecPiv = 16 : modStaRei = "" : modConf = "SI"
+        Dim frm = Abrir(15, Vista("aCon,aCve,aIns,aDes,aTxt,aCan,aUco,aUni,aExt,aIva", _
+            New Object() {"000007", "00010202600000", "INS01", "", "PINTURA", 1, "LT", 50, 50, 8}))
+        Assert.Equal("COTIZACION", frm.Text)
+        Assert.Equal("SI", Parametro(frm, "Confirmada"))
+        Assert.Equal("16", Parametro(frm, "PorIva"))
+        Assert.Equal({"50"}, Columna(frm, "aExt"))
+        frm.Close()
+        ' 14: todas las cotizaciones
+        modFecha = "Concursos del año 2026"
+        frm = Abrir(14, Vista("aCon,aIns,aTxt", New Object() {"000007", "INS01", "PINTURA"}, New Object() {"000008", "INS02", "BROCHA"}))
+        Assert.Equal("Concursos del año 2026", Parametro(frm, "Fecha"))
+        Assert.Equal({"000007", "000008"}, Columna(frm, "aCon"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Comparativo_y_su_grafica()
+        ' 16: ConsultarComparativo, proveedores y totales en modPrv/modTot(1..10)
+        For intI As Integer = 1 To 10
+            modPrv(intI) = "" : modTot(intI) = 0
+        Next
+        modPrv(1) = "00010 ACEROS SA" : modTot(1) = 900
+        modPrv(2) = "00020 FIERROS SA" : modTot(2) = 1000
+        modTotal = 900 : modActual = 1000 : modPor = 10 : modFiltros = ""
+        Dim dav = Vista("aConc,aIns,aDes,aTxt,aCan,aUco,aP01,aP02,aPos", _
+            New Object() {"000007", "INS01", "TORNILLO", "", 10, "PZA", 90, 100, 1}, _
+            New Object() {"000007", "INS02", "TUERCA", "", 5, "PZA", 0, 0, 0})
+        Dim frm = Abrir(16, dav)
+        Dim rpt As cyrComparativo = CType(frm.rptReporte, cyrComparativo)
+        Assert.Equal("00020 FIERROS SA", rpt.Parameter_Prv02.Value)
+        Assert.Equal(900D, rpt.Parameter_Tot01.Value)
+        Assert.Equal(10D, rpt.Parameter_Porc.Value)
+        Assert.Equal({"TORNILLO", "TUERCA"}, Columna(frm, "aDes"))
+        frm.Close()
+        ' 17: la gráfica de un insumo, davCdx con filtro por aIns
+        modTit = "INS01  TORNILLO    PZA" : modConc = "CONCURSO:  000007" : modCanImp = "Importe" : modPos = 1
+        dav.RowFilter = "(aIns = 'INS01')"
+        frm = Abrir(17, dav)
+        Dim rptG As cyrComparativoGraf = CType(frm.rptReporte, cyrComparativoGraf)
+        Assert.Equal("INS01  TORNILLO    PZA", rptG.Parameter_Titulo.Value)
+        Assert.Equal("CONCURSO:  000007", rptG.Parameter_Concurso.Value)
+        Assert.Equal("00010 ACEROS SA", rptG.Parameter_P01.Value)
+        Assert.Equal({"90"}, Columna(frm, "aP01"))
+        frm.Close()
+    End Sub
+
+    Private Shared Function VistaMoc() As DataView
+        Return Vista("aCon,aCve,aOco,aIns,aTxt,aCan,aUco,aUni,aExt,aIva", _
+            New Object() {"1", "2026000045", "000045", "INS01", "TORNILLO", 24, "PZA", 2, 48, 7.68}, _
+            New Object() {"2", "2026000045", "000045", "INS02", "TUERCA", 10, "PZA", 1, 10, 1.6})
+    End Function
+
+    <Fact>
+    Public Sub Orden_de_compra_y_no_registrada()
+        ' 37 desde ManBorOrdCom (reimpresión, sin archivo): formato 000, requisición por proveedor >= 99000
+        modMoneda = "PESOS" : modDecIva = 9.28D : modStaRei = "R" : modClavePol = "" : modMsgTra = ""
+        mMail = "" : mAlm = " 01  GENERAL" : mAgente = "ORDENADO POR:  01  JUAN" : mReq = 1 : mTipRep = 0 : mFac = ""
+        Dim frm = Abrir(37, VistaMoc())
+        Dim rpt As OrdenDeCompra000 = CType(frm.rptReporte, OrdenDeCompra000)
+        Assert.Equal("REQUISICION", frm.Text)
+        Assert.Equal(" 01  GENERAL", rpt.Parameter_Alm.Value)
+        Assert.Equal("ORDENADO POR:  01  JUAN", rpt.Parameter_Usuario.Value)
+        Assert.Equal("R", rpt.Parameter_Reimpresion.Value)
+        Assert.Equal({"TORNILLO", "TUERCA"}, Columna(frm, "aTxt"))
+        frm.Close()
+        ' 20 desde OrdenesDeCompra con modSistema 14: formato 003, "NO REGISTRADO"
+        modMsgTra = "NO REGISTRADO" : mReq = 0 : mTipRep = 2
+        frm = Abrir(20, VistaMoc())
+        Dim rpt3 As OrdenDeCompra003 = CType(frm.rptReporte, OrdenDeCompra003)
+        Assert.Equal("ORDEN DE COMPRA", frm.Text)
+        Assert.Equal("NO REGISTRADO", rpt3.Parameter_MsgTraspaso.Value)
+        Assert.Equal({"24", "10"}, Columna(frm, "aCan"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Orden_de_compra_en_pdf_donde_la_busca_el_correo()
+        ' Alta de orden (frmOrd_OrdenesDeCompra): mCli, mFac, mFec; la carpeta del año aún no existe
+        Dim strDir As String = Path.Combine(Path.GetTempPath(), "selrarix-oc-" & Guid.NewGuid.ToString("N"))
+        mPathOrdCom = strDir & "\"
+        mCli = "ACEROS SA" : mFac = "000045" : mFec = Format(Today, "dd-MM-yyyy")
+        modMoneda = "PESOS" : modStaRei = "" : modMsgTra = "" : mMail = "Documento PDF enviado a: compras@prv.test" : mReq = 0 : mTipRep = 0
+        Abrir(37, VistaMoc()).Close()
+        ' La misma ruta que arma Enviar_Email3 (frmOrd_OrdenesDeCompra.9.vb)
+        Dim strPath1 As String = mPathOrdCom & Today.Year.ToString & "\" & mFac & " " & mFec & " " & mCli & ".pdf"
+        Assert.True(File.Exists(strPath1))
+        Dim strTexto As String = File.ReadAllText(strPath1)
+        Assert.Contains("Documento PDF enviado a: compras@prv.test", strTexto)
+        Assert.Contains("TUERCA", strTexto)
+        Directory.Delete(strDir, True)
+    End Sub
+
+    <Fact>
+    Public Sub Lista_de_ordenes_de_compra()
+        ' 39 desde ConsultarOrdCom / ManBorOrdCom: vwMoc ordenado por aOco y filtrado
+        modFiltros = "Del 01/01/2026 a 31/01/2026  -  PRV: ACEROS" : modMoneda = "PESOS"
+        Dim dav = Vista("aOco,aCve,aNom,aAlm,aAge,aFec,aIns,aTxt,aCan,aExt,aSta", _
+            New Object() {"000045", "2026000045", "ACEROS SA", "01", "01", "", "INS01", "TORNILLO", 24, 48, ""}, _
+            New Object() {"000046", "2026000046", "FIERROS SA", "01", "01", "", "INS02", "TUERCA", 10, 10, ""})
+        dav.RowFilter = "aNom LIKE 'ACEROS*'"
+        Dim frm = Abrir(39, dav)
+        Dim rpt As cyrComprasPorOrdCom = CType(frm.rptReporte, cyrComprasPorOrdCom)
+        Assert.Equal(modFiltros, rpt.Parameter_Filtros.Value)
+        Assert.Equal({"000045"}, Columna(frm, "aOco"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Tabla_de_zonas()
+        ' 52 desde ConsultarTabRef: davTri (vwTri2)
+        Dim frm = Abrir(52, Vista("aZon,aDzo,aSel,aDse,aCta,aNom", New Object() {"01", "NORTE", "001", "SEL", "1101", "CAJA"}))
+        Assert.Equal("TABLA DE ZONAS", frm.Text)
+        Assert.Equal({"NORTE"}, Columna(frm, "aDzo"))
+        frm.Close()
+    End Sub
+End Class
