@@ -104,16 +104,18 @@ Public Class frmOrd_ImpReportes
                 rptReporte.SetParameterValue("Iva", modDecIva)
                 rptReporte.SetParameterValue("Reimpresion", modStaRei)
             Case 20, 37 'Orden de compra (20: no registrada)
-                ' mTipRep 2 (modSistema 14) takes the second layout.
+                ' mTipRep 2 (modSistema 14) takes the second layout; mReq 1 (supplier "99000" and
+                ' up) is a requisition.
+                Dim rptOrden As ReportDocument
                 If mTipRep = 2 Then
-                    rptReporte = New OrdenDeCompra003
+                    rptOrden = New OrdenDeCompra003
                 Else
-                    rptReporte = New OrdenDeCompra000
+                    rptOrden = New OrdenDeCompra000
                 End If
                 If mReq = 1 Then
-                    rptReporte = Reporte("REQUISICION", rptReporte)
+                    rptReporte = Reporte("REQUISICION", rptOrden)
                 Else
-                    rptReporte = Reporte("ORDEN DE COMPRA", rptReporte)
+                    rptReporte = Reporte("ORDEN DE COMPRA", rptOrden)
                 End If
                 rptReporte.SetParameterValue("ImporteTexto", modImptxt)
                 rptReporte.SetParameterValue("Mensaje", modFacturar)
