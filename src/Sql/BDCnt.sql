@@ -1,0 +1,2 @@
+-- BDCnt_<licencia>_<año>: contabilidad. Este programa sólo prueba la conexión; ningún trabajo suyo
+-- lee ni escribe tablas aquí.

@@ -1,0 +1,2 @@
+-- BDCxp_<licencia>_<año>: cuentas por pagar. Este programa sólo prueba la conexión
+-- (frmOrd_MenuPrincipal.Conexion_a_Cxp); ningún trabajo suyo lee ni escribe tablas aquí.
