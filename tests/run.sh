@@ -8,6 +8,13 @@ dotnet build -nologo -v q tests/SelraRix.Tests/SelraRix.Tests.vbproj || exit 1
 pids=()
 trap 'kill "${pids[@]}" 2>/dev/null' EXIT
 # --- stand-ins the tests use (each started in the background, its pid added to pids) ---
+# SQL Server stand-in (stubs/SqlServer): fresh catalogs from src/Sql in a temp data folder.
+sqlport=${SELRARIX_SQL_PORT:-14330}
+sqldata=$(mktemp -d /tmp/selrarix-sql.XXXXXX)
+dotnet build -nologo -v q -c Release stubs/SqlServer/SqlServer.vbproj || exit 1
+dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll "$sqlport" "$sqldata" src/Sql > /tmp/selrarix-sql.log 2>&1 &
+pids+=($!)
+for _ in $(seq 1 100); do (exec 3<>/dev/tcp/127.0.0.1/"$sqlport") 2>/dev/null && break; sleep 0.2; done
 # --- end of stand-ins ---
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
 xvfb-run -a mono "$runner/xunit.console.exe" tests/SelraRix.Tests/bin/Debug/net48/SelraRix.Tests.dll -noshadow | tee /tmp/selrarix-tests.log

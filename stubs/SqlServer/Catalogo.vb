@@ -443,7 +443,8 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                 For Each p In parametros
                     args.Add(New KeyValuePair(Of String, Object)(p.Key, p.Value))
                 Next
-                LlamarProcedimiento(nombre, args, ctx)
+                Dim partes As String() = nombre.Split("."c)
+                LlamarProcedimiento(partes(partes.Length - 1).Trim("["c, "]"c), args, ctx)
             Catch ex As ErrorSql
                 r.Error(ex.Numero, 16, ex.Message)
             Catch ex As SqliteException
@@ -764,6 +765,8 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
         End Sub
 
         ''' <summary>Type of a computed column from its values: REAL -> decimal, INTEGER -> int, else text.</summary>
+        Private Shared ReadOnly FechasGuardadas As String() = {"yyyy-MM-dd HH:mm:ss.fff", "yyyyMMdd", "yyyy-MM-dd", "yyyy-MM-dd HH:mm:ss", "yyyyMMdd HH:mm:ss"}
+
         Private Shared Function Inferir(filas As List(Of Object()), k As Integer) As Columna
             Dim hayReal As Boolean = False, hayEntero As Boolean = False, hayTexto As Boolean = False, hayBlob As Boolean = False
             Dim grande As Boolean = False
@@ -780,6 +783,19 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                     hayBlob = True
                 End If
             Next
+            If hayTexto AndAlso Not hayReal AndAlso Not hayEntero AndAlso Not hayBlob Then
+                ' MIN/MAX of a datetime column and the like: text that is a stored date
+                Dim fechas As Boolean = True
+                For Each f In filas
+                    Dim s As String = TryCast(f(k), String)
+                    Dim d As DateTime
+                    If s IsNot Nothing AndAlso Not DateTime.TryParseExact(s, FechasGuardadas, CultureInfo.InvariantCulture, DateTimeStyles.None, d) Then
+                        fechas = False
+                        Exit For
+                    End If
+                Next
+                If fechas Then Return New Columna With {.Tipo = TipoCol.Fecha}
+            End If
             If hayTexto OrElse (Not hayReal AndAlso Not hayEntero AndAlso Not hayBlob) Then Return New Columna With {.Tipo = TipoCol.Cadena, .Largo = 0}
             If hayBlob Then Return New Columna With {.Tipo = TipoCol.Binario}
             If hayReal Then Return New Columna With {.Tipo = TipoCol.Decimal, .Precision = 38, .Escala = 6}
