@@ -492,6 +492,11 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
             If m.Contains("values were supplied") OrElse m.Contains("values for") Then
                 Return New ErrorSql(213, "Column name or number of supplied values does not match table definition.")
             End If
+            x = Tras("CHECK constraint failed:")
+            If x <> "" Then
+                If x.StartsWith("largo_") Then Return New ErrorSql(8152, "String or binary data would be truncated.")
+                Return New ErrorSql(547, "The statement conflicted with the CHECK constraint '" & x & "'.")
+            End If
             x = Tras("duplicate column name:")
             If x <> "" Then Return New ErrorSql(2705, "Column names in each table must be unique. Column name '" & x & "' is specified more than once.")
             x = Tras("syntax error")
@@ -1013,7 +1018,14 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
             If hayIdentidad Then
                 sresto = System.Text.RegularExpressions.Regex.Replace(sresto, "\bPRIMARY\s+KEY\b", "UNIQUE", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             End If
-            Return nombre.Texto & " " & tipo & If(coll <> "" AndAlso Not tieneColl, " COLLATE " & coll, "") & If(sresto = "", "", " " & sresto)
+            ' char(n)/varchar(n): a longer value is refused as SQL Server does (trailing blanks aside)
+            Dim largo As String = ""
+            Dim pt As String() = tipo.Split("_"c)
+            Dim n As Integer
+            If pt.Length = 2 AndAlso pt(0).EndsWith("CHAR") AndAlso Integer.TryParse(pt(1), n) Then
+                largo = " CONSTRAINT [largo_" & nombre.Nombre & "] CHECK (length(rtrim(" & nombre.Texto & ")) <= " & n & ")"
+            End If
+            Return nombre.Texto & " " & tipo & If(coll <> "" AndAlso Not tieneColl, " COLLATE " & coll, "") & If(sresto = "", "", " " & sresto) & largo
         End Function
 
         Private Sub CrearTabla(t As List(Of Tok), i As Integer, ctx As Contexto)
