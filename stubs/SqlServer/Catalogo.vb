@@ -289,10 +289,11 @@ Namespace SqlServer
                                            End Function)
             Dim sql As String = "
 CREATE TABLE IF NOT EXISTS __proc (nombre TEXT PRIMARY KEY COLLATE NOCASE, parametros TEXT, cuerpo TEXT);
+CREATE TABLE IF NOT EXISTS __tipos (vista TEXT COLLATE NOCASE, columna TEXT COLLATE NOCASE, decl TEXT, PRIMARY KEY (vista, columna));
 CREATE TEMP VIEW sysobjects AS
   SELECT name COLLATE SQLSRV AS name, rowid AS id, CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' ELSE 'K' END AS xtype,
          CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' ELSE 'K' END AS type, 1 AS uid
-  FROM main.sqlite_master WHERE name NOT LIKE 'sqlite_%' AND name <> '__proc' AND type IN ('table','view')
+  FROM main.sqlite_master WHERE name NOT LIKE 'sqlite_%' AND name NOT LIKE '\_\_%' ESCAPE '\' AND type IN ('table','view')
   UNION ALL SELECT nombre COLLATE SQLSRV, 1000000 + rowid, 'P', 'P', 1 FROM main.__proc;
 CREATE TEMP VIEW sys_objects AS SELECT name, id AS object_id, type, CASE type WHEN 'U' THEN 'USER_TABLE' WHEN 'V' THEN 'VIEW' ELSE 'SQL_STORED_PROCEDURE' END AS type_desc, 1 AS schema_id FROM sysobjects;
 CREATE TEMP VIEW sys_tables AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'U';
@@ -309,7 +310,7 @@ CREATE TEMP VIEW INFORMATION_SCHEMA_COLUMNS AS SELECT db_name() AS TABLE_CATALOG
   NULL AS CHARACTER_SET_CATALOG, NULL AS CHARACTER_SET_SCHEMA,
   CASE WHEN tipo_sql(p.type, 'LEN') IS NULL THEN NULL ELSE 'iso_1' END AS CHARACTER_SET_NAME, NULL AS COLLATION_CATALOG
   FROM main.sqlite_master m JOIN pragma_table_info(m.name) p
-  WHERE m.type IN ('table','view') AND m.name NOT LIKE 'sqlite_%' AND m.name <> '__proc';
+  WHERE m.type IN ('table','view') AND m.name NOT LIKE 'sqlite_%' AND m.name NOT LIKE '\_\_%' ESCAPE '\';
 CREATE TEMP VIEW sys_columns AS SELECT (SELECT id FROM sysobjects o WHERE o.name = c.TABLE_NAME) AS object_id, COLUMN_NAME AS name, ORDINAL_POSITION AS column_id FROM INFORMATION_SCHEMA_COLUMNS c;
 CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid FROM sys_columns;"
             Using cmd As New SqliteCommand(sql, cnn)
@@ -571,7 +572,7 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         AsignarSelect(t, ctx)
                         Return
                     End If
-                    Consulta(Traductor.Unir(Traductor.Reescribir(t)), ctx)
+                    Consulta(Traductor.Unir(Traductor.Reescribir(t)), ctx, t)
                 Case "INSERT", "UPDATE", "DELETE"
                     Dim rt As List(Of Tok) = Traductor.Reescribir(t)
                     If p0 = "INSERT" Then ListaInsert(rt)
@@ -720,7 +721,32 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
         End Sub
 
         ''' <summary>Runs a query and writes its rows with column types from the declared types.</summary>
-        Private Sub Consulta(sql As String, ctx As Contexto)
+        ''' <summary>Declared types of the columns of the tables and views named (computed view columns from __tipos).</summary>
+        Private Function ColumnasDe(fuentes As List(Of String)) As Dictionary(Of String, String)
+            Dim r As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            For Each f In fuentes
+                Using cmd As New SqliteCommand("SELECT name, type FROM pragma_table_info(@n)", cnn)
+                    cmd.Parameters.AddWithValue("@n", f)
+                    Using rd As SqliteDataReader = cmd.ExecuteReader()
+                        While rd.Read()
+                            Dim d As String = If(rd.IsDBNull(1), "", rd.GetString(1))
+                            If d <> "" AndAlso Not r.ContainsKey(rd.GetString(0)) Then r(rd.GetString(0)) = d
+                        End While
+                    End Using
+                End Using
+                Using cmd As New SqliteCommand("SELECT columna, decl FROM __tipos WHERE vista = @n", cnn)
+                    cmd.Parameters.AddWithValue("@n", f)
+                    Using rd As SqliteDataReader = cmd.ExecuteReader()
+                        While rd.Read()
+                            If Not r.ContainsKey(rd.GetString(0)) Then r(rd.GetString(0)) = rd.GetString(1)
+                        End While
+                    End Using
+                End Using
+            Next
+            Return r
+        End Function
+
+        Private Sub Consulta(sql As String, ctx As Contexto, Optional original As List(Of Tok) = Nothing)
             Using cmd As SqliteCommand = NuevoComando(sql, ctx)
                 Using rd As SqliteDataReader = cmd.ExecuteReader()
                     If rd.FieldCount = 0 Then
@@ -752,8 +778,22 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         Next
                     End If
                     Dim cols As New List(Of Columna)
+                    Dim lista As List(Of KeyValuePair(Of String, List(Of Tok))) = Nothing
+                    Dim conocidas As Dictionary(Of String, String) = Nothing
                     For k As Integer = 0 To n - 1
                         Dim c As Columna = Tipos.DesdeDeclarado(decl(k))
+                        If c Is Nothing AndAlso original IsNot Nothing Then
+                            ' computed column: type from the select list and the sources
+                            If conocidas Is Nothing Then
+                                Dim desde As Integer
+                                conocidas = ColumnasDe(Tipado.Fuentes(original))
+                                lista = Tipado.ListaSelect(original, desde)
+                            End If
+                            Dim d As String = ""
+                            If lista IsNot Nothing AndAlso lista.Count = n Then d = Tipado.Tipar(lista(k).Value, conocidas)
+                            If d = "" Then conocidas.TryGetValue(rd.GetName(k), d)
+                            c = Tipos.DesdeDeclarado(d)
+                        End If
                         If c Is Nothing Then c = Inferir(filas, k)
                         c.Nombre = rd.GetName(k)
                         ' an expression without alias has no name in SQL Server
@@ -874,6 +914,27 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         Ejecutar("DROP VIEW [" & nombre & "]", ctx)
                         Throw
                     End Try
+                    ' types of its computed columns
+                    Dim original As List(Of Tok) = t.Skip(j + 1).ToList()
+                    Dim desde As Integer
+                    Dim lista = Tipado.ListaSelect(original, desde)
+                    Using cmd As New SqliteCommand("DELETE FROM __tipos WHERE vista = @v", cnn)
+                        cmd.Parameters.AddWithValue("@v", nombre)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                    If lista IsNot Nothing Then
+                        Dim conocidas As Dictionary(Of String, String) = ColumnasDe(Tipado.Fuentes(original))
+                        For Each it In lista
+                            Dim d As String = Tipado.Tipar(it.Value, conocidas)
+                            If d = "" OrElse it.Key = "" Then Continue For
+                            Using cmd As New SqliteCommand("INSERT OR REPLACE INTO __tipos VALUES (@v, @c, @d)", cnn)
+                                cmd.Parameters.AddWithValue("@v", nombre)
+                                cmd.Parameters.AddWithValue("@c", it.Key)
+                                cmd.Parameters.AddWithValue("@d", d)
+                                cmd.ExecuteNonQuery()
+                            End Using
+                        Next
+                    End If
                 Case "PROC", "PROCEDURE"
                     Dim nombre As String = NombreObjeto(t, i + 1)
                     Dim j As Integer = SaltarNombre(t, i + 1)
