@@ -166,7 +166,7 @@ Namespace SqlServer
 
         Private Sub New(nombre As String, archivo As String)
             strNombre = nombre
-            cnn = New SqliteConnection("Data Source=" & archivo & ";Default Timeout=30")
+            cnn = New SqliteConnection("Data Source=" & archivo & ";Default Timeout=30;Pooling=False")
             cnn.Open()
             Preparar()
         End Sub
@@ -290,18 +290,18 @@ Namespace SqlServer
             Dim sql As String = "
 CREATE TABLE IF NOT EXISTS __proc (nombre TEXT PRIMARY KEY COLLATE NOCASE, parametros TEXT, cuerpo TEXT);
 CREATE TABLE IF NOT EXISTS __tipos (vista TEXT COLLATE NOCASE, columna TEXT COLLATE NOCASE, decl TEXT, PRIMARY KEY (vista, columna));
-CREATE TEMP VIEW sysobjects AS
+CREATE TEMP VIEW IF NOT EXISTS sysobjects AS
   SELECT name COLLATE SQLSRV AS name, rowid AS id, CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' ELSE 'K' END AS xtype,
          CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' ELSE 'K' END AS type, 1 AS uid
   FROM main.sqlite_master WHERE name NOT LIKE 'sqlite_%' AND name NOT LIKE '\_\_%' ESCAPE '\' AND type IN ('table','view')
   UNION ALL SELECT nombre COLLATE SQLSRV, 1000000 + rowid, 'P', 'P', 1 FROM main.__proc;
-CREATE TEMP VIEW sys_objects AS SELECT name, id AS object_id, type, CASE type WHEN 'U' THEN 'USER_TABLE' WHEN 'V' THEN 'VIEW' ELSE 'SQL_STORED_PROCEDURE' END AS type_desc, 1 AS schema_id FROM sysobjects;
-CREATE TEMP VIEW sys_tables AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'U';
-CREATE TEMP VIEW sys_views AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'V';
-CREATE TEMP VIEW sys_procedures AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'P';
-CREATE TEMP VIEW INFORMATION_SCHEMA_TABLES AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME,
+CREATE TEMP VIEW IF NOT EXISTS sys_objects AS SELECT name, id AS object_id, type, CASE type WHEN 'U' THEN 'USER_TABLE' WHEN 'V' THEN 'VIEW' ELSE 'SQL_STORED_PROCEDURE' END AS type_desc, 1 AS schema_id FROM sysobjects;
+CREATE TEMP VIEW IF NOT EXISTS sys_tables AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'U';
+CREATE TEMP VIEW IF NOT EXISTS sys_views AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'V';
+CREATE TEMP VIEW IF NOT EXISTS sys_procedures AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'P';
+CREATE TEMP VIEW IF NOT EXISTS INFORMATION_SCHEMA_TABLES AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME,
   CASE xtype WHEN 'U' THEN 'BASE TABLE' ELSE 'VIEW' END AS TABLE_TYPE FROM sysobjects WHERE xtype IN ('U','V');
-CREATE TEMP VIEW INFORMATION_SCHEMA_COLUMNS AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE SQLSRV AS TABLE_NAME,
+CREATE TEMP VIEW IF NOT EXISTS INFORMATION_SCHEMA_COLUMNS AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE SQLSRV AS TABLE_NAME,
   p.name COLLATE SQLSRV AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, p.dflt_value AS COLUMN_DEFAULT,
   CASE WHEN p.""notnull"" THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, tipo_sql(p.type, 'DATA_TYPE') AS DATA_TYPE,
   tipo_sql(p.type, 'LEN') AS CHARACTER_MAXIMUM_LENGTH, tipo_sql(p.type, 'LEN') AS CHARACTER_OCTET_LENGTH,
@@ -311,8 +311,8 @@ CREATE TEMP VIEW INFORMATION_SCHEMA_COLUMNS AS SELECT db_name() AS TABLE_CATALOG
   CASE WHEN tipo_sql(p.type, 'LEN') IS NULL THEN NULL ELSE 'iso_1' END AS CHARACTER_SET_NAME, NULL AS COLLATION_CATALOG
   FROM main.sqlite_master m JOIN pragma_table_info(m.name) p
   WHERE m.type IN ('table','view') AND m.name NOT LIKE 'sqlite_%' AND m.name NOT LIKE '\_\_%' ESCAPE '\';
-CREATE TEMP VIEW sys_columns AS SELECT (SELECT id FROM sysobjects o WHERE o.name = c.TABLE_NAME) AS object_id, COLUMN_NAME AS name, ORDINAL_POSITION AS column_id FROM INFORMATION_SCHEMA_COLUMNS c;
-CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid FROM sys_columns;"
+CREATE TEMP VIEW IF NOT EXISTS sys_columns AS SELECT (SELECT id FROM sysobjects o WHERE o.name = c.TABLE_NAME) AS object_id, COLUMN_NAME AS name, ORDINAL_POSITION AS column_id FROM INFORMATION_SCHEMA_COLUMNS c;
+CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, column_id AS colid FROM sys_columns;"
             Using cmd As New SqliteCommand(sql, cnn)
                 cmd.ExecuteNonQuery()
             End Using
