@@ -607,7 +607,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 Case "DECLARE"
                     Declarar(t, ctx)
                 Case "SET"
-                    If p1 = "" Then Return
+                    If t.Count < 2 Then Return
                     If t(1).Clase = ClaseTok.Variable AndAlso t.Count > 2 Then
                         Dim expr As List(Of Tok) = t.Skip(3).ToList()
                         Dim v As Object = Escalar("SELECT " & Traductor.Unir(Traductor.Reescribir(expr)), ctx)

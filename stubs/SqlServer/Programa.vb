@@ -26,6 +26,7 @@ Namespace SqlServer
                 Return 2
             End If
             Dim intPuerto As Integer = CInt(args(0))
+            Encoding.RegisterProvider(CodePagesEncodingProvider.Instance)
             CarpetaDatos = Path.GetFullPath(args(1))
             CarpetaSql = Path.GetFullPath(args(2))
             Directory.CreateDirectory(CarpetaDatos)
@@ -412,7 +413,7 @@ Namespace SqlServer
                         Dim nt As Integer = LeerInt32()
                         If nt = -1 Then Return DBNull.Value
                         Dim bt As Byte() = LeerBytes(nt)
-                        Return If(unicode, Encoding.Unicode.GetString(bt), Encoding.Latin1.GetString(bt))
+                        Return If(unicode, Encoding.Unicode.GetString(bt), Encoding.GetEncoding(1252).GetString(bt))
                     End If
                     Dim maximo As Integer = LeerUInt16()
                     LeerBytes(5)
@@ -425,7 +426,7 @@ Namespace SqlServer
                         If n = &HFFFF Then Return DBNull.Value
                         b = LeerBytes(n)
                     End If
-                    Return If(unicode, Encoding.Unicode.GetString(b), Encoding.Latin1.GetString(b))
+                    Return If(unicode, Encoding.Unicode.GetString(b), Encoding.GetEncoding(1252).GetString(b))
                 Case &HA5, &HAD ' BIGVARBINARY BIGBINARY
                     Dim maximo As Integer = LeerUInt16()
                     If maximo = &HFFFF Then

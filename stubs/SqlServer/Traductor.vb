@@ -183,7 +183,7 @@ Namespace SqlServer
                     Dim t As Tok = toks(pos)
                     If t.Texto = "(" Then prof += 1
                     If t.Texto = ")" Then prof -= 1
-                    If prof = 0 AndAlso nd.Toks.Count > 0 AndAlso Inicios.Contains(t.Pal) AndAlso t.Pal <> "SELECT" Then Exit While
+                    If prof = 0 AndAlso nd.Toks.Count > 0 AndAlso Inicios.Contains(t.Pal) Then Exit While
                     nd.Toks.Add(t)
                     pos += 1
                 End While
