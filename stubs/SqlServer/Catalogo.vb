@@ -266,6 +266,11 @@ Namespace SqlServer
             cnn.CreateFunction("convertir", Function(t As String, v As Object) Convertir(t, v, 0L))
             cnn.CreateFunction("convertir", Function(t As String, v As Object, e As Object) Convertir(t, v, e))
             cnn.CreateFunction("db_name", Function() strNombre)
+            cnn.CreateFunction("es_fecha", Function(v As Object) As Long
+                                               Dim f As DateTime
+                                               If v Is Nothing OrElse TypeOf v Is DBNull Then Return 1L
+                                               Return If(Tipos.LeerFecha(v, f), 1L, 0L)
+                                           End Function, True)
             cnn.CreateFunction("tipo_sql", Function(decl As String, que As String) As Object
                                                Dim c As Columna = Tipos.DesdeDeclarado(decl)
                                                Select Case que
@@ -496,6 +501,8 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
             x = Tras("CHECK constraint failed:")
             If x <> "" Then
                 If x.StartsWith("largo_") Then Return New ErrorSql(8152, "String or binary data would be truncated.")
+                If x.StartsWith("numero_") Then Return New ErrorSql(8114, "Error converting data type varchar to numeric.")
+                If x.StartsWith("fecha_") Then Return New ErrorSql(241, "Conversion failed when converting date and/or time from character string.")
                 Return New ErrorSql(547, "The statement conflicted with the CHECK constraint '" & x & "'.")
             End If
             x = Tras("duplicate column name:")
@@ -1085,6 +1092,11 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
             Dim n As Integer
             If pt.Length = 2 AndAlso pt(0).EndsWith("CHAR") AndAlso Integer.TryParse(pt(1), n) Then
                 largo = " CONSTRAINT [largo_" & nombre.Nombre & "] CHECK (length(rtrim(" & nombre.Texto & ")) <= " & n & ")"
+            ElseIf tipo.StartsWith("REAL_DEC_") OrElse tipo = "FLOAT" Then
+                ' text that is no number is refused, as SQL Server refuses to convert it
+                largo = " CONSTRAINT [numero_" & nombre.Nombre & "] CHECK (typeof(" & nombre.Texto & ") <> 'text')"
+            ElseIf tipo = "DATETIME_TEXT" Then
+                largo = " CONSTRAINT [fecha_" & nombre.Nombre & "] CHECK (es_fecha(" & nombre.Texto & "))"
             End If
             Return nombre.Texto & " " & tipo & If(coll <> "" AndAlso Not tieneColl, " COLLATE " & coll, "") & If(sresto = "", "", " " & sresto) & largo
         End Function
