@@ -527,7 +527,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                         If ctx.Retornar Then Return
                     Next
                 Case "IF"
-                    Dim cond As List(Of Tok) = Traductor.Reescribir(nd.Toks)
+                    Dim cond As List(Of Tok) = RW(ctx, nd.Toks)
                     Dim v As Object = Escalar("SELECT CASE WHEN " & Traductor.Unir(cond) & " THEN 1 ELSE 0 END", ctx)
                     If Tipos.ANumero(v) = 1 Then
                         If nd.Entonces IsNot Nothing Then EjecutarNodo(nd.Entonces, ctx)
@@ -579,9 +579,9 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                         AsignarSelect(t, ctx)
                         Return
                     End If
-                    Consulta(Traductor.Unir(Traductor.Reescribir(t)), ctx, t)
+                    Consulta(Traductor.Unir(RW(ctx, t)), ctx, t)
                 Case "INSERT", "UPDATE", "DELETE"
-                    Dim rt As List(Of Tok) = Traductor.Reescribir(t)
+                    Dim rt As List(Of Tok) = RW(ctx, t)
                     If p0 = "INSERT" Then ListaInsert(rt)
                     Dim sql As String = Traductor.Unir(rt)
                     Using cmd As SqliteCommand = NuevoComando(sql, ctx)
@@ -617,7 +617,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                     If t.Count < 2 Then Return
                     If t(1).Clase = ClaseTok.Variable AndAlso t.Count > 2 Then
                         Dim expr As List(Of Tok) = t.Skip(3).ToList()
-                        Dim v As Object = Escalar("SELECT " & Traductor.Unir(Traductor.Reescribir(expr)), ctx)
+                        Dim v As Object = Escalar("SELECT " & Traductor.Unir(RW(ctx, expr)), ctx)
                         ctx.Vars(t(1).Texto) = v
                     End If
                     ' SET NOCOUNT / FMTONLY / TEXTSIZE / ANSI_* / DATEFORMAT ...: accepted, no effect
@@ -661,6 +661,60 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
             rt.Insert(j, New Tok("(" & String.Join(", ", cols) & ")", ClaseTok.Palabra))
         End Sub
 
+        Private Shared ReadOnly FuncionesCadena As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "SUBSTRING", "LEFT", "RIGHT", "LTRIM", "RTRIM", "UPPER", "LOWER", "REPLACE", "STR", "SPACE", "REPLICATE", "DATENAME", "CHAR", "NCHAR"}
+
+        ''' <summary>Rewrites a statement; "+" between strings becomes "||" first.</summary>
+        Private Function RW(ctx As Contexto, t As List(Of Tok)) As List(Of Tok)
+            If t.Any(Function(x) x.Texto = "+") Then t = Concatenar(t, ctx)
+            Return Traductor.Reescribir(t)
+        End Function
+
+        Private Function Concatenar(t As List(Of Tok), ctx As Contexto) As List(Of Tok)
+            Dim cols As Dictionary(Of String, String) = ColumnasDe(Tipado.Fuentes(t))
+            Dim EsCadenaCol = Function(nombre As String) As Boolean
+                                  Dim d As String = Nothing
+                                  If Not cols.TryGetValue(nombre, d) Then Return False
+                                  Dim c As Columna = Tipos.DesdeDeclarado(d)
+                                  Return c IsNot Nothing AndAlso c.Tipo = TipoCol.Cadena
+                              End Function
+            Dim r As New List(Of Tok)(t)
+            For i As Integer = 1 To r.Count - 2
+                If r(i).Texto <> "+" OrElse r(i).Clase <> ClaseTok.Simbolo Then Continue For
+                Dim cadena As Boolean = False
+                Dim izq As Tok = r(i - 1)
+                Dim der As Tok = r(i + 1)
+                For Each x In {izq, der}
+                    If x.Clase = ClaseTok.Cadena Then cadena = True
+                    If x.Clase = ClaseTok.Palabra AndAlso EsCadenaCol(x.Nombre) Then cadena = True
+                    If x.Clase = ClaseTok.Variable Then
+                        Dim v As Object = Nothing
+                        If ctx.Vars.TryGetValue(x.Texto, v) AndAlso TypeOf v Is String Then cadena = True
+                    End If
+                Next
+                If der.Clase = ClaseTok.Palabra AndAlso i + 2 < r.Count AndAlso r(i + 2).Texto = "(" AndAlso FuncionesCadena.Contains(der.Nombre) Then cadena = True
+                If izq.Texto = ")" Then
+                    ' function whose call ends here
+                    Dim prof As Integer = 0
+                    For k As Integer = i - 1 To 0 Step -1
+                        If r(k).Texto = ")" Then prof += 1
+                        If r(k).Texto = "(" Then
+                            prof -= 1
+                            If prof = 0 Then
+                                If k > 0 AndAlso FuncionesCadena.Contains(r(k - 1).Nombre) Then cadena = True
+                                If k > 0 AndAlso r(k - 1).Pal = "CONVERT" AndAlso k + 1 < r.Count AndAlso r(k + 1).Pal.Contains("CHAR") Then cadena = True
+                                If k > 0 AndAlso r(k - 1).Pal = "CAST" AndAlso r(i - 2).Pal.Contains("CHAR") Then cadena = True
+                                If k > 0 AndAlso r(k - 1).Pal = "CAST" AndAlso i >= 5 AndAlso r(i - 2).Texto = ")" AndAlso r(i - 5).Pal.Contains("CHAR") Then cadena = True
+                                Exit For
+                            End If
+                        End If
+                    Next
+                End If
+                If cadena Then r(i) = New Tok("||", ClaseTok.Simbolo)
+            Next
+            Return r
+        End Function
+
         Private Sub Ejecutar(sql As String, ctx As Contexto)
             Using cmd As SqliteCommand = NuevoComando(sql, ctx)
                 cmd.ExecuteNonQuery()
@@ -688,7 +742,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 nt.Add(k)
                 i += 1
             End While
-            Using cmd As SqliteCommand = NuevoComando(Traductor.Unir(Traductor.Reescribir(nt)), ctx)
+            Using cmd As SqliteCommand = NuevoComando(Traductor.Unir(RW(ctx, nt)), ctx)
                 Using rd As SqliteDataReader = cmd.ExecuteReader()
                     While rd.Read()
                         For k As Integer = 0 To nombres.Count - 1
@@ -807,6 +861,17 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                         If c.Nombre.IndexOfAny(" ()*+-/',|".ToCharArray()) >= 0 OrElse (c.Nombre <> "" AndAlso Char.IsDigit(c.Nombre(0))) Then c.Nombre = ""
                         cols.Add(c)
                     Next
+                    ' a value longer than the worked-out length: send the column as (max)
+                    For k As Integer = 0 To n - 1
+                        If cols(k).Tipo = TipoCol.Cadena AndAlso cols(k).Largo > 0 Then
+                            For Each f In filas
+                                If Not (TypeOf f(k) Is DBNull) AndAlso Tipos.ATexto(f(k)).Length > cols(k).Largo Then
+                                    cols(k).Largo = 0
+                                    Exit For
+                                End If
+                            Next
+                        End If
+                    Next
                     ctx.R.Columnas(cols)
                     For Each f In filas
                         ctx.R.Fila(cols, f)
@@ -912,7 +977,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                         j += 1
                     End While
                     If Existe(nombre) Then Throw New ErrorSql(2714, "There is already an object named '" & nombre & "' in the database.")
-                    Dim cuerpo As List(Of Tok) = Traductor.Reescribir(t.Skip(j + 1).ToList())
+                    Dim cuerpo As List(Of Tok) = RW(ctx, t.Skip(j + 1).ToList())
                     Ejecutar("CREATE VIEW [" & nombre & "]" & cols & " AS " & Traductor.Unir(cuerpo), ctx)
                     ' check now that it can run, as SQL Server checks the names at CREATE
                     Try

@@ -72,6 +72,9 @@ Namespace SqlServer
         End Function
 
         Private Function Combinar(a As String, b As String, op As String) As String
+            If op = "||" OrElse (op = "+" AndAlso ((a <> "" AndAlso Not EsNumerico(a)) OrElse (b <> "" AndAlso Not EsNumerico(b)))) Then
+                If (a = "" OrElse a.Contains("CHAR")) AndAlso (b = "" OrElse b.Contains("CHAR")) Then Return "VARCHAR_MAX"
+            End If
             If a = "" Then Return b
             If b = "" Then Return a
             If Not EsNumerico(a) OrElse Not EsNumerico(b) Then
