@@ -79,8 +79,18 @@ Namespace SqlServer
             If TypeOf v Is Boolean Then Return If(CBool(v), 1D, 0D)
             Dim s As String = Convert.ToString(v, CultureInfo.InvariantCulture).Trim()
             Dim r As Decimal
+            If s = "" Then Return 0D
             If Decimal.TryParse(s, NumberStyles.Any, CultureInfo.InvariantCulture, r) Then Return r
             Throw New ErrorSql(8114, "Error converting data type varchar to numeric.")
+        End Function
+
+        ''' <summary>As ANumero, for values already stored: never fails (0 when not a number).</summary>
+        Public Function NumeroGuardado(v As Object) As Decimal
+            Try
+                Return ANumero(v)
+            Catch ex As ErrorSql
+                Return 0D
+            End Try
         End Function
 
         Public Function ATexto(v As Object) As String
@@ -872,10 +882,16 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                             Next
                         End If
                     Next
-                    ctx.R.Columnas(cols)
-                    For Each f In filas
-                        ctx.R.Fila(cols, f)
-                    Next
+                    Dim marca As Long = ctx.R.Marca()
+                    Try
+                        ctx.R.Columnas(cols)
+                        For Each f In filas
+                            ctx.R.Fila(cols, f)
+                        Next
+                    Catch
+                        ctx.R.Volver(marca)
+                        Throw
+                    End Try
                     Hecho(ctx, &HC1, filas.Count)
                 End Using
             End Using

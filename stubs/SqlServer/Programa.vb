@@ -463,6 +463,18 @@ Namespace SqlServer
             Return ms.ToArray()
         End Function
 
+        ''' <summary>Position to go back to if a result set cannot be finished.</summary>
+        Public Function Marca() As Long
+            bw.Flush()
+            Return ms.Position
+        End Function
+
+        Public Sub Volver(m As Long)
+            bw.Flush()
+            ms.SetLength(m)
+            ms.Position = m
+        End Sub
+
         Public Sub Crudo(b As Byte())
             bw.Write(b)
         End Sub
@@ -589,25 +601,25 @@ Namespace SqlServer
                         If nulo Then
                             bw.Write(CByte(0))
                         Else
-                            bw.Write(CByte(4)) : bw.Write(CInt(Tipos.ANumero(v)))
+                            bw.Write(CByte(4)) : bw.Write(CInt(Tipos.NumeroGuardado(v)))
                         End If
                     Case TipoCol.EnteroLargo
                         If nulo Then
                             bw.Write(CByte(0))
                         Else
-                            bw.Write(CByte(8)) : bw.Write(CLng(Tipos.ANumero(v)))
+                            bw.Write(CByte(8)) : bw.Write(CLng(Tipos.NumeroGuardado(v)))
                         End If
                     Case TipoCol.Bit
                         If nulo Then
                             bw.Write(CByte(0))
                         Else
-                            bw.Write(CByte(1)) : bw.Write(CByte(If(Tipos.ANumero(v) <> 0, 1, 0)))
+                            bw.Write(CByte(1)) : bw.Write(CByte(If(Tipos.NumeroGuardado(v) <> 0, 1, 0)))
                         End If
                     Case TipoCol.Flotante
                         If nulo Then
                             bw.Write(CByte(0))
                         Else
-                            bw.Write(CByte(8)) : bw.Write(CDbl(Tipos.ANumero(v)))
+                            bw.Write(CByte(8)) : bw.Write(CDbl(Tipos.NumeroGuardado(v)))
                         End If
                     Case TipoCol.Fecha
                         Dim f As DateTime
@@ -622,8 +634,14 @@ Namespace SqlServer
                         If nulo Then
                             bw.Write(CByte(0))
                         Else
-                            Dim dv As Decimal = Math.Round(Tipos.ANumero(v), c.Escala, MidpointRounding.AwayFromZero)
-                            Dim ent As System.Numerics.BigInteger = New System.Numerics.BigInteger(Math.Abs(dv) * CDec(Math.Pow(10, c.Escala)))
+                            Dim dv As Decimal = Math.Round(Tipos.NumeroGuardado(v), c.Escala, MidpointRounding.AwayFromZero)
+                            ' unscaled integer = 96-bit mantissa * 10^(column scale - value scale)
+                            Dim bits As Integer() = Decimal.GetBits(dv)
+                            Dim mant As New System.Numerics.BigInteger(CUInt(CLng(bits(2)) And &HFFFFFFFFL))
+                            mant = (mant << 32) Or New System.Numerics.BigInteger(CUInt(CLng(bits(1)) And &HFFFFFFFFL))
+                            mant = (mant << 32) Or New System.Numerics.BigInteger(CUInt(CLng(bits(0)) And &HFFFFFFFFL))
+                            Dim escVal As Integer = (bits(3) >> 16) And &HFF
+                            Dim ent As System.Numerics.BigInteger = mant * System.Numerics.BigInteger.Pow(10, Math.Max(0, c.Escala - escVal))
                             Dim b As Byte() = ent.ToByteArray()
                             Dim b16(15) As Byte
                             Array.Copy(b, b16, Math.Min(16, b.Length))
