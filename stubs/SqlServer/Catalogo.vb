@@ -191,10 +191,18 @@ Namespace SqlServer
 
         Public Shared Function Abrir(nombre As String) As Catalogo
             SyncLock Cerrojo
+                ' catalog names are not case-sensitive
                 Dim archivo As String = Path.Combine(CarpetaDatos, nombre & ".db")
-                If File.Exists(archivo) Then Return New Catalogo(nombre, archivo)
+                For Each f In Directory.GetFiles(CarpetaDatos, "*.db")
+                    If String.Equals(Path.GetFileName(f), nombre & ".db", StringComparison.OrdinalIgnoreCase) Then Return New Catalogo(nombre, f)
+                Next
                 Dim prefijo As String = nombre.Split("_"c)(0)
                 Dim script As String = Path.Combine(CarpetaSql, prefijo & ".sql")
+                If Directory.Exists(CarpetaSql) Then
+                    For Each f In Directory.GetFiles(CarpetaSql, "*.sql")
+                        If String.Equals(Path.GetFileName(f), prefijo & ".sql", StringComparison.OrdinalIgnoreCase) Then script = f
+                    Next
+                End If
                 Dim tmp As String = archivo & ".nuevo"
                 If File.Exists(tmp) Then File.Delete(tmp)
                 Dim c As New Catalogo(nombre, tmp)
@@ -550,6 +558,12 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
         End Sub
 
         Private Function NuevoComando(sql As String, ctx As Contexto) As SqliteCommand
+            ' a variable that was never declared or passed
+            For Each t In Traductor.Tokenizar(sql)
+                If t.Clase = ClaseTok.Variable AndAlso Not ctx.Vars.ContainsKey(t.Texto) Then
+                    Throw New ErrorSql(137, "Must declare the scalar variable """ & t.Texto & """.")
+                End If
+            Next
             Dim cmd As New SqliteCommand(sql, cnn)
             For Each kv In ctx.Vars
                 If sql.IndexOf(kv.Key, StringComparison.OrdinalIgnoreCase) >= 0 Then
