@@ -32,7 +32,7 @@ CREATE TABLE OpePrm (
     OpePrm_Adu varchar(60) NULL,
     OpePrm_CtaIva varchar(19) NULL,
     OpePrm_NomCtaIva varchar(100) NULL,
-    OpePrm_Tipo varchar(10) NULL,
+    OpePrm_Tipo varchar(60) NULL,
     OpePrm_CtaComPrv varchar(19) NULL,
     OpePrm_NomComPrv varchar(100) NULL,
     OpePrm_VecCom char(250) NULL,
@@ -54,7 +54,7 @@ CREATE TABLE OpePrm (
     OpePrm_Dat042 varchar(60) NULL,
     OpePrm_Coment varchar(250) NULL,
     OpePrm_Dat044 varchar(60) NULL,
-    OpePrm_ForPre varchar(10) NULL,
+    OpePrm_ForPre varchar(60) NULL,
     OpePrm_Dat046 varchar(60) NULL,
     OpePrm_Age char(4) NULL,
     OpePrm_Dat048 varchar(60) NULL,
@@ -619,8 +619,8 @@ CREATE TABLE OpeEnv (
     OpeEnv_Prv char(5) NULL,
     OpeEnv_Nom varchar(100) NULL,
     OpeEnv_Ema varchar(100) NULL,
-    OpeEnv_Asu varchar(250) NULL,
-    OpeEnv_Msg varchar(4000) NULL
+    OpeEnv_Asu varchar(300) NULL,
+    OpeEnv_Msg varchar(250) NULL
 )
 GO
 
