@@ -1,8 +1,8 @@
 Namespace SelraRix
 ''' <summary>
 ''' Screen for resending a purchase-order PDF to a supplier by WhatsApp. The phone number comes from
-''' the supplier picked with btnCli, and the file comes from btnPdf. The email routines stay in the
-''' class but no handler here calls them.
+''' the supplier picked with btnCli, and the file comes from btnPdf. The email routines are for
+''' frmOrd_ManEmail2, the e-mail twin, which inherits this screen and sends with Enviar_Email.
 ''' </summary>
 Public Class frmOrd_ManEmailWA
     Private claExhibeLogo As New claseExhibeLogo
@@ -23,8 +23,8 @@ Public Class frmOrd_ManEmailWA
     Private strMensaje As String
     Private strAdj As String
     Private strPF As String
-    Private strEmail As String
-    Private strEmail2 As String
+    Protected strEmail As String
+    Protected strEmail2 As String
     Private intSel As Integer
     Private intSsl As Integer
     Private bolSsl As Boolean
@@ -32,10 +32,10 @@ Public Class frmOrd_ManEmailWA
     Private imgLogo As Image
     Private ofd As New OpenFileDialog
     Private strClave As String = "0001"
-    Private strTel As String
+    Friend strTel As String
     Private strPath1 As String
 
-    Private bolInter As Boolean
+    Friend bolInter As Boolean
     Private text2 As String
     Private text3 As String
     Private text4 As String
@@ -92,7 +92,7 @@ Public Class frmOrd_ManEmailWA
     End Sub
 
 
-    Private Sub btnEnviar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnviar.Click
+    Protected Overridable Sub btnEnviar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnviar.Click
         Dim bol As Boolean = True
         If Len(txtPara.Text.Trim) > 0 Then
             ErrorProv.SetError(txtPara, "")
@@ -119,7 +119,7 @@ Public Class frmOrd_ManEmailWA
         txtPara.Focus()
     End Sub
 
-    Private Sub btnCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCli.Click
+    Protected Overridable Sub btnCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCli.Click
         Dim consultaprv As New frmOrd_ConsultaProveedores
         consultaprv.ShowDialog()
         ' modClavePrv is set by the lookup dialog. An empty value means no supplier was chosen, so
@@ -151,7 +151,7 @@ Public Class frmOrd_ManEmailWA
 
     End Sub
 
-    Private Sub Enviar_Email()
+    Protected Sub Enviar_Email()
         Cursor.Current = Cursors.WaitCursor
 
         Dim mailMessage As System.Net.Mail.MailMessage
@@ -172,6 +172,7 @@ Public Class frmOrd_ManEmailWA
                 bolSsl = True
         End Select
 
+        bolInter = False
         Try
             ' The alternate account is used only to log in to the SMTP server. The From address is
             ' always mDeEmi.
@@ -199,6 +200,7 @@ Public Class frmOrd_ManEmailWA
                 End If
             End With
             smtpClient.Send(mailMessage)
+            bolInter = True
             ' Disposing the attachments releases the PDF file that the Attachment opened.
             mailMessage.Attachments.Dispose()
 
@@ -440,7 +442,7 @@ Public Class frmOrd_ManEmailWA
     ''' added in front only when strTel is not empty, so mTel is either "" or "+" followed by the
     ''' stored digits.
     ''' </summary>
-    Private Sub Enviar_WhatsApp()
+    Friend Sub Enviar_WhatsApp()
 
         mTel = strTel
         If Not strTel = "" Then
