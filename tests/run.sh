@@ -8,6 +8,11 @@ dotnet build -nologo -v q tests/SelraRix.Tests/SelraRix.Tests.vbproj || exit 1
 pids=()
 trap 'kill "${pids[@]}" 2>/dev/null' EXIT
 # --- stand-ins the tests use (each started in the background, its pid added to pids) ---
+# Mail server for the e-mail tests (Debian python3-aiosmtpd) on 127.0.0.1: it keeps each message it
+# receives as a file in the Maildir $SELRARIX_CORREO_DIR (new/), which it creates itself.
+export SELRARIX_SMTP_PORT=${SELRARIX_SMTP_PORT:-2525}
+export SELRARIX_CORREO_DIR=$(mktemp -u /tmp/selrarix-correo.XXXXXX)
+/usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:$SELRARIX_SMTP_PORT -c aiosmtpd.handlers.Mailbox "$SELRARIX_CORREO_DIR" & pids+=($!)
 # --- end of stand-ins ---
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
 xvfb-run -a mono "$runner/xunit.console.exe" tests/SelraRix.Tests/bin/Debug/net48/SelraRix.Tests.dll -noshadow | tee /tmp/selrarix-tests.log
