@@ -79,8 +79,18 @@ Namespace SqlServer
             If TypeOf v Is Boolean Then Return If(CBool(v), 1D, 0D)
             Dim s As String = Convert.ToString(v, CultureInfo.InvariantCulture).Trim()
             Dim r As Decimal
+            If s = "" Then Return 0D
             If Decimal.TryParse(s, NumberStyles.Any, CultureInfo.InvariantCulture, r) Then Return r
             Throw New ErrorSql(8114, "Error converting data type varchar to numeric.")
+        End Function
+
+        ''' <summary>As ANumero, for values already stored: never fails (0 when not a number).</summary>
+        Public Function NumeroGuardado(v As Object) As Decimal
+            Try
+                Return ANumero(v)
+            Catch ex As ErrorSql
+                Return 0D
+            End Try
         End Function
 
         Public Function ATexto(v As Object) As String
@@ -166,7 +176,7 @@ Namespace SqlServer
 
         Private Sub New(nombre As String, archivo As String)
             strNombre = nombre
-            cnn = New SqliteConnection("Data Source=" & archivo & ";Default Timeout=30")
+            cnn = New SqliteConnection("Data Source=" & archivo & ";Default Timeout=30;Pooling=False")
             cnn.Open()
             Preparar()
         End Sub
@@ -181,10 +191,18 @@ Namespace SqlServer
 
         Public Shared Function Abrir(nombre As String) As Catalogo
             SyncLock Cerrojo
+                ' catalog names are not case-sensitive
                 Dim archivo As String = Path.Combine(CarpetaDatos, nombre & ".db")
-                If File.Exists(archivo) Then Return New Catalogo(nombre, archivo)
+                For Each f In Directory.GetFiles(CarpetaDatos, "*.db")
+                    If String.Equals(Path.GetFileName(f), nombre & ".db", StringComparison.OrdinalIgnoreCase) Then Return New Catalogo(nombre, f)
+                Next
                 Dim prefijo As String = nombre.Split("_"c)(0)
                 Dim script As String = Path.Combine(CarpetaSql, prefijo & ".sql")
+                If Directory.Exists(CarpetaSql) Then
+                    For Each f In Directory.GetFiles(CarpetaSql, "*.sql")
+                        If String.Equals(Path.GetFileName(f), prefijo & ".sql", StringComparison.OrdinalIgnoreCase) Then script = f
+                    Next
+                End If
                 Dim tmp As String = archivo & ".nuevo"
                 If File.Exists(tmp) Then File.Delete(tmp)
                 Dim c As New Catalogo(nombre, tmp)
@@ -266,6 +284,11 @@ Namespace SqlServer
             cnn.CreateFunction("convertir", Function(t As String, v As Object) Convertir(t, v, 0L))
             cnn.CreateFunction("convertir", Function(t As String, v As Object, e As Object) Convertir(t, v, e))
             cnn.CreateFunction("db_name", Function() strNombre)
+            cnn.CreateFunction("es_fecha", Function(v As Object) As Long
+                                               Dim f As DateTime
+                                               If v Is Nothing OrElse TypeOf v Is DBNull Then Return 1L
+                                               Return If(Tipos.LeerFecha(v, f), 1L, 0L)
+                                           End Function, True)
             cnn.CreateFunction("tipo_sql", Function(decl As String, que As String) As Object
                                                Dim c As Columna = Tipos.DesdeDeclarado(decl)
                                                Select Case que
@@ -290,18 +313,18 @@ Namespace SqlServer
             Dim sql As String = "
 CREATE TABLE IF NOT EXISTS __proc (nombre TEXT PRIMARY KEY COLLATE NOCASE, parametros TEXT, cuerpo TEXT);
 CREATE TABLE IF NOT EXISTS __tipos (vista TEXT COLLATE NOCASE, columna TEXT COLLATE NOCASE, decl TEXT, PRIMARY KEY (vista, columna));
-CREATE TEMP VIEW sysobjects AS
+CREATE TEMP VIEW IF NOT EXISTS sysobjects AS
   SELECT name COLLATE SQLSRV AS name, rowid AS id, CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' ELSE 'K' END AS xtype,
          CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' ELSE 'K' END AS type, 1 AS uid
   FROM main.sqlite_master WHERE name NOT LIKE 'sqlite_%' AND name NOT LIKE '\_\_%' ESCAPE '\' AND type IN ('table','view')
   UNION ALL SELECT nombre COLLATE SQLSRV, 1000000 + rowid, 'P', 'P', 1 FROM main.__proc;
-CREATE TEMP VIEW sys_objects AS SELECT name, id AS object_id, type, CASE type WHEN 'U' THEN 'USER_TABLE' WHEN 'V' THEN 'VIEW' ELSE 'SQL_STORED_PROCEDURE' END AS type_desc, 1 AS schema_id FROM sysobjects;
-CREATE TEMP VIEW sys_tables AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'U';
-CREATE TEMP VIEW sys_views AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'V';
-CREATE TEMP VIEW sys_procedures AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'P';
-CREATE TEMP VIEW INFORMATION_SCHEMA_TABLES AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME,
+CREATE TEMP VIEW IF NOT EXISTS sys_objects AS SELECT name, id AS object_id, type, CASE type WHEN 'U' THEN 'USER_TABLE' WHEN 'V' THEN 'VIEW' ELSE 'SQL_STORED_PROCEDURE' END AS type_desc, 1 AS schema_id FROM sysobjects;
+CREATE TEMP VIEW IF NOT EXISTS sys_tables AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'U';
+CREATE TEMP VIEW IF NOT EXISTS sys_views AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'V';
+CREATE TEMP VIEW IF NOT EXISTS sys_procedures AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'P';
+CREATE TEMP VIEW IF NOT EXISTS INFORMATION_SCHEMA_TABLES AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME,
   CASE xtype WHEN 'U' THEN 'BASE TABLE' ELSE 'VIEW' END AS TABLE_TYPE FROM sysobjects WHERE xtype IN ('U','V');
-CREATE TEMP VIEW INFORMATION_SCHEMA_COLUMNS AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE SQLSRV AS TABLE_NAME,
+CREATE TEMP VIEW IF NOT EXISTS INFORMATION_SCHEMA_COLUMNS AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE SQLSRV AS TABLE_NAME,
   p.name COLLATE SQLSRV AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, p.dflt_value AS COLUMN_DEFAULT,
   CASE WHEN p.""notnull"" THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, tipo_sql(p.type, 'DATA_TYPE') AS DATA_TYPE,
   tipo_sql(p.type, 'LEN') AS CHARACTER_MAXIMUM_LENGTH, tipo_sql(p.type, 'LEN') AS CHARACTER_OCTET_LENGTH,
@@ -311,8 +334,8 @@ CREATE TEMP VIEW INFORMATION_SCHEMA_COLUMNS AS SELECT db_name() AS TABLE_CATALOG
   CASE WHEN tipo_sql(p.type, 'LEN') IS NULL THEN NULL ELSE 'iso_1' END AS CHARACTER_SET_NAME, NULL AS COLLATION_CATALOG
   FROM main.sqlite_master m JOIN pragma_table_info(m.name) p
   WHERE m.type IN ('table','view') AND m.name NOT LIKE 'sqlite_%' AND m.name NOT LIKE '\_\_%' ESCAPE '\';
-CREATE TEMP VIEW sys_columns AS SELECT (SELECT id FROM sysobjects o WHERE o.name = c.TABLE_NAME) AS object_id, COLUMN_NAME AS name, ORDINAL_POSITION AS column_id FROM INFORMATION_SCHEMA_COLUMNS c;
-CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid FROM sys_columns;"
+CREATE TEMP VIEW IF NOT EXISTS sys_columns AS SELECT (SELECT id FROM sysobjects o WHERE o.name = c.TABLE_NAME) AS object_id, COLUMN_NAME AS name, ORDINAL_POSITION AS column_id FROM INFORMATION_SCHEMA_COLUMNS c;
+CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, column_id AS colid FROM sys_columns;"
             Using cmd As New SqliteCommand(sql, cnn)
                 cmd.ExecuteNonQuery()
             End Using
@@ -496,6 +519,8 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
             x = Tras("CHECK constraint failed:")
             If x <> "" Then
                 If x.StartsWith("largo_") Then Return New ErrorSql(8152, "String or binary data would be truncated.")
+                If x.StartsWith("numero_") Then Return New ErrorSql(8114, "Error converting data type varchar to numeric.")
+                If x.StartsWith("fecha_") Then Return New ErrorSql(241, "Conversion failed when converting date and/or time from character string.")
                 Return New ErrorSql(547, "The statement conflicted with the CHECK constraint '" & x & "'.")
             End If
             x = Tras("duplicate column name:")
@@ -520,7 +545,7 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         If ctx.Retornar Then Return
                     Next
                 Case "IF"
-                    Dim cond As List(Of Tok) = Traductor.Reescribir(nd.Toks)
+                    Dim cond As List(Of Tok) = RW(ctx, nd.Toks)
                     Dim v As Object = Escalar("SELECT CASE WHEN " & Traductor.Unir(cond) & " THEN 1 ELSE 0 END", ctx)
                     If Tipos.ANumero(v) = 1 Then
                         If nd.Entonces IsNot Nothing Then EjecutarNodo(nd.Entonces, ctx)
@@ -533,6 +558,12 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
         End Sub
 
         Private Function NuevoComando(sql As String, ctx As Contexto) As SqliteCommand
+            ' a variable that was never declared or passed
+            For Each t In Traductor.Tokenizar(sql)
+                If t.Clase = ClaseTok.Variable AndAlso Not ctx.Vars.ContainsKey(t.Texto) Then
+                    Throw New ErrorSql(137, "Must declare the scalar variable """ & t.Texto & """.")
+                End If
+            Next
             Dim cmd As New SqliteCommand(sql, cnn)
             For Each kv In ctx.Vars
                 If sql.IndexOf(kv.Key, StringComparison.OrdinalIgnoreCase) >= 0 Then
@@ -572,9 +603,9 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         AsignarSelect(t, ctx)
                         Return
                     End If
-                    Consulta(Traductor.Unir(Traductor.Reescribir(t)), ctx, t)
+                    Consulta(Traductor.Unir(RW(ctx, t)), ctx, t)
                 Case "INSERT", "UPDATE", "DELETE"
-                    Dim rt As List(Of Tok) = Traductor.Reescribir(t)
+                    Dim rt As List(Of Tok) = RW(ctx, t)
                     If p0 = "INSERT" Then ListaInsert(rt)
                     Dim sql As String = Traductor.Unir(rt)
                     Using cmd As SqliteCommand = NuevoComando(sql, ctx)
@@ -607,10 +638,10 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                 Case "DECLARE"
                     Declarar(t, ctx)
                 Case "SET"
-                    If p1 = "" Then Return
+                    If t.Count < 2 Then Return
                     If t(1).Clase = ClaseTok.Variable AndAlso t.Count > 2 Then
                         Dim expr As List(Of Tok) = t.Skip(3).ToList()
-                        Dim v As Object = Escalar("SELECT " & Traductor.Unir(Traductor.Reescribir(expr)), ctx)
+                        Dim v As Object = Escalar("SELECT " & Traductor.Unir(RW(ctx, expr)), ctx)
                         ctx.Vars(t(1).Texto) = v
                     End If
                     ' SET NOCOUNT / FMTONLY / TEXTSIZE / ANSI_* / DATEFORMAT ...: accepted, no effect
@@ -654,6 +685,60 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
             rt.Insert(j, New Tok("(" & String.Join(", ", cols) & ")", ClaseTok.Palabra))
         End Sub
 
+        Private Shared ReadOnly FuncionesCadena As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "SUBSTRING", "LEFT", "RIGHT", "LTRIM", "RTRIM", "UPPER", "LOWER", "REPLACE", "STR", "SPACE", "REPLICATE", "DATENAME", "CHAR", "NCHAR"}
+
+        ''' <summary>Rewrites a statement; "+" between strings becomes "||" first.</summary>
+        Private Function RW(ctx As Contexto, t As List(Of Tok)) As List(Of Tok)
+            If t.Any(Function(x) x.Texto = "+") Then t = Concatenar(t, ctx)
+            Return Traductor.Reescribir(t)
+        End Function
+
+        Private Function Concatenar(t As List(Of Tok), ctx As Contexto) As List(Of Tok)
+            Dim cols As Dictionary(Of String, String) = ColumnasDe(Tipado.Fuentes(t))
+            Dim EsCadenaCol = Function(nombre As String) As Boolean
+                                  Dim d As String = Nothing
+                                  If Not cols.TryGetValue(nombre, d) Then Return False
+                                  Dim c As Columna = Tipos.DesdeDeclarado(d)
+                                  Return c IsNot Nothing AndAlso c.Tipo = TipoCol.Cadena
+                              End Function
+            Dim r As New List(Of Tok)(t)
+            For i As Integer = 1 To r.Count - 2
+                If r(i).Texto <> "+" OrElse r(i).Clase <> ClaseTok.Simbolo Then Continue For
+                Dim cadena As Boolean = False
+                Dim izq As Tok = r(i - 1)
+                Dim der As Tok = r(i + 1)
+                For Each x In {izq, der}
+                    If x.Clase = ClaseTok.Cadena Then cadena = True
+                    If x.Clase = ClaseTok.Palabra AndAlso EsCadenaCol(x.Nombre) Then cadena = True
+                    If x.Clase = ClaseTok.Variable Then
+                        Dim v As Object = Nothing
+                        If ctx.Vars.TryGetValue(x.Texto, v) AndAlso TypeOf v Is String Then cadena = True
+                    End If
+                Next
+                If der.Clase = ClaseTok.Palabra AndAlso i + 2 < r.Count AndAlso r(i + 2).Texto = "(" AndAlso FuncionesCadena.Contains(der.Nombre) Then cadena = True
+                If izq.Texto = ")" Then
+                    ' function whose call ends here
+                    Dim prof As Integer = 0
+                    For k As Integer = i - 1 To 0 Step -1
+                        If r(k).Texto = ")" Then prof += 1
+                        If r(k).Texto = "(" Then
+                            prof -= 1
+                            If prof = 0 Then
+                                If k > 0 AndAlso FuncionesCadena.Contains(r(k - 1).Nombre) Then cadena = True
+                                If k > 0 AndAlso r(k - 1).Pal = "CONVERT" AndAlso k + 1 < r.Count AndAlso r(k + 1).Pal.Contains("CHAR") Then cadena = True
+                                If k > 0 AndAlso r(k - 1).Pal = "CAST" AndAlso r(i - 2).Pal.Contains("CHAR") Then cadena = True
+                                If k > 0 AndAlso r(k - 1).Pal = "CAST" AndAlso i >= 5 AndAlso r(i - 2).Texto = ")" AndAlso r(i - 5).Pal.Contains("CHAR") Then cadena = True
+                                Exit For
+                            End If
+                        End If
+                    Next
+                End If
+                If cadena Then r(i) = New Tok("||", ClaseTok.Simbolo)
+            Next
+            Return r
+        End Function
+
         Private Sub Ejecutar(sql As String, ctx As Contexto)
             Using cmd As SqliteCommand = NuevoComando(sql, ctx)
                 cmd.ExecuteNonQuery()
@@ -681,7 +766,7 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                 nt.Add(k)
                 i += 1
             End While
-            Using cmd As SqliteCommand = NuevoComando(Traductor.Unir(Traductor.Reescribir(nt)), ctx)
+            Using cmd As SqliteCommand = NuevoComando(Traductor.Unir(RW(ctx, nt)), ctx)
                 Using rd As SqliteDataReader = cmd.ExecuteReader()
                     While rd.Read()
                         For k As Integer = 0 To nombres.Count - 1
@@ -800,10 +885,27 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         If c.Nombre.IndexOfAny(" ()*+-/',|".ToCharArray()) >= 0 OrElse (c.Nombre <> "" AndAlso Char.IsDigit(c.Nombre(0))) Then c.Nombre = ""
                         cols.Add(c)
                     Next
-                    ctx.R.Columnas(cols)
-                    For Each f In filas
-                        ctx.R.Fila(cols, f)
+                    ' a value longer than the worked-out length: send the column as (max)
+                    For k As Integer = 0 To n - 1
+                        If cols(k).Tipo = TipoCol.Cadena AndAlso cols(k).Largo > 0 Then
+                            For Each f In filas
+                                If Not (TypeOf f(k) Is DBNull) AndAlso Tipos.ATexto(f(k)).Length > cols(k).Largo Then
+                                    cols(k).Largo = 0
+                                    Exit For
+                                End If
+                            Next
+                        End If
                     Next
+                    Dim marca As Long = ctx.R.Marca()
+                    Try
+                        ctx.R.Columnas(cols)
+                        For Each f In filas
+                            ctx.R.Fila(cols, f)
+                        Next
+                    Catch
+                        ctx.R.Volver(marca)
+                        Throw
+                    End Try
                     Hecho(ctx, &HC1, filas.Count)
                 End Using
             End Using
@@ -905,7 +1007,7 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         j += 1
                     End While
                     If Existe(nombre) Then Throw New ErrorSql(2714, "There is already an object named '" & nombre & "' in the database.")
-                    Dim cuerpo As List(Of Tok) = Traductor.Reescribir(t.Skip(j + 1).ToList())
+                    Dim cuerpo As List(Of Tok) = RW(ctx, t.Skip(j + 1).ToList())
                     Ejecutar("CREATE VIEW [" & nombre & "]" & cols & " AS " & Traductor.Unir(cuerpo), ctx)
                     ' check now that it can run, as SQL Server checks the names at CREATE
                     Try
@@ -1085,6 +1187,11 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
             Dim n As Integer
             If pt.Length = 2 AndAlso pt(0).EndsWith("CHAR") AndAlso Integer.TryParse(pt(1), n) Then
                 largo = " CONSTRAINT [largo_" & nombre.Nombre & "] CHECK (length(rtrim(" & nombre.Texto & ")) <= " & n & ")"
+            ElseIf tipo.StartsWith("REAL_DEC_") OrElse tipo = "FLOAT" Then
+                ' text that is no number is refused, as SQL Server refuses to convert it
+                largo = " CONSTRAINT [numero_" & nombre.Nombre & "] CHECK (typeof(" & nombre.Texto & ") <> 'text')"
+            ElseIf tipo = "DATETIME_TEXT" Then
+                largo = " CONSTRAINT [fecha_" & nombre.Nombre & "] CHECK (es_fecha(" & nombre.Texto & "))"
             End If
             Return nombre.Texto & " " & tipo & If(coll <> "" AndAlso Not tieneColl, " COLLATE " & coll, "") & If(sresto = "", "", " " & sresto) & largo
         End Function
