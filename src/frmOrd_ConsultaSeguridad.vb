@@ -54,7 +54,25 @@ Public Class frmOrd_ConsultaSeguridad
         Me.Name = "frmOrd_ConsultaSeguridad"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Sistema Ordenes de Compra - Consultar Seguridad"
+        Dim tbs As New System.Windows.Forms.DataGridTableStyle
+        tbs.MappingName = "tabSeg"
+        Columna(tbs, "aFec", "Fecha", 130)
+        Columna(tbs, "aUsr", "Usuario", 55)
+        Columna(tbs, "aNom", "Nombre", 150)
+        Columna(tbs, "aTip", "Tipo", 40)
+        Columna(tbs, "aAct", "Actividad", 350)
+        Me.grdSeg.TableStyles.Add(tbs)
         Me.ResumeLayout(False)
+    End Sub
+
+    Private Sub Columna(ByVal tbs As System.Windows.Forms.DataGridTableStyle, ByVal strMap As String, ByVal strTit As String, ByVal intAncho As Integer)
+        Dim col As New DataGridTextBoxColumnNoActiveCell
+        col.MappingName = strMap
+        col.HeaderText = strTit
+        col.Width = intAncho
+        col.NullText = ""
+        col.ReadOnly = True
+        tbs.GridColumnStyles.Add(col)
     End Sub
 
     Private Sub frmOrd_ConsultaSeguridad_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -81,6 +99,8 @@ Public Class frmOrd_ConsultaSeguridad
             dasSeg = New DataSet
             dapSeg.Fill(dasSeg, "tabSeg")
             davSeg = dasSeg.Tables("tabSeg").DefaultView
+            ' Sin renglón nuevo: la lista es de solo lectura (y una vacía no abre celda que editar).
+            davSeg.AllowNew = False
             grdSeg.DataSource = davSeg
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

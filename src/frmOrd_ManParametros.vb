@@ -56,7 +56,7 @@ Public Class frmOrd_ManParametros
         txtEmaRem = Campo("Email remitente", 12, 272, 200) : txtEmaRem.MaxLength = 100
         txtSvrSmtp = Campo("Servidor Smtp", 360, 12, 200) : txtSvrSmtp.MaxLength = 100
         txtCveSmtp = Campo("Usuario Smtp", 360, 38, 200) : txtCveSmtp.MaxLength = 100
-        txtSegSmtp = Campo("Seguridad (0-Ssl 1-No)", 360, 64, 30) : txtSegSmtp.MaxLength = 1
+        txtSegSmtp = Campo("Ssl (0-Sí 1-No)", 360, 64, 30) : txtSegSmtp.MaxLength = 1
         txtPtoSmtp = Campo("Puerto Smtp", 360, 90, 50) : txtPtoSmtp.MaxLength = 5
         txtDeEmi = Campo("Email emisor", 360, 116, 200) : txtDeEmi.MaxLength = 100
         txtPswEmi = Campo("Contraseña emisor", 360, 142, 200) : txtPswEmi.MaxLength = 60
@@ -64,8 +64,8 @@ Public Class frmOrd_ManParametros
         txtAsuEmi = Campo("Asunto", 360, 168, 200) : txtAsuEmi.MaxLength = 250
         txtMsgEmi = Campo("Mensaje", 360, 194, 200) : txtMsgEmi.MaxLength = 2000
         txtCopia = Campo("Copia para", 360, 220, 200) : txtCopia.MaxLength = 100
-        txtVecCom = Campo("Vector compras", 12, 306, 560) : txtVecCom.MaxLength = 250
-        txtVecFac = Campo("Vector facturación", 12, 332, 560) : txtVecFac.MaxLength = 250
+        txtVecCom = Campo("Vector compras", 12, 306, 550) : txtVecCom.MaxLength = 250
+        txtVecFac = Campo("Vector facturación", 12, 332, 550) : txtVecFac.MaxLength = 250
 
         Me.btnGrabar = New System.Windows.Forms.Button
         Me.btnCancelar = New System.Windows.Forms.Button
