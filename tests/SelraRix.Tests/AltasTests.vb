@@ -32,6 +32,25 @@ Public Class AltasTests
         End Using
     End Function
 
+    ''' <summary>Corre la acción; un timer elige strClave en la consulta que abra (modal) y la inserta.</summary>
+    Private Sub Elegir(Of T As Form)(ByVal strCol As String, ByVal strClave As String, ByVal accion As Action)
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frmC As Form = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                 If frmC Is Nothing Then Exit Sub
+                                 tmr.Stop()
+                                 Dim grd As DataGrid = frmC.Controls.Find("grdCat", True)(0)
+                                 Dim dav As DataView = grd.DataSource
+                                 For intI As Integer = 0 To dav.Count - 1
+                                     If dav(intI)(strCol).ToString.Trim = strClave Then grd.CurrentRowIndex = intI
+                                 Next
+                                 CType(CType(frmC.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("InsertarToolStripButton"), ToolStripButton).PerformClick()
+                             End Sub
+        tmr.Start()
+        accion()
+        tmr.Dispose()
+    End Sub
+
     Private Sub Tabla_Iva(ByVal strClave As String, ByVal strPor As String)
         Dim frm As New frmOrd_AltaIva : frm.Show()
         frm.txtTabIva.Text = strClave : Salir(frm.txtTabIva)
@@ -242,5 +261,27 @@ Public Class AltasTests
         frmA.GuardarToolStripButton.PerformClick()
         Assert.Equal("No existe la agrupación", frmA.ErrorProv.GetError(frmA.txtGpo))
         frmA.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Consultar_y_mnuGpoPolCom_cargan_la_clave_elegida()
+        Tabla_Iva("1", "16")
+        Dim frmG As New frmOrd_AltaGrupos : frmG.Show()
+        frmG.txtGpo.Text = "031" : Salir(frmG.txtGpo)
+        frmG.txtDes.Text = "Limpieza" : frmG.GuardarToolStripButton.PerformClick() : frmG.Close()
+        Dim frm As New frmOrd_AltaInsMp : frm.Show()
+        frm.txtTipIns.Text = "3" : frm.txtIns.Text = "00031" : Salir(frm.txtIns)
+        frm.txtDes.Text = "Jabón" : frm.txtTabIva.Text = "1" : frm.GuardarToolStripButton.PerformClick()
+
+        ' La consulta regresa tipo + número; el alta lo parte en sus dos campos y carga el insumo.
+        Elegir(Of frmOrd_ConsultaInsumos)("aIns", "300031", Sub() frm.ConsultarToolStripButton.PerformClick())
+        Assert.Equal("3", frm.txtTipIns.Text) : Assert.Equal("00031", frm.txtIns.Text)
+        Assert.Equal("Jabón", frm.txtDes.Text) : Assert.True(frm.lblModif.Visible)
+        ' El menú del grupo consulta los grupos y deja el elegido en el campo.
+        Elegir(Of frmOrd_ConsultaGrupos)("aGpo", "031", Sub() frm.mnuGpoPolCom.PerformClick())
+        Assert.Equal("031", frm.txtGpo.Text)
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal("031", CStr(Renglon("SELECT OpeIns_Gpo FROM OpeIns WHERE OpeIns_Cve = @Cve", "300031")(0)).Trim)
+        frm.Close()
     End Sub
 End Class
