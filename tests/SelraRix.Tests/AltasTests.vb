@@ -208,7 +208,7 @@ Public Class AltasTests
         Dim frm As New frmOrd_AltaAgrupaciones : frm.Show()
         frm.txtGpo.Text = "20" : Salir(frm.txtGpo)
         Assert.Equal("Panadería", frm.lblGpo.Text)
-        frm.txtTipIns.Text = "0" : frm.txtIns.Text = "77" : Salir(frm.txtIns)
+        frm.txtTipIns.Focus() : frm.txtTipIns.Text = "0" : frm.txtIns.Text = "77" : Salir(frm.txtIns)
         Assert.Equal("Levadura", frm.lblIns.Text)
         frm.txtMax.Text = "12" : frm.GuardarToolStripButton.PerformClick()
         ' Las capturas cargan el grupo de vwStk por aGpo y leen aIns y aCan.
