@@ -211,9 +211,7 @@ Namespace SqlServer
                     For Each lote In Traductor.PartirGo(texto)
                         Dim r As New Respuesta()
                         c.EjecutarLote(lote, Nothing, r, False)
-                        If r.HuboError Then
-                            Console.Error.WriteLine("script " & script & ": error in batch: " & c.UltimoError & vbLf & lote)
-                        End If
+                        If r.HuboError Then Console.Error.WriteLine("  (in script " & script & ")")
                     Next
                 End If
                 c.Cerrar()
@@ -447,17 +445,27 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                     EjecutarNodo(nd, ctx)
                     If ctx.Retornar Then Exit For
                 Next
-            Catch ex As ErrorSql
-                UltimoError = ex.Message
-                r.Error(ex.Numero, 16, ex.Message)
-            Catch ex As SqliteException
-                Dim e As ErrorSql = Traducir(ex)
-                UltimoError = e.Message
-                r.Error(e.Numero, 16, e.Message)
             Catch ex As Exception
-                UltimoError = ex.Message
-                r.Error(50000, 16, ex.Message)
+                Informar(ex, r, sql)
             End Try
+        End Sub
+
+        ''' <summary>Sends an exception as a SQL Server error and logs it on stderr.</summary>
+        Private Sub Informar(ex As Exception, r As Respuesta, sql As String)
+            Dim e As ErrorSql
+            If TypeOf ex Is ErrorSql Then
+                e = DirectCast(ex, ErrorSql)
+            ElseIf TypeOf ex Is SqliteException Then
+                e = Traducir(DirectCast(ex, SqliteException))
+            Else
+                e = New ErrorSql(50000, ex.Message)
+            End If
+            UltimoError = e.Message
+            r.Error(e.Numero, 16, e.Message)
+            Dim texto As String = sql.Replace(vbCr, " ").Replace(vbLf, " ")
+            If texto.Length > 400 Then texto = texto.Substring(0, 400) & "..."
+            Console.Error.WriteLine("[" & strNombre & "] error " & e.Numero & ": " & e.Message &
+                                    If(TypeOf ex Is SqliteException, " (SQLite: " & ex.Message & ")", "") & " | " & texto)
         End Sub
 
         Public Sub EjecutarProcedimientoRpc(nombre As String, parametros As List(Of KeyValuePair(Of String, Object)), r As Respuesta)
@@ -469,13 +477,8 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 Next
                 Dim partes As String() = nombre.Split("."c)
                 LlamarProcedimiento(partes(partes.Length - 1).Trim("["c, "]"c), args, ctx)
-            Catch ex As ErrorSql
-                r.Error(ex.Numero, 16, ex.Message)
-            Catch ex As SqliteException
-                Dim e As ErrorSql = Traducir(ex)
-                r.Error(e.Numero, 16, e.Message)
             Catch ex As Exception
-                r.Error(50000, 16, ex.Message)
+                Informar(ex, r, "EXEC " & nombre)
             End Try
         End Sub
 
