@@ -621,6 +621,14 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                     Using cmd As SqliteCommand = NuevoComando(sql, ctx)
                         cmd.ExecuteNonQuery()
                     End Using
+                    ' TRUNCATE starts the IDENTITY again
+                    Using cmd As New SqliteCommand("DELETE FROM sqlite_sequence WHERE name = @n COLLATE NOCASE", cnn)
+                        cmd.Parameters.AddWithValue("@n", NombreObjeto(resto, 0))
+                        Try
+                            cmd.ExecuteNonQuery()
+                        Catch ex As SqliteException
+                        End Try
+                    End Using
                 Case "CREATE"
                     Crear(t, ctx)
                 Case "ALTER"
@@ -657,7 +665,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 Case "RAISERROR"
                     Dim msg As String = If(t.Count > 2 AndAlso t(2).Clase = ClaseTok.Cadena, t(2).Texto.Substring(1, t(2).Texto.Length - 2).Replace("''", "'"), "error")
                     Throw New ErrorSql(50000, msg)
-                Case "PRINT", "BEGIN", "COMMIT", "ROLLBACK", "USE", "GRANT", "SAVE"
+                Case "PRINT", "BEGIN", "COMMIT", "ROLLBACK", "USE", "GRANT", "SAVE", "DBCC"
                     ' transactions are not kept; these have no effect here
                 Case Else
                     Throw New ErrorSql(102, "Incorrect syntax near '" & t(0).Texto & "'.")
@@ -1062,6 +1070,8 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                         cmd.Parameters.AddWithValue("@c", cuerpo)
                         cmd.ExecuteNonQuery()
                     End Using
+                Case "DATABASE", "SCHEMA", "USER", "LOGIN", "ROLE", "TYPE", "STATISTICS", "SYNONYM", "DEFAULT", "RULE", "FUNCTION", "TRIGGER"
+                    ' not kept by this stand-in
                 Case Else
                     Throw New ErrorSql(102, "Incorrect syntax near '" & t(i).Texto & "'.")
             End Select
@@ -1428,6 +1438,18 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 End Using
             End Using
             If cuerpo Is Nothing Then
+                If nombre.ToLowerInvariant() = "sp_executesql" AndAlso args.Count > 0 Then
+                    ' EXEC sp_executesql N'sql' [, N'@p type', @p = value ...]
+                    Dim sub2 As New Contexto With {.R = ctx.R, .EnProc = ctx.EnProc, .Profundidad = ctx.Profundidad + 1}
+                    For k As Integer = 2 To args.Count - 1
+                        If args(k).Key <> "" Then sub2.Vars(args(k).Key) = args(k).Value
+                    Next
+                    For Each nd In Traductor.Analizar(Traductor.Tokenizar(Tipos.ATexto(args(0).Value)))
+                        EjecutarNodo(nd, sub2)
+                        If sub2.Retornar Then Exit For
+                    Next
+                    Return 0L
+                End If
                 Select Case nombre.ToLowerInvariant()
                     Case "sp_password", "sp_addlogin", "sp_adduser", "sp_grantdbaccess", "sp_addrolemember", "sp_executesql", "sp_reset_connection"
                         Return 0L

@@ -156,7 +156,7 @@ Namespace SqlServer
         Private ReadOnly Inicios As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
             "SELECT", "INSERT", "UPDATE", "DELETE", "CREATE", "ALTER", "DROP", "EXEC", "EXECUTE", "IF", "ELSE",
             "BEGIN", "END", "DECLARE", "SET", "RETURN", "PRINT", "TRUNCATE", "USE", "COMMIT", "ROLLBACK",
-            "RAISERROR", "GRANT", "WHILE"}
+            "RAISERROR", "GRANT", "WHILE", "DBCC"}
 
         ''' <summary>Parses a batch into statements.</summary>
         Public Function Analizar(toks As List(Of Tok)) As List(Of Nodo)
