@@ -10,9 +10,9 @@ trap 'kill "${pids[@]}" 2>/dev/null' EXIT
 # --- stand-ins the tests use (each started in the background, its pid added to pids) ---
 # SQL Server stand-in (stubs/SqlServer): fresh catalogs from src/Sql in a temp data folder.
 sqlport=${SELRARIX_SQL_PORT:-14330}
-sqldata=$(mktemp -d /tmp/selrarix-sql.XXXXXX)
+sqldata=/tmp/selrarix-sql-$sqlport; rm -rf "$sqldata"
 dotnet build -nologo -v q -c Release stubs/SqlServer/SqlServer.vbproj || exit 1
-dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll "$sqlport" "$sqldata" src/Sql > /tmp/selrarix-sql.log 2>&1 &
+dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll "$sqlport" "$sqldata" src/Sql > "$sqldata.log" 2>&1 &
 pids+=($!)
 for _ in $(seq 1 100); do (exec 3<>/dev/tcp/127.0.0.1/"$sqlport") 2>/dev/null && break; sleep 0.2; done
 # --- end of stand-ins ---
