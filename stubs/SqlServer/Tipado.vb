@@ -237,7 +237,7 @@ Namespace SqlServer
             Dim r As New List(Of String)
             For k As Integer = 0 To t.Count - 2
                 Dim p As String = t(k).Pal
-                If p = "FROM" OrElse p = "JOIN" OrElse (t(k).Texto = "," AndAlso r.Count > 0) OrElse (t(k).Texto = "(" AndAlso k > 0 AndAlso (t(k - 1).Pal = "FROM" OrElse t(k - 1).Pal = "JOIN")) Then
+                If p = "FROM" OrElse p = "JOIN" OrElse p = "UPDATE" OrElse p = "INTO" OrElse (t(k).Texto = "," AndAlso r.Count > 0) OrElse (t(k).Texto = "(" AndAlso k > 0 AndAlso (t(k - 1).Pal = "FROM" OrElse t(k - 1).Pal = "JOIN")) Then
                     Dim q As Integer = k + 1
                     While q < t.Count AndAlso t(q).Texto = "("
                         q += 1
