@@ -534,6 +534,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 Dim cerca As String = If(j >= 0, m.Substring(j + 6).Split(""""c)(0), "")
                 Return New ErrorSql(102, "Incorrect syntax near '" & cerca & "'.")
             End If
+            If m.Contains("incomplete input") Then Return New ErrorSql(102, "Incorrect syntax near the end of the statement.")
             x = Tras("no such function:")
             If x <> "" Then Return New ErrorSql(195, "'" & x & "' is not a recognized built-in function name.")
             Return New ErrorSql(50000, m)
