@@ -528,7 +528,6 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
             End If
             x = Tras("duplicate column name:")
             If x <> "" Then Return New ErrorSql(2705, "Column names in each table must be unique. Column name '" & x & "' is specified more than once.")
-            x = Tras("syntax error")
             If m.Contains("syntax error") Then
                 Dim j As Integer = m.IndexOf("near """)
                 Dim cerca As String = If(j >= 0, m.Substring(j + 6).Split(""""c)(0), "")
@@ -1422,7 +1421,6 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 End If
                 args.Add(New KeyValuePair(Of String, Object)(nomArg, v))
             Next
-            Dim enProc As Boolean = ctx.EnProc
             Dim ret As Object = LlamarProcedimiento(nombre, args, ctx)
             If varRet IsNot Nothing Then ctx.Vars(varRet) = ret
         End Sub
