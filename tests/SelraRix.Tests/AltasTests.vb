@@ -12,9 +12,14 @@ Public Class AltasTests
         Entorno.Preparar("000006")
     End Sub
 
-    ''' <summary>Salir del campo: dispara su LostFocus como al pasar al siguiente control.</summary>
+    ''' <summary>
+    ''' Salir del campo como el usuario: se entra al campo y se pasa al siguiente control, lo que
+    ''' dispara su LostFocus; si la ventana no tiene el foco se dispara directamente.
+    ''' </summary>
     Private Sub Salir(ByVal ctl As Control)
-        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {EventArgs.Empty})
+        ctl.Focus()
+        ctl.FindForm().SelectNextControl(ctl, True, True, True, True)
+        If ctl.Focused Then GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {EventArgs.Empty})
     End Sub
 
     ''' <summary>SELECT * por clave, como los lectores del programa; Nothing si no hay renglón.</summary>
@@ -208,7 +213,7 @@ Public Class AltasTests
         Dim frm As New frmOrd_AltaAgrupaciones : frm.Show()
         frm.txtGpo.Text = "20" : Salir(frm.txtGpo)
         Assert.Equal("Panadería", frm.lblGpo.Text)
-        frm.txtTipIns.Focus() : frm.txtTipIns.Text = "0" : frm.txtIns.Text = "77" : Salir(frm.txtIns)
+        frm.txtTipIns.Text = "0" : frm.txtIns.Text = "77" : Salir(frm.txtIns)
         Assert.Equal("Levadura", frm.lblIns.Text)
         frm.txtMax.Text = "12" : frm.GuardarToolStripButton.PerformClick()
         ' Las capturas cargan el grupo de vwStk por aGpo y leen aIns y aCan.
