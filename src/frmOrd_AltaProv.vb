@@ -191,7 +191,7 @@ Public Class frmOrd_AltaProv
         lblModif.Visible = bolExistePrv
     End Sub
 
-    Private Sub txtTexto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNom.KeyPress, txtRfc.KeyPress, txtDom.KeyPress, txtCol.KeyPress, txtCiu.KeyPress, txtCp.KeyPress, txtTel.KeyPress, txtEma.KeyPress, txtEma2.KeyPress, txtCta.KeyPress, txtNomCta.KeyPress, txtCta2.KeyPress, txtNomCta2.KeyPress
+    Private Sub txtTexto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNom.KeyPress, txtRfc.KeyPress, txtDom.KeyPress, txtCol.KeyPress, txtCp.KeyPress, txtTel.KeyPress, txtEma.KeyPress, txtEma2.KeyPress, txtCta.KeyPress, txtNomCta.KeyPress, txtCta2.KeyPress, txtNomCta2.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
     End Sub
 
@@ -452,6 +452,15 @@ Public Class frmOrd_AltaProv
         ErrorProv.SetError(txtNomCta, "")
         ErrorProv.SetError(txtCta2, "")
         ErrorProv.SetError(txtNomCta2, "")
+    End Sub
+
+    Private Sub txtCiu_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCiu.KeyPress
+        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
+            e.Handled = True
+        ElseIf Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
+        Else
+            e.Handled = True
+        End If
     End Sub
 
     Private Sub txtCiu_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCiu.LostFocus
