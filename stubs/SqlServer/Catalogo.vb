@@ -211,9 +211,7 @@ Namespace SqlServer
                     For Each lote In Traductor.PartirGo(texto)
                         Dim r As New Respuesta()
                         c.EjecutarLote(lote, Nothing, r, False)
-                        If r.HuboError Then
-                            Console.Error.WriteLine("script " & script & ": error in batch: " & c.UltimoError & vbLf & lote)
-                        End If
+                        If r.HuboError Then Console.Error.WriteLine("  (in script " & script & ")")
                     Next
                 End If
                 c.Cerrar()
@@ -447,17 +445,27 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                     EjecutarNodo(nd, ctx)
                     If ctx.Retornar Then Exit For
                 Next
-            Catch ex As ErrorSql
-                UltimoError = ex.Message
-                r.Error(ex.Numero, 16, ex.Message)
-            Catch ex As SqliteException
-                Dim e As ErrorSql = Traducir(ex)
-                UltimoError = e.Message
-                r.Error(e.Numero, 16, e.Message)
             Catch ex As Exception
-                UltimoError = ex.Message
-                r.Error(50000, 16, ex.Message)
+                Informar(ex, r, sql)
             End Try
+        End Sub
+
+        ''' <summary>Sends an exception as a SQL Server error and logs it on stderr.</summary>
+        Private Sub Informar(ex As Exception, r As Respuesta, sql As String)
+            Dim e As ErrorSql
+            If TypeOf ex Is ErrorSql Then
+                e = DirectCast(ex, ErrorSql)
+            ElseIf TypeOf ex Is SqliteException Then
+                e = Traducir(DirectCast(ex, SqliteException))
+            Else
+                e = New ErrorSql(50000, ex.Message)
+            End If
+            UltimoError = e.Message
+            r.Error(e.Numero, 16, e.Message)
+            Dim texto As String = sql.Replace(vbCr, " ").Replace(vbLf, " ")
+            If texto.Length > 400 Then texto = texto.Substring(0, 400) & "..."
+            Console.Error.WriteLine("[" & strNombre & "] error " & e.Numero & ": " & e.Message &
+                                    If(TypeOf ex Is SqliteException, " (SQLite: " & ex.Message & ")", "") & " | " & texto)
         End Sub
 
         Public Sub EjecutarProcedimientoRpc(nombre As String, parametros As List(Of KeyValuePair(Of String, Object)), r As Respuesta)
@@ -469,13 +477,8 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 Next
                 Dim partes As String() = nombre.Split("."c)
                 LlamarProcedimiento(partes(partes.Length - 1).Trim("["c, "]"c), args, ctx)
-            Catch ex As ErrorSql
-                r.Error(ex.Numero, 16, ex.Message)
-            Catch ex As SqliteException
-                Dim e As ErrorSql = Traducir(ex)
-                r.Error(e.Numero, 16, e.Message)
             Catch ex As Exception
-                r.Error(50000, 16, ex.Message)
+                Informar(ex, r, "EXEC " & nombre)
             End Try
         End Sub
 
@@ -525,12 +528,12 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
             End If
             x = Tras("duplicate column name:")
             If x <> "" Then Return New ErrorSql(2705, "Column names in each table must be unique. Column name '" & x & "' is specified more than once.")
-            x = Tras("syntax error")
             If m.Contains("syntax error") Then
                 Dim j As Integer = m.IndexOf("near """)
                 Dim cerca As String = If(j >= 0, m.Substring(j + 6).Split(""""c)(0), "")
                 Return New ErrorSql(102, "Incorrect syntax near '" & cerca & "'.")
             End If
+            If m.Contains("incomplete input") Then Return New ErrorSql(102, "Incorrect syntax near the end of the statement.")
             x = Tras("no such function:")
             If x <> "" Then Return New ErrorSql(195, "'" & x & "' is not a recognized built-in function name.")
             Return New ErrorSql(50000, m)
@@ -618,6 +621,14 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                     Using cmd As SqliteCommand = NuevoComando(sql, ctx)
                         cmd.ExecuteNonQuery()
                     End Using
+                    ' TRUNCATE starts the IDENTITY again
+                    Using cmd As New SqliteCommand("DELETE FROM sqlite_sequence WHERE name = @n COLLATE NOCASE", cnn)
+                        cmd.Parameters.AddWithValue("@n", NombreObjeto(resto, 0))
+                        Try
+                            cmd.ExecuteNonQuery()
+                        Catch ex As SqliteException
+                        End Try
+                    End Using
                 Case "CREATE"
                     Crear(t, ctx)
                 Case "ALTER"
@@ -654,7 +665,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 Case "RAISERROR"
                     Dim msg As String = If(t.Count > 2 AndAlso t(2).Clase = ClaseTok.Cadena, t(2).Texto.Substring(1, t(2).Texto.Length - 2).Replace("''", "'"), "error")
                     Throw New ErrorSql(50000, msg)
-                Case "PRINT", "BEGIN", "COMMIT", "ROLLBACK", "USE", "GRANT", "SAVE"
+                Case "PRINT", "BEGIN", "COMMIT", "ROLLBACK", "USE", "GRANT", "SAVE", "DBCC"
                     ' transactions are not kept; these have no effect here
                 Case Else
                     Throw New ErrorSql(102, "Incorrect syntax near '" & t(0).Texto & "'.")
@@ -1059,6 +1070,8 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                         cmd.Parameters.AddWithValue("@c", cuerpo)
                         cmd.ExecuteNonQuery()
                     End Using
+                Case "DATABASE", "SCHEMA", "USER", "LOGIN", "ROLE", "TYPE", "STATISTICS", "SYNONYM", "DEFAULT", "RULE", "FUNCTION", "TRIGGER"
+                    ' not kept by this stand-in
                 Case Else
                     Throw New ErrorSql(102, "Incorrect syntax near '" & t(i).Texto & "'.")
             End Select
@@ -1408,7 +1421,6 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 End If
                 args.Add(New KeyValuePair(Of String, Object)(nomArg, v))
             Next
-            Dim enProc As Boolean = ctx.EnProc
             Dim ret As Object = LlamarProcedimiento(nombre, args, ctx)
             If varRet IsNot Nothing Then ctx.Vars(varRet) = ret
         End Sub
@@ -1425,6 +1437,18 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 End Using
             End Using
             If cuerpo Is Nothing Then
+                If nombre.ToLowerInvariant() = "sp_executesql" AndAlso args.Count > 0 Then
+                    ' EXEC sp_executesql N'sql' [, N'@p type', @p = value ...]
+                    Dim sub2 As New Contexto With {.R = ctx.R, .EnProc = ctx.EnProc, .Profundidad = ctx.Profundidad + 1}
+                    For k As Integer = 2 To args.Count - 1
+                        If args(k).Key <> "" Then sub2.Vars(args(k).Key) = args(k).Value
+                    Next
+                    For Each nd In Traductor.Analizar(Traductor.Tokenizar(Tipos.ATexto(args(0).Value)))
+                        EjecutarNodo(nd, sub2)
+                        If sub2.Retornar Then Exit For
+                    Next
+                    Return 0L
+                End If
                 Select Case nombre.ToLowerInvariant()
                     Case "sp_password", "sp_addlogin", "sp_adduser", "sp_grantdbaccess", "sp_addrolemember", "sp_executesql", "sp_reset_connection"
                         Return 0L
