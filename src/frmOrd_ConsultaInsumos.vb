@@ -118,8 +118,9 @@ Public Class frmOrd_ConsultaInsumos
         Me.DataGridTableStyle1.ReadOnly = True
         Me.DataGridTableStyle1.RowHeadersVisible = False
         Me.DataGridTableStyle1.GridColumnStyles.AddRange(New System.Windows.Forms.DataGridColumnStyle() { _
-            Columna("aIns", "Clave", 60), Columna("aDes", "Descripción", 380), _
-            Columna("aUco", "Unidad", 80), Columna("aTiv", "Iva", 40)})
+            Columna("aIns", "Clave", 60), Columna("aDes", "Descripción", 340), _
+            Columna("aUco", "Unidad", 70), Columna("aPco", "Costo", 80, "#,##0.00"), _
+            Columna("aTiv", "Iva", 40)})
         Me.lblReg.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblReg.Location = New System.Drawing.Point(8, 362)
         Me.lblReg.Size = New System.Drawing.Size(48, 16)
@@ -152,13 +153,17 @@ Public Class frmOrd_ConsultaInsumos
         Me.PerformLayout()
     End Sub
 
-    Private Function Columna(ByVal strMapeo As String, ByVal strTitulo As String, ByVal intAncho As Integer) As DataGridTextBoxColumnNoActiveCell
+    Private Function Columna(ByVal strMapeo As String, ByVal strTitulo As String, ByVal intAncho As Integer, Optional ByVal strFormato As String = "") As DataGridTextBoxColumnNoActiveCell
         Dim col As New DataGridTextBoxColumnNoActiveCell
         col.MappingName = strMapeo
         col.HeaderText = strTitulo
         col.Width = intAncho
         col.NullText = ""
         col.ReadOnly = True
+        If strFormato <> "" Then
+            col.Format = strFormato
+            col.Alignment = HorizontalAlignment.Right
+        End If
         Return col
     End Function
 
@@ -198,7 +203,7 @@ Public Class frmOrd_ConsultaInsumos
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
-            strCat = "SELECT OpeIns_Cve AS aIns, OpeIns_Des AS aDes, OpeIns_Uco AS aUco, OpeIns_Iva AS aTiv FROM OpeIns"
+            strCat = "SELECT OpeIns_Cve AS aIns, OpeIns_Des AS aDes, OpeIns_Uco AS aUco, OpeIns_Pco AS aPco, OpeIns_Iva AS aTiv FROM OpeIns"
             If modTip <> 4 Then
                 strCat = strCat & " WHERE OpeIns_Cve LIKE @Tip"
             End If

@@ -117,7 +117,7 @@ Public Class frmOrd_ConsultarIvas
         Me.DataGridTableStyle1.ReadOnly = True
         Me.DataGridTableStyle1.RowHeadersVisible = False
         Me.DataGridTableStyle1.GridColumnStyles.AddRange(New System.Windows.Forms.DataGridColumnStyle() { _
-            Columna("aIva", "Tabla", 60), Columna("aPor", "Porcentaje", 100), _
+            Columna("aIva", "Tabla", 60), Columna("aPor", "Porcentaje", 100, "#,##0.00"), _
             Columna("aDes", "Descripción", 430)})
         Me.lblReg.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblReg.Location = New System.Drawing.Point(8, 362)
@@ -151,13 +151,17 @@ Public Class frmOrd_ConsultarIvas
         Me.PerformLayout()
     End Sub
 
-    Private Function Columna(ByVal strMapeo As String, ByVal strTitulo As String, ByVal intAncho As Integer) As DataGridTextBoxColumnNoActiveCell
+    Private Function Columna(ByVal strMapeo As String, ByVal strTitulo As String, ByVal intAncho As Integer, Optional ByVal strFormato As String = "") As DataGridTextBoxColumnNoActiveCell
         Dim col As New DataGridTextBoxColumnNoActiveCell
         col.MappingName = strMapeo
         col.HeaderText = strTitulo
         col.Width = intAncho
         col.NullText = ""
         col.ReadOnly = True
+        If strFormato <> "" Then
+            col.Format = strFormato
+            col.Alignment = HorizontalAlignment.Right
+        End If
         Return col
     End Function
 
