@@ -2,9 +2,9 @@ Imports System.Data.SqlClient
 Namespace SelraRix
 ''' <summary>
 ''' Consulta de selecciones (OpeSel, valores de OpeIns_Sel y OpePrv_Sel). Insertar, Enter o
-''' doble clic dejan en modClaveSel la clave elegida y cierran; al cerrar
-''' sin elegir queda "". Abierta desde el menú (modStaRep = 1) es el catálogo: Imprimir manda la
-''' lista filtrada a frmOrd_ImpReportes como reporte 7.
+''' doble clic dejan en modClaveSel la clave elegida y cierran; al cerrar sin elegir queda "".
+''' Abierta desde el menú (modStaRep = 1) es el catálogo: Imprimir manda la lista filtrada a
+''' frmOrd_ImpReportes como reporte 7.
 ''' </summary>
 Public Class frmOrd_ConsultaSelecciones
     Inherits System.Windows.Forms.Form
