@@ -42,6 +42,8 @@ Public Class frmOrd_ImpReportes
     Private Sub frmOrd_ImpReportes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim intI As Integer
         Select Case modRep
+            Case 1 To 8 'Catálogos (pantallas de consulta abiertas desde el menú)
+                rptReporte = Reporte("CATALOGO DE " & Split("INSUMOS,PROVEEDORES,ALMACENES,CIUDADES,TABLAS DE IVA,GRUPOS,SELECCIONES,AGRUPACIONES", ",")(modRep - 1))
             Case 10 'Concurso
                 rptReporte = Reporte("CONCURSO")
                 rptReporte.SetParameterValue("Moneda", modMoneda)
