@@ -1,5 +1,18 @@
 ' Part of the SQL Server stand-in (see Programa.vb): splits T-SQL into statements and rewrites the
-' T-SQL forms that this program's SQL and schema scripts use into SQLite.
+' T-SQL forms that this program's SQL and schema scripts use into SQLite. Handled here and in
+' Catalogo.vb: statements with or without ";", GO between batches (scripts), IF [NOT] EXISTS /
+' IF ... ELSE, BEGIN ... END, DECLARE / SET / SELECT @v =, CREATE/ALTER/DROP PROCEDURE (kept as text
+' and run as their statement list, parameters bound), EXEC [dbo.]proc args, EXEC sp_executesql,
+' CREATE TABLE (IDENTITY, CLUSTERED, ON [PRIMARY], WITH (...), table constraints), ALTER TABLE
+' ADD column / ADD DEFAULT ... FOR / ADD CONSTRAINT PRIMARY KEY|UNIQUE / DROP COLUMN, CREATE VIEW,
+' CREATE INDEX, DROP TABLE|VIEW|INDEX, TRUNCATE, INSERT without INTO and without a column list
+' (IDENTITY skipped), DELETE without FROM, TOP n / TOP (100) PERCENT, nested joins
+' (A JOIN B JOIN C ON .. ON ..), dbo. and catalog prefixes, [brackets], N'..', string + string,
+' GETDATE, ISNULL, SUBSTRING, LEN, LEFT, RIGHT, CHARINDEX, CONVERT, CAST, YEAR/MONTH/DAY, DATEADD,
+' DATEDIFF, DATEPART, @@IDENTITY, SCOPE_IDENTITY, @@ROWCOUNT, OBJECT_ID, sysobjects, sys.objects,
+' sys.tables, sys.columns, INFORMATION_SCHEMA.TABLES/COLUMNS/VIEWS/ROUTINES; SET options are accepted
+' with no effect. Strings compare without case and trailing blanks; datetime columns compare as dates
+' whatever the text ('yyyyMMdd', 'yyyy-MM-dd hh:mm:ss'); char(n) comes back padded to n.
 Imports System.Text
 
 Namespace SqlServer
