@@ -882,7 +882,10 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                     Dim lista As List(Of KeyValuePair(Of String, List(Of Tok))) = Nothing
                     Dim conocidas As Dictionary(Of String, String) = Nothing
                     For k As Integer = 0 To n - 1
-                        Dim c As Columna = Tipos.DesdeDeclarado(decl(k))
+                        ' INTEGER, REAL, TEXT, BLOB: SQLite's name for the value's type when a column has no
+                        ' declared type (an IDENTITY column is declared INTEGER and is found below)
+                        Dim sinDeclarar As Boolean = decl(k) = "" OrElse decl(k) = "INTEGER" OrElse decl(k) = "REAL" OrElse decl(k) = "TEXT" OrElse decl(k) = "BLOB"
+                        Dim c As Columna = If(sinDeclarar, Nothing, Tipos.DesdeDeclarado(decl(k)))
                         If c Is Nothing AndAlso original IsNot Nothing Then
                             ' computed column: type from the select list and the sources
                             If conocidas Is Nothing Then
@@ -895,6 +898,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                             If d = "" Then conocidas.TryGetValue(rd.GetName(k), d)
                             c = Tipos.DesdeDeclarado(d)
                         End If
+                        If c Is Nothing AndAlso decl(k) = "INTEGER" AndAlso filas.Count = 0 Then c = New Columna With {.Tipo = TipoCol.Entero}
                         If c Is Nothing Then c = Inferir(filas, k)
                         c.Nombre = rd.GetName(k)
                         ' an expression without alias has no name in SQL Server

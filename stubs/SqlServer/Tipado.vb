@@ -68,7 +68,7 @@ Namespace SqlServer
         End Function
 
         Private Function EsNumerico(decl As String) As Boolean
-            Return decl = "INT" OrElse decl = "BIGINT" OrElse decl = "BIT_INT" OrElse decl = "FLOAT" OrElse decl.StartsWith("REAL_DEC_")
+            Return decl = "INT" OrElse decl = "INTEGER" OrElse decl = "BIGINT" OrElse decl = "BIT_INT" OrElse decl = "FLOAT" OrElse decl.StartsWith("REAL_DEC_")
         End Function
 
         Private Function Combinar(a As String, b As String, op As String) As String
@@ -136,6 +136,10 @@ Namespace SqlServer
                         Return "INT"
                     Case ClaseTok.Cadena
                         Return "VARCHAR_" & Math.Max(1, x.Texto.Length - 2)
+                    Case ClaseTok.Sistema
+                        If x.Texto.ToUpperInvariant() = "@@IDENTITY" Then Return "REAL_DEC_38_0"
+                        If x.Texto.ToUpperInvariant() = "@@VERSION" Then Return "VARCHAR_MAX"
+                        Return "INT"
                     Case ClaseTok.Palabra
                         If p = "NULL" Then Return ""
                         Dim d As String = Nothing
@@ -187,6 +191,8 @@ Namespace SqlServer
                         Return "INT"
                     Case "SUBSTRING", "LEFT", "RIGHT", "UPPER", "LOWER", "LTRIM", "RTRIM", "REPLACE", "STR", "SPACE", "REPLICATE", "DATENAME", "CHAR", "NCHAR"
                         Return "VARCHAR_MAX"
+                    Case "SCOPE_IDENTITY", "IDENT_CURRENT"
+                        Return "REAL_DEC_38_0"
                     Case "GETDATE", "DATEADD", "SYSDATETIME", "CURRENT_TIMESTAMP"
                         Return "DATETIME_TEXT"
                     Case "SUM", "MIN", "MAX", "ISNULL", "COALESCE", "ROUND", "ABS", "FLOOR", "CEILING", "NULLIF"
