@@ -147,8 +147,28 @@ Namespace SqlServer
             End Select
         End Function
 
+        Private Const ConAcento As String = "ÀÁÂÃÄÅàáâãäåÇçÈÉÊËèéêëÌÍÎÏìíîïÑñÒÓÔÕÖòóôõöÙÚÛÜùúûüÝýÿ"
+        Private Const SinAcento As String = "AAAAAAAAAAAACCEEEEEEEEIIIIIIIINNOOOOOOOOOOUUUUUUUUYYY"
+
+        Private Function Base(s As String) As String
+            Dim c As Char() = s.ToUpperInvariant().ToCharArray()
+            For i As Integer = 0 To c.Length - 1
+                Dim k As Integer = ConAcento.IndexOf(c(i))
+                If k >= 0 Then c(i) = SinAcento(k)
+            Next
+            Return New String(c)
+        End Function
+
+        ''' <summary>
+        ''' SQL Server's default comparison (case-insensitive, accent-sensitive, trailing blanks
+        ''' ignored): accented letters sort next to their base letter.
+        ''' </summary>
         Public Function CompararSql(a As String, b As String) As Integer
-            Return String.Compare(a.TrimEnd(" "c), b.TrimEnd(" "c), StringComparison.OrdinalIgnoreCase)
+            a = a.TrimEnd(" "c)
+            b = b.TrimEnd(" "c)
+            Dim r As Integer = String.CompareOrdinal(Base(a), Base(b))
+            If r <> 0 Then Return r
+            Return String.Compare(a, b, StringComparison.OrdinalIgnoreCase)
         End Function
 
         Public Function CompararFecha(a As String, b As String) As Integer
