@@ -301,6 +301,9 @@ Namespace SqlServer
                                             End Function)
             cnn.CreateFunction("convertir", Function(t As String, v As Object) Convertir(t, v, 0L))
             cnn.CreateFunction("convertir", Function(t As String, v As Object, e As Object) Convertir(t, v, e))
+            ' LIKE as SQL Server: case-insensitive for every letter, [abc] and [^abc] classes
+            cnn.CreateFunction("like", Function(patron As Object, valor As Object) Parecido(patron, valor, Nothing), True)
+            cnn.CreateFunction("like", Function(patron As Object, valor As Object, esc As Object) Parecido(patron, valor, esc), True)
             cnn.CreateFunction("db_name", Function() strNombre)
             cnn.CreateFunction("es_fecha", Function(v As Object) As Long
                                                Dim f As DateTime
@@ -363,6 +366,50 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 cmd.ExecuteNonQuery()
             End Using
         End Sub
+
+        Private Shared ReadOnly Patrones As New Dictionary(Of String, System.Text.RegularExpressions.Regex)
+
+        Private Shared Function Parecido(patron As Object, valor As Object, esc As Object) As Object
+            If patron Is Nothing OrElse TypeOf patron Is DBNull OrElse valor Is Nothing OrElse TypeOf valor Is DBNull Then Return DBNull.Value
+            Dim p As String = Tipos.ATexto(patron)
+            Dim e As String = If(esc Is Nothing OrElse TypeOf esc Is DBNull, "", Tipos.ATexto(esc))
+            Dim rx As System.Text.RegularExpressions.Regex = Nothing
+            SyncLock Patrones
+                If Not Patrones.TryGetValue(p & ChrW(0) & e, rx) Then
+                    Dim sb As New StringBuilder("^")
+                    Dim i As Integer = 0
+                    While i < p.Length
+                        Dim c As Char = p(i)
+                        If e <> "" AndAlso c = e(0) AndAlso i + 1 < p.Length Then
+                            sb.Append(System.Text.RegularExpressions.Regex.Escape(p(i + 1).ToString()))
+                            i += 2
+                            Continue While
+                        End If
+                        Select Case c
+                            Case "%"c : sb.Append(".*")
+                            Case "_"c : sb.Append(".")
+                            Case "["c
+                                Dim k As Integer = p.IndexOf("]"c, i + 1)
+                                If k < 0 Then
+                                    sb.Append("\[")
+                                Else
+                                    Dim clase As String = p.Substring(i + 1, k - i - 1)
+                                    Dim neg As Boolean = clase.StartsWith("^")
+                                    If neg Then clase = clase.Substring(1)
+                                    sb.Append("[" & If(neg, "^", "") & clase.Replace("\", "\\").Replace("[", "\[") & "]")
+                                    i = k
+                                End If
+                            Case Else : sb.Append(System.Text.RegularExpressions.Regex.Escape(c.ToString()))
+                        End Select
+                        i += 1
+                    End While
+                    sb.Append("$")
+                    rx = New System.Text.RegularExpressions.Regex(sb.ToString(), System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Singleline Or System.Text.RegularExpressions.RegexOptions.CultureInvariant)
+                    Patrones(p & ChrW(0) & e) = rx
+                End If
+            End SyncLock
+            Return If(rx.IsMatch(Tipos.ATexto(valor)), 1L, 0L)
+        End Function
 
         Private Shared Function ParteFecha(p As String, v As Object) As Object
             Dim f As DateTime
