@@ -186,6 +186,7 @@ Namespace SqlServer
         Public EnProc As Boolean
         Public Retornar As Boolean
         Public Profundidad As Integer
+        Public SinCuenta As Boolean   ' SET NOCOUNT ON
     End Class
 
     Public Class Catalogo
@@ -243,6 +244,7 @@ Namespace SqlServer
         End Function
 
         Public UltimoError As String = ""
+        Private bolSinCuenta As Boolean
 
         Private Sub Preparar()
             cnn.CreateCollation("SQLSRV", Function(a As String, b As String) Tipos.CompararSql(a, b))
@@ -505,7 +507,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
         ' ------------------------------------------------------------------ execution
 
         Public Sub EjecutarLote(sql As String, parametros As Dictionary(Of String, Object), r As Respuesta, enProc As Boolean)
-            Dim ctx As New Contexto With {.R = r, .EnProc = enProc}
+            Dim ctx As New Contexto With {.R = r, .EnProc = enProc, .SinCuenta = bolSinCuenta}
             If parametros IsNot Nothing Then
                 For Each kv In parametros
                     ctx.Vars(kv.Key) = kv.Value
@@ -541,7 +543,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
         End Sub
 
         Public Sub EjecutarProcedimientoRpc(nombre As String, parametros As List(Of KeyValuePair(Of String, Object)), r As Respuesta)
-            Dim ctx As New Contexto With {.R = r, .EnProc = True}
+            Dim ctx As New Contexto With {.R = r, .EnProc = True, .SinCuenta = bolSinCuenta}
             Try
                 Dim args As New List(Of KeyValuePair(Of String, Object))
                 For Each p In parametros
@@ -664,7 +666,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
         End Function
 
         Private Sub Hecho(ctx As Contexto, intComando As Integer, filas As Long)
-            ctx.R.Done(If(ctx.EnProc, &HFF, &HFD), &H10 Or If(ctx.EnProc, 0, 1), intComando, filas)
+            ctx.R.Done(If(ctx.EnProc, &HFF, &HFD), If(ctx.SinCuenta, 0, &H10) Or If(ctx.EnProc, 0, 1), intComando, filas)
         End Sub
 
         Private Sub EjecutarSentencia(t As List(Of Tok), ctx As Contexto)
@@ -727,7 +729,12 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                         Dim v As Object = Escalar("SELECT " & Traductor.Unir(RW(ctx, expr)), ctx)
                         ctx.Vars(t(1).Texto) = v
                     End If
-                    ' SET NOCOUNT / FMTONLY / TEXTSIZE / ANSI_* / DATEFORMAT ...: accepted, no effect
+                    If t(1).Pal = "NOCOUNT" AndAlso t.Count > 2 Then
+                        ctx.SinCuenta = (t(2).Pal = "ON")
+                        ' kept for the session's next batches, but not past the end of a procedure
+                        If ctx.Profundidad = 0 Then bolSinCuenta = ctx.SinCuenta
+                    End If
+                    ' FMTONLY / TEXTSIZE / ANSI_* / DATEFORMAT ...: accepted, no effect
                 Case "RETURN"
                     If t.Count > 1 AndAlso ctx.EnProc Then
                         Dim v As Object = Escalar("SELECT " & Traductor.Unir(Traductor.Reescribir(t.Skip(1).ToList())), ctx)
@@ -1515,7 +1522,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
             If cuerpo Is Nothing Then
                 If nombre.ToLowerInvariant() = "sp_executesql" AndAlso args.Count > 0 Then
                     ' EXEC sp_executesql N'sql' [, N'@p type', @p = value ...]
-                    Dim sub2 As New Contexto With {.R = ctx.R, .EnProc = ctx.EnProc, .Profundidad = ctx.Profundidad + 1}
+                    Dim sub2 As New Contexto With {.R = ctx.R, .EnProc = ctx.EnProc, .Profundidad = ctx.Profundidad + 1, .SinCuenta = ctx.SinCuenta}
                     For k As Integer = 2 To args.Count - 1
                         If args(k).Key <> "" Then sub2.Vars(args(k).Key) = args(k).Value
                     Next
@@ -1532,7 +1539,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 Throw New ErrorSql(2812, "Could not find stored procedure '" & nombre & "'.")
             End If
             ' declared parameters: @a type [= default] [OUTPUT], ...
-            Dim sub_ As New Contexto With {.R = ctx.R, .EnProc = True, .Profundidad = ctx.Profundidad + 1}
+            Dim sub_ As New Contexto With {.R = ctx.R, .EnProc = True, .Profundidad = ctx.Profundidad + 1, .SinCuenta = ctx.SinCuenta}
             If sub_.Profundidad > 32 Then Throw New ErrorSql(217, "Maximum stored procedure nesting level exceeded (limit 32).")
             Dim ptoks As List(Of Tok) = Traductor.Tokenizar(pars)
             If ptoks.Count > 0 AndAlso ptoks(0).Texto = "(" Then ptoks = ptoks.GetRange(1, Traductor.Cierre(ptoks, 0) - 1)
