@@ -147,8 +147,28 @@ Namespace SqlServer
             End Select
         End Function
 
+        Private Const ConAcento As String = "ÀÁÂÃÄÅàáâãäåÇçÈÉÊËèéêëÌÍÎÏìíîïÑñÒÓÔÕÖòóôõöÙÚÛÜùúûüÝýÿ"
+        Private Const SinAcento As String = "AAAAAAAAAAAACCEEEEEEEEIIIIIIIINNOOOOOOOOOOUUUUUUUUYYY"
+
+        Private Function Base(s As String) As String
+            Dim c As Char() = s.ToUpperInvariant().ToCharArray()
+            For i As Integer = 0 To c.Length - 1
+                Dim k As Integer = ConAcento.IndexOf(c(i))
+                If k >= 0 Then c(i) = SinAcento(k)
+            Next
+            Return New String(c)
+        End Function
+
+        ''' <summary>
+        ''' SQL Server's default comparison (case-insensitive, accent-sensitive, trailing blanks
+        ''' ignored): accented letters sort next to their base letter.
+        ''' </summary>
         Public Function CompararSql(a As String, b As String) As Integer
-            Return String.Compare(a.TrimEnd(" "c), b.TrimEnd(" "c), StringComparison.OrdinalIgnoreCase)
+            a = a.TrimEnd(" "c)
+            b = b.TrimEnd(" "c)
+            Dim r As Integer = String.CompareOrdinal(Base(a), Base(b))
+            If r <> 0 Then Return r
+            Return String.Compare(a, b, StringComparison.OrdinalIgnoreCase)
         End Function
 
         Public Function CompararFecha(a As String, b As String) As Integer
@@ -166,6 +186,7 @@ Namespace SqlServer
         Public EnProc As Boolean
         Public Retornar As Boolean
         Public Profundidad As Integer
+        Public SinCuenta As Boolean   ' SET NOCOUNT ON
     End Class
 
     Public Class Catalogo
@@ -223,6 +244,7 @@ Namespace SqlServer
         End Function
 
         Public UltimoError As String = ""
+        Private bolSinCuenta As Boolean
 
         Private Sub Preparar()
             cnn.CreateCollation("SQLSRV", Function(a As String, b As String) Tipos.CompararSql(a, b))
@@ -281,6 +303,9 @@ Namespace SqlServer
                                             End Function)
             cnn.CreateFunction("convertir", Function(t As String, v As Object) Convertir(t, v, 0L))
             cnn.CreateFunction("convertir", Function(t As String, v As Object, e As Object) Convertir(t, v, e))
+            ' LIKE as SQL Server: case-insensitive for every letter, [abc] and [^abc] classes
+            cnn.CreateFunction("like", Function(patron As Object, valor As Object) Parecido(patron, valor, Nothing), True)
+            cnn.CreateFunction("like", Function(patron As Object, valor As Object, esc As Object) Parecido(patron, valor, esc), True)
             cnn.CreateFunction("db_name", Function() strNombre)
             cnn.CreateFunction("es_fecha", Function(v As Object) As Long
                                                Dim f As DateTime
@@ -332,12 +357,61 @@ CREATE TEMP VIEW IF NOT EXISTS INFORMATION_SCHEMA_COLUMNS AS SELECT db_name() AS
   CASE WHEN tipo_sql(p.type, 'LEN') IS NULL THEN NULL ELSE 'iso_1' END AS CHARACTER_SET_NAME, NULL AS COLLATION_CATALOG
   FROM main.sqlite_master m JOIN pragma_table_info(m.name) p
   WHERE m.type IN ('table','view') AND m.name NOT LIKE 'sqlite_%' AND m.name NOT LIKE '\_\_%' ESCAPE '\';
+CREATE TEMP VIEW IF NOT EXISTS INFORMATION_SCHEMA_VIEWS AS SELECT TABLE_CATALOG, TABLE_SCHEMA, TABLE_NAME, 'NONE' AS CHECK_OPTION, 'NO' AS IS_UPDATABLE
+  FROM INFORMATION_SCHEMA_TABLES WHERE TABLE_TYPE = 'VIEW';
+CREATE TEMP VIEW IF NOT EXISTS INFORMATION_SCHEMA_ROUTINES AS SELECT db_name() AS SPECIFIC_CATALOG, 'dbo' AS SPECIFIC_SCHEMA, name AS SPECIFIC_NAME,
+  db_name() AS ROUTINE_CATALOG, 'dbo' AS ROUTINE_SCHEMA, name AS ROUTINE_NAME, 'PROCEDURE' AS ROUTINE_TYPE, NULL AS CREATED, NULL AS LAST_ALTERED
+  FROM sysobjects WHERE xtype = 'P';
 CREATE TEMP VIEW IF NOT EXISTS sys_columns AS SELECT (SELECT id FROM sysobjects o WHERE o.name = c.TABLE_NAME) AS object_id, COLUMN_NAME AS name, ORDINAL_POSITION AS column_id FROM INFORMATION_SCHEMA_COLUMNS c;
 CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, column_id AS colid FROM sys_columns;"
             Using cmd As New SqliteCommand(sql, cnn)
                 cmd.ExecuteNonQuery()
             End Using
         End Sub
+
+        Private Shared ReadOnly Patrones As New Dictionary(Of String, System.Text.RegularExpressions.Regex)
+
+        Private Shared Function Parecido(patron As Object, valor As Object, esc As Object) As Object
+            If patron Is Nothing OrElse TypeOf patron Is DBNull OrElse valor Is Nothing OrElse TypeOf valor Is DBNull Then Return DBNull.Value
+            Dim p As String = Tipos.ATexto(patron)
+            Dim e As String = If(esc Is Nothing OrElse TypeOf esc Is DBNull, "", Tipos.ATexto(esc))
+            Dim rx As System.Text.RegularExpressions.Regex = Nothing
+            SyncLock Patrones
+                If Not Patrones.TryGetValue(p & ChrW(0) & e, rx) Then
+                    Dim sb As New StringBuilder("^")
+                    Dim i As Integer = 0
+                    While i < p.Length
+                        Dim c As Char = p(i)
+                        If e <> "" AndAlso c = e(0) AndAlso i + 1 < p.Length Then
+                            sb.Append(System.Text.RegularExpressions.Regex.Escape(p(i + 1).ToString()))
+                            i += 2
+                            Continue While
+                        End If
+                        Select Case c
+                            Case "%"c : sb.Append(".*")
+                            Case "_"c : sb.Append(".")
+                            Case "["c
+                                Dim k As Integer = p.IndexOf("]"c, i + 1)
+                                If k < 0 Then
+                                    sb.Append("\[")
+                                Else
+                                    Dim clase As String = p.Substring(i + 1, k - i - 1)
+                                    Dim neg As Boolean = clase.StartsWith("^")
+                                    If neg Then clase = clase.Substring(1)
+                                    sb.Append("[" & If(neg, "^", "") & clase.Replace("\", "\\").Replace("[", "\[") & "]")
+                                    i = k
+                                End If
+                            Case Else : sb.Append(System.Text.RegularExpressions.Regex.Escape(c.ToString()))
+                        End Select
+                        i += 1
+                    End While
+                    sb.Append("$")
+                    rx = New System.Text.RegularExpressions.Regex(sb.ToString(), System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Singleline Or System.Text.RegularExpressions.RegexOptions.CultureInvariant)
+                    Patrones(p & ChrW(0) & e) = rx
+                End If
+            End SyncLock
+            Return If(rx.IsMatch(Tipos.ATexto(valor)), 1L, 0L)
+        End Function
 
         Private Shared Function ParteFecha(p As String, v As Object) As Object
             Dim f As DateTime
@@ -433,7 +507,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
         ' ------------------------------------------------------------------ execution
 
         Public Sub EjecutarLote(sql As String, parametros As Dictionary(Of String, Object), r As Respuesta, enProc As Boolean)
-            Dim ctx As New Contexto With {.R = r, .EnProc = enProc}
+            Dim ctx As New Contexto With {.R = r, .EnProc = enProc, .SinCuenta = bolSinCuenta}
             If parametros IsNot Nothing Then
                 For Each kv In parametros
                     ctx.Vars(kv.Key) = kv.Value
@@ -469,7 +543,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
         End Sub
 
         Public Sub EjecutarProcedimientoRpc(nombre As String, parametros As List(Of KeyValuePair(Of String, Object)), r As Respuesta)
-            Dim ctx As New Contexto With {.R = r, .EnProc = True}
+            Dim ctx As New Contexto With {.R = r, .EnProc = True, .SinCuenta = bolSinCuenta}
             Try
                 Dim args As New List(Of KeyValuePair(Of String, Object))
                 For Each p In parametros
@@ -592,7 +666,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
         End Function
 
         Private Sub Hecho(ctx As Contexto, intComando As Integer, filas As Long)
-            ctx.R.Done(If(ctx.EnProc, &HFF, &HFD), &H10 Or If(ctx.EnProc, 0, 1), intComando, filas)
+            ctx.R.Done(If(ctx.EnProc, &HFF, &HFD), If(ctx.SinCuenta, 0, &H10) Or If(ctx.EnProc, 0, 1), intComando, filas)
         End Sub
 
         Private Sub EjecutarSentencia(t As List(Of Tok), ctx As Contexto)
@@ -655,7 +729,12 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                         Dim v As Object = Escalar("SELECT " & Traductor.Unir(RW(ctx, expr)), ctx)
                         ctx.Vars(t(1).Texto) = v
                     End If
-                    ' SET NOCOUNT / FMTONLY / TEXTSIZE / ANSI_* / DATEFORMAT ...: accepted, no effect
+                    If t(1).Pal = "NOCOUNT" AndAlso t.Count > 2 Then
+                        ctx.SinCuenta = (t(2).Pal = "ON")
+                        ' kept for the session's next batches, but not past the end of a procedure
+                        If ctx.Profundidad = 0 Then bolSinCuenta = ctx.SinCuenta
+                    End If
+                    ' FMTONLY / TEXTSIZE / ANSI_* / DATEFORMAT ...: accepted, no effect
                 Case "RETURN"
                     If t.Count > 1 AndAlso ctx.EnProc Then
                         Dim v As Object = Escalar("SELECT " & Traductor.Unir(Traductor.Reescribir(t.Skip(1).ToList())), ctx)
@@ -877,7 +956,10 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                     Dim lista As List(Of KeyValuePair(Of String, List(Of Tok))) = Nothing
                     Dim conocidas As Dictionary(Of String, String) = Nothing
                     For k As Integer = 0 To n - 1
-                        Dim c As Columna = Tipos.DesdeDeclarado(decl(k))
+                        ' INTEGER, REAL, TEXT, BLOB: SQLite's name for the value's type when a column has no
+                        ' declared type (an IDENTITY column is declared INTEGER and is found below)
+                        Dim sinDeclarar As Boolean = decl(k) = "" OrElse decl(k) = "INTEGER" OrElse decl(k) = "REAL" OrElse decl(k) = "TEXT" OrElse decl(k) = "BLOB"
+                        Dim c As Columna = If(sinDeclarar, Nothing, Tipos.DesdeDeclarado(decl(k)))
                         If c Is Nothing AndAlso original IsNot Nothing Then
                             ' computed column: type from the select list and the sources
                             If conocidas Is Nothing Then
@@ -890,6 +972,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                             If d = "" Then conocidas.TryGetValue(rd.GetName(k), d)
                             c = Tipos.DesdeDeclarado(d)
                         End If
+                        If c Is Nothing AndAlso decl(k) = "INTEGER" AndAlso filas.Count = 0 Then c = New Columna With {.Tipo = TipoCol.Entero}
                         If c Is Nothing Then c = Inferir(filas, k)
                         c.Nombre = rd.GetName(k)
                         ' an expression without alias has no name in SQL Server
@@ -1439,7 +1522,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
             If cuerpo Is Nothing Then
                 If nombre.ToLowerInvariant() = "sp_executesql" AndAlso args.Count > 0 Then
                     ' EXEC sp_executesql N'sql' [, N'@p type', @p = value ...]
-                    Dim sub2 As New Contexto With {.R = ctx.R, .EnProc = ctx.EnProc, .Profundidad = ctx.Profundidad + 1}
+                    Dim sub2 As New Contexto With {.R = ctx.R, .EnProc = ctx.EnProc, .Profundidad = ctx.Profundidad + 1, .SinCuenta = ctx.SinCuenta}
                     For k As Integer = 2 To args.Count - 1
                         If args(k).Key <> "" Then sub2.Vars(args(k).Key) = args(k).Value
                     Next
@@ -1456,7 +1539,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                 Throw New ErrorSql(2812, "Could not find stored procedure '" & nombre & "'.")
             End If
             ' declared parameters: @a type [= default] [OUTPUT], ...
-            Dim sub_ As New Contexto With {.R = ctx.R, .EnProc = True, .Profundidad = ctx.Profundidad + 1}
+            Dim sub_ As New Contexto With {.R = ctx.R, .EnProc = True, .Profundidad = ctx.Profundidad + 1, .SinCuenta = ctx.SinCuenta}
             If sub_.Profundidad > 32 Then Throw New ErrorSql(217, "Maximum stored procedure nesting level exceeded (limit 32).")
             Dim ptoks As List(Of Tok) = Traductor.Tokenizar(pars)
             If ptoks.Count > 0 AndAlso ptoks(0).Texto = "(" Then ptoks = ptoks.GetRange(1, Traductor.Cierre(ptoks, 0) - 1)
