@@ -1,0 +1,220 @@
+Imports System.Data.SqlClient
+Imports SelraRix
+
+''' <summary>
+''' Pantallas de concursos, cotizaciones y presupuestos abiertas como las abren sus llamadores,
+''' sobre el catálogo de la licencia 000007.
+''' </summary>
+Public Class ConcursosTests
+    Private ReadOnly strAno As String
+
+    Public Sub New()
+        Entorno.Preparar("000007")
+        strAno = modAno
+        modStaRep = 0
+        For Each strTabla In {"OpePco", "OpeMco", "OpeCon", "OpeMct", "OpeCot", "OpeMpr", "OpePre", "OpeIns", "OpePrv", "OpeCli", "OpeCiu"}
+            Ejecuta("DELETE FROM " & strTabla)
+        Next
+        Ejecuta("INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0001', 'MONTERREY')")
+        Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu, OpePrv_Ema) VALUES ('00010', 'ACEROS SA', '0001', 'ventas@aceros.test')")
+        Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu, OpePrv_Ema) VALUES ('00020', 'FIERROS SA', '0001', 'ventas@fierros.test')")
+        Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100001', 'TORNILLO', 'PZA', '1')")
+        Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100002', 'TUERCA', 'PZA', '1')")
+    End Sub
+
+    Private Sub Ejecuta(ByVal strSql As String, ParamArray objValores() As Object)
+        Using cnn As New SqlConnection(modstrcnnBDOpe)
+            cnn.Open()
+            Dim cmd As New SqlCommand(strSql, cnn)
+            For intI = 0 To objValores.Length - 1
+                cmd.Parameters.AddWithValue("@p" & intI, objValores(intI))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Function Tabla(ByVal strSql As String, ParamArray objValores() As Object) As DataTable
+        Using cnn As New SqlConnection(modstrcnnBDOpe)
+            Dim dap As New SqlDataAdapter(strSql, cnn)
+            For intI = 0 To objValores.Length - 1
+                dap.SelectCommand.Parameters.AddWithValue("@p" & intI, objValores(intI))
+            Next
+            Dim tab As New DataTable
+            dap.Fill(tab)
+            Return tab
+        End Using
+    End Function
+
+    Private Sub Concurso(ByVal strFolio As String, ByVal datFec As Date, ByVal decOpt As Decimal, ParamArray strInsumos() As String)
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Tca, OpeCon_Piv, OpeCon_Iva, OpeCon_Mon, OpeCon_Tiv, OpeCon_CotOpt, OpeCon_CotAct) VALUES (@p0, @p1, 1, 16, 32, '1', '1', @p2, 0)", strAno & strFolio, datFec, decOpt)
+        For Each strIns In strInsumos
+            Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva) VALUES (@p0, @p1, 10, 10, 16)", strAno & strFolio, strIns)
+        Next
+    End Sub
+
+    ''' <summary>Imprime con el botón dado y cierra frmOrd_ImpReportes desde un timer; regresa su título.</summary>
+    Private Function Imprimir(ByVal btn As ToolStripButton) As String
+        Dim strTitulo As String = Nothing
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As Form In Application.OpenForms
+                                     If TypeOf frm Is frmOrd_ImpReportes Then
+                                         tmr.Stop()
+                                         strTitulo = frm.Text
+                                         frm.Close()
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        btn.PerformClick()
+        tmr.Dispose()
+        Return strTitulo
+    End Function
+
+    Private Function Columna(ByVal dav As DataView, ByVal strColumna As String) As String()
+        Return dav.Cast(Of DataRowView).Select(Function(r) r(strColumna).ToString.Trim).ToArray
+    End Function
+
+    <Fact>
+    Public Sub Proveedores_del_concurso_se_leen_en_vwPco()
+        Concurso("000001", Today, 0, "100001")
+        Dim frm As New frmOrd_AltaConcursoPrv
+        frm.Show()
+        frm.txtConc.Text = "1"
+        frm.txtPrv(1).Text = "10"
+        frm.txtPrv(3).Text = "20"
+        frm.GrabarToolStripButton.PerformClick()
+        frm.Close()
+
+        Dim tab = Tabla("SELECT * FROM vwPco WHERE aCve = @p0 ORDER BY aPos", strAno & "000001")
+        Assert.Equal(2, tab.Rows.Count)
+        Assert.Equal({"01", "00010", "ACEROS SA", "ventas@aceros.test", "MONTERREY"}, {tab.Rows(0)("aPos"), tab.Rows(0)("aPrv"), tab.Rows(0)("aNom"), tab.Rows(0)("aEma"), tab.Rows(0)("aCiu")}.Select(Function(o) o.ToString.Trim).ToArray)
+        Assert.Equal({"02", "00020"}, {tab.Rows(1)("aPos").ToString, tab.Rows(1)("aPrv").ToString})
+
+        ' Al volver a entrar al concurso sus proveedores aparecen en su posición.
+        frm = New frmOrd_AltaConcursoPrv
+        frm.Show()
+        frm.txtConc.Text = "000001"
+        frm.Valida_Concurso()
+        Assert.Equal("00020", frm.txtPrv(2).Text)
+        Assert.Equal("FIERROS SA", frm.lblPrv(2).Text)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Proveedor_inexistente_o_concurso_inexistente_no_graban()
+        Concurso("000001", Today, 0, "100001")
+        Dim frm As New frmOrd_AltaConcursoPrv
+        frm.Show()
+        frm.txtConc.Text = "1"
+        frm.txtPrv(1).Text = "10"
+        frm.txtPrv(2).Text = "99"
+        frm.GrabarToolStripButton.PerformClick()
+        Assert.Equal("No existe el proveedor", frm.ErrorProv.GetError(frm.txtPrv(2)))
+        frm.txtConc.Text = "2"
+        frm.txtPrv(1).Text = "10"
+        frm.GrabarToolStripButton.PerformClick()
+        Assert.Equal("No existe el concurso", frm.ErrorProv.GetError(frm.txtConc))
+        frm.Close()
+        Assert.Equal(0, Tabla("SELECT * FROM OpePco").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Consulta_de_concursos_regresa_la_clave()
+        Concurso("000001", Today, 0, "100001")
+        Concurso("000002", Today, 0, "100002")
+        ' Como la abre la captura de cotizaciones: modRep 10 y modClave sin limpiar.
+        modRep = 10
+        modClave = "VIEJA"
+        Dim frm As New frmOrd_ConsultarConcursos
+        frm.Show()
+        Assert.Equal("", modClave)
+        Assert.False(frm.ImprimirToolStripButton.Enabled)
+        frm.txtFactura.Text = "000002"
+        frm.InsertarToolStripButton.PerformClick()
+        Assert.Equal(strAno & "000002", modClave)
+        Assert.True(frm.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub Reporte_de_insumos_en_concurso()
+        Concurso("000001", Today, 0, "100001")
+        Concurso("000002", Today, 0, "100001", "100002")
+        modStaRep = 1
+        modRep = 10
+        Dim frm As New frmOrd_ConsultarConcursos
+        frm.Show()
+        frm.txtFactura.Text = "000002"
+        Assert.Equal("CONCURSO", Imprimir(frm.ImprimirToolStripButton))
+        Assert.Equal(10, modRep)
+        Assert.Equal({"100001", "100002"}, Columna(modDataView, "aIns"))
+        Assert.Equal("DOLARES", modMoneda)
+        Assert.Equal(32D, modDecIva)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Analisis_de_concursos_del_rango_de_fechas()
+        Concurso("000001", Today.AddDays(-10), 500, "100001")
+        Concurso("000002", Today, 900, "100001")
+        Concurso("000003", Today, 0, "100002")
+        modStaRep = 1
+        modRep = 18
+        Dim frm As New frmOrd_ConsultarConcursos
+        frm.Show()
+        frm.dtpFechaIni.Value = Today.AddDays(-1)
+        Assert.Equal("ANALISIS DE CONCURSOS", Imprimir(frm.ImprimirToolStripButton))
+        Assert.Equal({"000002", "000003"}, Columna(modDataView, "aFol"))
+        ' "Sin concursos en cero" deja fuera los que no tienen cotización óptima.
+        frm.chkZro.Checked = True
+        Imprimir(frm.ImprimirToolStripButton)
+        Assert.Equal({"000002"}, Columna(modDataView, "aFol"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Cotizaciones_consulta_y_reporte()
+        Concurso("000001", Today, 0, "100001", "100002")
+        For Each strPrv In {"00010", "00020"}
+            Ejecuta("INSERT INTO OpeCot (OpeCot_CveCot, OpeCot_Prv, OpeCot_Conc, OpeCot_Cot, OpeCot_FecCot, OpeCot_Mon, OpeCot_Tiv) VALUES (@p0, @p1, '000001', 'C1', @p2, '0', '1')", strPrv & strAno & "000001", strPrv, Today)
+            Ejecuta("INSERT INTO OpeMct (OpeMct_Cve, OpeMct_Ins, OpeMct_Can, OpeMct_Uni, OpeMct_Iva) VALUES (@p0, '100001', 10, 9, 16)", strPrv & strAno & "000001")
+        Next
+        ' Como la abre la captura de cotizaciones: sin globales.
+        Dim frm As New frmOrd_ConsultarCotizaciones
+        frm.Show()
+        frm.grdDoc.CurrentRowIndex = 1
+        frm.InsertarToolStripButton.PerformClick()
+        Assert.Equal("00020" & strAno & "000001", modClave)
+
+        ' Desde el menú de reportes: todas las cotizaciones.
+        modStaRep = 1
+        frm = New frmOrd_ConsultarCotizaciones
+        frm.Show()
+        Assert.Equal("COTIZACIONES", Imprimir(frm.ImprimirToolStripButton))
+        Assert.Equal(14, modRep)
+        Assert.Equal("Concursos del año " & strAno, modFecha)
+        Assert.Equal({"ACEROS SA", "FIERROS SA"}, Columna(modDataView, "aNom"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto_elegido_regresa_su_clave()
+        Ejecuta("INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom, OpeCli_Ciu) VALUES ('00001', 'CLIENTE SA', '0001')")
+        ' Autorizado y pendiente, autorizado ya surtido, y sin autorizar.
+        For Each strPre In {"000001,1,0", "000002,1,1", "000003,0,0"}
+            Dim v = strPre.Split(","c)
+            Ejecuta("INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Mon, OpePre_Sfa, OpePre_Sta) VALUES (@p0, '00001', @p1, '0', @p2, @p3)", strAno & v(0), Today, v(1), v(2))
+            Ejecuta("INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Iva) VALUES (@p0, '100001', 5, 10, 0, 16)", strAno & v(0))
+        Next
+        ' Como la abre la orden de compra.
+        modTip = 0 : modFac = 1 : modAut = 1 : mTipPre = 0 : modClave = ""
+        Dim frm As New frmOrd_ConsultarPresupuestos
+        frm.Show()
+        Assert.Equal(1, CType(frm.grdDoc.DataSource, DataView).Count)
+        Assert.Equal("1", frm.lblReg.Text)
+        frm.InsertarToolStripButton.PerformClick()
+        modAut = 0
+        Assert.Equal(strAno & "000001", modClave)
+    End Sub
+End Class
