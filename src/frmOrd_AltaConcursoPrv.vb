@@ -160,6 +160,8 @@ Public Class frmOrd_AltaConcursoPrv
     Friend Sub Valida_Concurso()
         If txtConc.Text.Trim = "" Then Exit Sub
         txtConc.Text = Format(Val(txtConc.Text), "000000")
+        ' El mismo concurso ya cargado conserva lo capturado.
+        If bolExisteConc And strClaveConc = modAno & txtConc.Text Then Exit Sub
         Leer_Conc()
         Limpiar_Proveedores()
         If bolExisteConc Then
@@ -308,7 +310,8 @@ Public Class frmOrd_AltaConcursoPrv
 
 #Region " Grabar "
     Private Function ValidaCampos() As Boolean
-        Valida_Concurso()
+        txtConc.Text = Format(Val(txtConc.Text), "000000")
+        Leer_Conc()
         If Not bolExisteConc Then
             ErrorProv.SetError(txtConc, "No existe el concurso")
             txtConc.Focus()
