@@ -156,7 +156,7 @@ Namespace SqlServer
         Private ReadOnly Inicios As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
             "SELECT", "INSERT", "UPDATE", "DELETE", "CREATE", "ALTER", "DROP", "EXEC", "EXECUTE", "IF", "ELSE",
             "BEGIN", "END", "DECLARE", "SET", "RETURN", "PRINT", "TRUNCATE", "USE", "COMMIT", "ROLLBACK",
-            "RAISERROR", "GRANT", "WHILE"}
+            "RAISERROR", "GRANT", "WHILE", "DBCC"}
 
         ''' <summary>Parses a batch into statements.</summary>
         Public Function Analizar(toks As List(Of Tok)) As List(Of Nodo)
@@ -183,7 +183,7 @@ Namespace SqlServer
                     Dim t As Tok = toks(pos)
                     If t.Texto = "(" Then prof += 1
                     If t.Texto = ")" Then prof -= 1
-                    If prof = 0 AndAlso nd.Toks.Count > 0 AndAlso Inicios.Contains(t.Pal) AndAlso t.Pal <> "SELECT" Then Exit While
+                    If prof = 0 AndAlso nd.Toks.Count > 0 AndAlso Inicios.Contains(t.Pal) Then Exit While
                     nd.Toks.Add(t)
                     pos += 1
                 End While
