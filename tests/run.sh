@@ -15,6 +15,11 @@ dotnet build -nologo -v q -c Release stubs/SqlServer/SqlServer.vbproj || exit 1
 dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll "$sqlport" "$sqldata" src/Sql > "$sqldata.log" 2>&1 &
 pids+=($!)
 for _ in $(seq 1 100); do (exec 3<>/dev/tcp/127.0.0.1/"$sqlport") 2>/dev/null && break; sleep 0.2; done
+# Mail server for the e-mail tests (Debian python3-aiosmtpd) on 127.0.0.1: it keeps each message it
+# receives as a file in the Maildir $SELRARIX_CORREO_DIR (new/), which it creates itself.
+export SELRARIX_SMTP_PORT=${SELRARIX_SMTP_PORT:-2525}
+export SELRARIX_CORREO_DIR=$(mktemp -u /tmp/selrarix-correo.XXXXXX)
+/usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:$SELRARIX_SMTP_PORT -c aiosmtpd.handlers.Mailbox "$SELRARIX_CORREO_DIR" & pids+=($!)
 # --- end of stand-ins ---
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
 xvfb-run -a mono "$runner/xunit.console.exe" tests/SelraRix.Tests/bin/Debug/net48/SelraRix.Tests.dll -noshadow | tee /tmp/selrarix-tests.log
