@@ -217,4 +217,34 @@ Public Class ConcursosTests
         modAut = 0
         Assert.Equal(strAno & "000001", modClave)
     End Sub
+
+    <Fact>
+    Public Sub Comparativo_toma_los_proveedores_grabados_y_el_precio_mas_bajo()
+        Concurso("000001", Today, 0, "100001", "100002")
+        Dim frmPrv As New frmOrd_AltaConcursoPrv
+        frmPrv.Show()
+        frmPrv.txtConc.Text = "1"
+        frmPrv.txtPrv(1).Text = "10"
+        frmPrv.txtPrv(2).Text = "20"
+        frmPrv.GrabarToolStripButton.PerformClick()
+        frmPrv.Close()
+        ' 00010 cotiza 8 y 12, 00020 cotiza 9 y 11.
+        For Each strCot In {"00010,8,12", "00020,9,11"}
+            Dim v = strCot.Split(","c)
+            Ejecuta("INSERT INTO OpeCot (OpeCot_CveCot, OpeCot_Prv, OpeCot_Conc, OpeCot_Cot, OpeCot_FecCot, OpeCot_Mon, OpeCot_Tiv) VALUES (@p0, @p1, '000001', 'C1', @p2, '0', '1')", v(0) & strAno & "000001", v(0), Today)
+            Ejecuta("INSERT INTO OpeMct (OpeMct_Cve, OpeMct_Ins, OpeMct_Can, OpeMct_Uni, OpeMct_Iva) VALUES (@p0, '100001', 10, @p1, 16)", v(0) & strAno & "000001", CDec(v(1)))
+            Ejecuta("INSERT INTO OpeMct (OpeMct_Cve, OpeMct_Ins, OpeMct_Can, OpeMct_Uni, OpeMct_Iva) VALUES (@p0, '100002', 10, @p1, 16)", v(0) & strAno & "000001", CDec(v(2)))
+        Next
+        ' Como lo abre el menú: el primer concurso se carga solo.
+        modStaRep = 1 : ModBan = 0
+        modVecCom = "001" & StrDup(247, "0") ' banderas de OpePrm que deja el arranque: iva por insumo, pesos
+        Dim frm As New frmOrd_ConsultarComparativo
+        frm.Show()
+        Assert.Equal("000001", frm.txtConc.Text)
+        Assert.Equal("00010 ACEROS SA", modPrv(1).Trim)
+        Assert.Equal("00020 FIERROS SA", modPrv(2).Trim)
+        Assert.Equal(80D, modTot(1))
+        Assert.Equal(110D, modTot(2))
+        frm.Close()
+    End Sub
 End Class
