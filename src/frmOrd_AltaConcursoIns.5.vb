@@ -582,7 +582,7 @@ Partial Public Class frmOrd_AltaConcursoIns
     Private Sub Calcula_total()
 
         intReg = davCdx.Count.ToString()        ' Registros
-        grdCdx.CurrentRowIndex = 0              'Comienza desde el primer registro
+        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 'Comienza desde el primer registro (en Mono, con la lista vacía, lanza IndexOutOfRange)
         decTotSub = 0                           'Limpia total del subtotal
         decTotIva = 0                           'Tamlpa acumulador del iva
         ' Rows are read through the grid's current row, so davCdx positions must match grid rows.

@@ -213,6 +213,7 @@ Public Class frmOrd_ConsultarConcursos
             dasDoc = New DataSet
             dapDoc.Fill(dasDoc, "tabDoc")
             davDoc = dasDoc.Tables("tabDoc").DefaultView
+            davDoc.AllowNew = False
             grdDoc.DataSource = davDoc
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -301,6 +302,7 @@ Public Class frmOrd_ConsultarConcursos
             dasCdx = New DataSet
             dapCdx.Fill(dasCdx, "tblCdx")
             davCdx = dasCdx.Tables("tblCdx").DefaultView
+            davCdx.AllowNew = False
             grdCdx.DataSource = davCdx
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
@@ -323,6 +325,7 @@ Public Class frmOrd_ConsultarConcursos
             dasCoc = New DataSet
             dapCoc.Fill(dasCoc, "tabCoc")
             davCoc = dasCoc.Tables("tabCoc").DefaultView
+            davCoc.AllowNew = False
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

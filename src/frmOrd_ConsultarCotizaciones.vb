@@ -142,6 +142,7 @@ Public Class frmOrd_ConsultarCotizaciones
             dasDoc = New DataSet
             dapDoc.Fill(dasDoc, "tabDoc")
             davDoc = dasDoc.Tables("tabDoc").DefaultView
+            davDoc.AllowNew = False
             grdDoc.DataSource = davDoc
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -183,6 +184,7 @@ Public Class frmOrd_ConsultarCotizaciones
             dasCdx = New DataSet
             dapCdx.Fill(dasCdx, "tblCdx")
             davCdx = dasCdx.Tables("tblCdx").DefaultView
+            davCdx.AllowNew = False
             grdCdx.DataSource = davCdx
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
@@ -202,6 +204,7 @@ Public Class frmOrd_ConsultarCotizaciones
             dasConCdx = New DataSet
             dapConCdx.Fill(dasConCdx, "tblConCdx")
             davConCdx = dasConCdx.Tables("tblConCdx").DefaultView
+            davConCdx.AllowNew = False
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

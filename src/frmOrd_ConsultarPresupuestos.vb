@@ -139,6 +139,7 @@ Public Class frmOrd_ConsultarPresupuestos
             dasDoc = New DataSet
             dapDoc.Fill(dasDoc, "tabDoc")
             davDoc = dasDoc.Tables("tabDoc").DefaultView
+            davDoc.AllowNew = False
             grdDoc.DataSource = davDoc
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -184,6 +185,7 @@ Public Class frmOrd_ConsultarPresupuestos
             dasCdx = New DataSet
             dapCdx.Fill(dasCdx, "tblCdx")
             davCdx = dasCdx.Tables("tblCdx").DefaultView
+            davCdx.AllowNew = False
             grdCdx.DataSource = davCdx
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)

@@ -52,16 +52,14 @@ Public Class ConcursosTests
         Next
     End Sub
 
-    ''' <summary>Imprime con el botón dado y cierra frmOrd_ImpReportes desde un timer; regresa su título.</summary>
-    Private Function Imprimir(ByVal btn As ToolStripButton) As String
-        Dim strTitulo As String = Nothing
+    ''' <summary>Pulsa el botón y, en el diálogo de tipo T que abre, hace accion (que lo cierra).</summary>
+    Private Sub EnDialogo(Of T As Form)(ByVal btn As ToolStripItem, ByVal accion As Action(Of T))
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In Application.OpenForms
-                                     If TypeOf frm Is frmOrd_ImpReportes Then
+                                     If TypeOf frm Is T Then
                                          tmr.Stop()
-                                         strTitulo = frm.Text
-                                         frm.Close()
+                                         accion(CType(frm, T))
                                          Exit For
                                      End If
                                  Next
@@ -69,6 +67,15 @@ Public Class ConcursosTests
         tmr.Start()
         btn.PerformClick()
         tmr.Dispose()
+    End Sub
+
+    ''' <summary>Imprime con el botón dado y cierra frmOrd_ImpReportes; regresa su título.</summary>
+    Private Function Imprimir(ByVal btn As ToolStripItem) As String
+        Dim strTitulo As String = Nothing
+        EnDialogo(Of frmOrd_ImpReportes)(btn, Sub(f)
+                                                  strTitulo = f.Text
+                                                  f.Close()
+                                              End Sub)
         Return strTitulo
     End Function
 
@@ -245,6 +252,23 @@ Public Class ConcursosTests
         Assert.Equal("00020 FIERROS SA", modPrv(2).Trim)
         Assert.Equal(80D, modTot(1))
         Assert.Equal(110D, modTot(2))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Concurso_elegido_en_la_consulta_se_carga_en_la_captura_de_insumos()
+        Concurso("000001", Today, 0, "100001")
+        Concurso("000002", Today, 0, "100001", "100002")
+        modMesOpe = CStr(Today.Month) : modVecCom = "001" & StrDup(247, "0")
+        Dim frm As New frmOrd_AltaConcursoIns
+        frm.Show()
+        EnDialogo(Of frmOrd_ConsultarConcursos)(frm.ConsultarToolStripButton, Sub(f)
+                                                                                   f.txtFactura.Text = "000002"
+                                                                                   f.InsertarToolStripButton.PerformClick()
+                                                                               End Sub)
+        Assert.Equal(strAno & "000002", modClave)
+        Assert.Equal("000002", frm.txtFac.Text)
+        Assert.Equal(2, CType(frm.grdCdx.DataSource, DataView).Count)
         frm.Close()
     End Sub
 End Class
