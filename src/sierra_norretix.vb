@@ -11,7 +11,7 @@ Module sierra_norretix
     Public NorretixPassword As String = "YOUR_PASSWORD"
     Public NorretixUsuario As String = "122"
 
-    Public mRootPath As String = "C:\SierraDocs\WebApi_Norretix"
+    Public mRootPath As String = Mid(CurDir, 1, 2) & "\SierraDocs\WebApi_Norretix"
     Public mCfgFile As String = "EnvioNorretix.cfg"
     Public mLogFile As String = "EnvioNorretix.log"
 

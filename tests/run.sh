@@ -8,6 +8,9 @@ dotnet build -nologo -v q tests/SelraRix.Tests/SelraRix.Tests.vbproj || exit 1
 pids=()
 trap 'kill "${pids[@]}" 2>/dev/null' EXIT
 # --- stand-ins the tests use (each started in the background, its pid added to pids) ---
+# Norretix web service stand-in (stubs/Norretix) at the address src/App.config names
+dotnet build -nologo -v q stubs/Norretix/Norretix.vbproj || exit 1
+dotnet stubs/Norretix/bin/Debug/net10.0/Norretix.dll --port 14380 & pids+=($!)
 # --- end of stand-ins ---
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
 xvfb-run -a mono "$runner/xunit.console.exe" tests/SelraRix.Tests/bin/Debug/net48/SelraRix.Tests.dll -noshadow | tee /tmp/selrarix-tests.log

@@ -1,0 +1,59 @@
+Imports System.Configuration
+Imports SelraRix
+
+''' <summary>
+''' Servicio Norretix por el cliente generado del programa contra su reemplazo (stubs/Norretix, que
+''' tests/run.sh arranca en la dirección de App.config). Licencia propia: catálogo nuevo.
+''' </summary>
+Public Class NorretixTests
+    Public Sub New()
+        Entorno.Preparar("000010")
+        modVecCom = StrDup(250, "0")
+        Mid(modVecCom, 163, 1) = "1"
+    End Sub
+
+    Private Function Renglones(ByVal strTabla As String, ByVal strDonde As String) As Integer
+        Return CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM " & strTabla & " WHERE " & strDonde))
+    End Function
+
+    <Fact>
+    Public Sub Proveedor_en_lista_69B_se_rechaza()
+        Dim res As ConsultarProveedorResponse = SierraNorretixValidarProveedor("AAA010101AAA")
+        Assert.True(res.Estado)
+        Assert.Equal(1, Renglones("OpeNorretixValidaPrv", "OpeNorretixValidaPrv_Request_Rfc = 'AAA010101AAA' AND OpeNorretixValidaPrv_Response_Status = 1 AND OpeNorretixValidaPrv_Status = 1"))
+        Assert.True(IO.File.Exists(mRootPath & "\Data\" & mCfgFile))
+    End Sub
+
+    <Fact>
+    Public Sub Proveedor_no_listado_se_acepta()
+        Dim res As ConsultarProveedorResponse = SierraNorretixValidarProveedor("BBB020202BB1")
+        Assert.False(res.Estado)
+        Assert.NotEqual("Error", res.Respuesta)
+        Assert.Equal(1, Renglones("OpeNorretixValidaPrv", "OpeNorretixValidaPrv_Request_Rfc = 'BBB020202BB1' AND OpeNorretixValidaPrv_Response_Status = 0 AND OpeNorretixValidaPrv_Status = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub Envio_de_orden_regresa_el_id_del_servicio()
+        Dim strCompra As String = "C" & Now.ToString("HHmmssfff")
+        Dim res As EnvioOrdenCompraResponse = SierraNorretixEnvioOrdenCompra(strCompra, Today, "001", "BBB020202BB1", 1, 100D, 0D, 0D, 16D, 116D)
+        Assert.True(res.Estado)
+        Assert.StartsWith("NX", res.IdOrdenCompra)
+        Assert.Equal(1, Renglones("OpeNorretixCxpEnvio", "OpeNorretixCxpEnvio_Compra = '" & strCompra & "' AND OpeNorretixCxpEnvio_Response_IdOrdenCompra = '" & res.IdOrdenCompra & "'"))
+    End Sub
+
+    <Fact>
+    Public Sub Servicio_caido_da_el_error_del_programa()
+        Dim strCfg As String = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
+        Dim strOriginal As String = IO.File.ReadAllText(strCfg)
+        Try
+            IO.File.WriteAllText(strCfg, Text.RegularExpressions.Regex.Replace(strOriginal, "127\.0\.0\.1:\d+", "127.0.0.1:9"))
+            ConfigurationManager.RefreshSection("system.serviceModel/client")
+            Dim res As ConsultarProveedorResponse = SierraNorretixValidarProveedor("AAA010101AAA")
+            Assert.False(res.Estado)
+            Assert.Equal("Error", res.Respuesta)
+        Finally
+            IO.File.WriteAllText(strCfg, strOriginal)
+            ConfigurationManager.RefreshSection("system.serviceModel/client")
+        End Try
+    End Sub
+End Class
