@@ -1,0 +1,14 @@
+Imports System.IO
+
+Namespace SelraRix
+''' <summary>
+''' Autorizaciones de la licencia en SsKey.dat (carpeta de licencias). Su contenido está cifrado y
+''' este programa no lo descifra: no hay autorizaciones (modAutorizaciones queda en ceros).
+''' </summary>
+Public Class claseLeerSSkey
+    Public Sub LeerSSkey()
+        modAutorizaciones = StrDup(100, "0")
+        If Not File.Exists(modPathLics & "\SsKey.dat") Then Exit Sub
+    End Sub
+End Class
+End Namespace
