@@ -43,17 +43,17 @@ Public Class NorretixTests
 
     <Fact>
     Public Sub Servicio_caido_da_el_error_del_programa()
-        Dim strCfg As String = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
-        Dim strOriginal As String = IO.File.ReadAllText(strCfg)
+        ' El endpoint de App.config apunta, sólo en esta prueba, a un puerto donde nada escucha.
+        Dim cli = CType(ConfigurationManager.GetSection("system.serviceModel/client"), ServiceModel.Configuration.ClientSection)
+        Dim uriServicio As Uri = cli.Endpoints(0).Address
         Try
-            IO.File.WriteAllText(strCfg, Text.RegularExpressions.Regex.Replace(strOriginal, "127\.0\.0\.1:\d+", "127.0.0.1:9"))
-            ConfigurationManager.RefreshSection("system.serviceModel/client")
-            Dim res As ConsultarProveedorResponse = SierraNorretixValidarProveedor("AAA010101AAA")
+            cli.Endpoints(0).Address = New Uri("http://127.0.0.1:9/ContadosService.asmx")
+            Dim res As ConsultarProveedorResponse = SierraNorretixValidarProveedor("CCC030303CC3")
             Assert.False(res.Estado)
             Assert.Equal("Error", res.Respuesta)
+            Assert.Equal(1, Renglones("OpeNorretixValidaPrv", "OpeNorretixValidaPrv_Request_Rfc = 'CCC030303CC3' AND OpeNorretixValidaPrv_Response_Respuesta = 'Error'"))
         Finally
-            IO.File.WriteAllText(strCfg, strOriginal)
-            ConfigurationManager.RefreshSection("system.serviceModel/client")
+            cli.Endpoints(0).Address = uriServicio
         End Try
     End Sub
 End Class
