@@ -762,7 +762,6 @@ Partial Public Class frmOrd_MenuPrincipal
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
-        Me.Menu = Me.MainMenu1
         Me.Name = "frmOrd_MenuPrincipal"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Sistema Ordenes de Compra - Menú Principal"
