@@ -93,8 +93,9 @@ Partial Public Class frmOrd_OrdenesDeCompra
             If Not (dasCdxIns Is Nothing) Then
                 davCdxIns = New DataView
                 davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
-                ' Moves to the first row only when the grid already has a current row.
-                If grdCdx.CurrentRowIndex <> -1 Then
+                ' Moves to the first row only when the grid has a current row and rows (on Mono, selecting
+                ' in an empty grid throws).
+                If grdCdx.CurrentRowIndex <> -1 And davCdx.Count > 0 Then
                     grdCdx.Select(0)
                 End If
             End If

@@ -286,7 +286,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
             If Val(Today.Month.ToString) = Val(modMesOpe) Then
                 dtpFec.MinDate = New Date(modAno, modMesOpe, 1)
                 dtpFec.MaxDate = Today.Date
-                dtpFec.Text = Today.ToString
+                dtpFec.Value = Today
             Else
                 dtpFec.MinDate = New Date(modAno, modMesOpe, 1)
                 dtpFec.MaxDate = New Date(modAno, modMesOpe, modDia)

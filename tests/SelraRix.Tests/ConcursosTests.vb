@@ -271,4 +271,20 @@ Public Class ConcursosTests
         Assert.Equal(2, CType(frm.grdCdx.DataSource, DataView).Count)
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub Presupuesto_elegido_se_carga_en_la_orden_de_compra()
+        Ejecuta("INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom, OpeCli_Ciu) VALUES ('00001', 'CLIENTE SA', '0001')")
+        Ejecuta("INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Mon, OpePre_Tiv, OpePre_Sfa, OpePre_Sta) VALUES (@p0, '00001', @p1, '0', '1', '1', '0')", strAno & "000001", Today)
+        Ejecuta("INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Iva, OpeMpr_Txt) VALUES (@p0, '100001', 5, 10, 0, 16, 'TORNILLO')", strAno & "000001")
+        modMesOpe = CStr(Today.Month) : modVecCom = StrDup(250, "0") : modVecFac = StrDup(250, "0")
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        EnDialogo(Of frmOrd_ConsultarPresupuestos)(frm.ConsultarPreupuestosToolStripMenuItem, Sub(f) f.InsertarToolStripButton.PerformClick())
+        Assert.Equal(strAno & "000001", modClave)
+        Assert.Equal(0, modAut)
+        Assert.Equal("000001", frm.lblOc.Text)
+        Assert.Equal({"100001"}, Columna(CType(frm.grdCdx.DataSource, DataView), "aIns"))
+        frm.Close()
+    End Sub
 End Class
