@@ -226,7 +226,7 @@ Public Class ConcursosTests
     End Sub
 
     <Fact>
-    Public Sub Comparativo_toma_los_proveedores_grabados_y_el_precio_mas_bajo()
+    Public Sub Comparativo_con_los_proveedores_grabados_genera_una_orden_por_proveedor()
         Concurso("000001", Today, 0, "100001", "100002")
         Dim frmPrv As New frmOrd_AltaConcursoPrv
         frmPrv.Show()
@@ -252,7 +252,22 @@ Public Class ConcursosTests
         Assert.Equal("00020 FIERROS SA", modPrv(2).Trim)
         Assert.Equal(80D, modTot(1))
         Assert.Equal(110D, modTot(2))
+
+        ' Generar, sin imprimir, confirmando el aviso: una orden por proveedor con sus renglones.
+        frm.txtAge.Text = "0001"
+        frm.chkImp.Checked = False
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                     If f.GetType.Name = "MessageBoxForm" Then f.DialogResult = DialogResult.Yes : Exit For
+                                 Next
+                             End Sub
+        tmr.Start()
+        frm.GenerarToolStripButton.PerformClick()
+        tmr.Dispose()
         frm.Close()
+        Dim tab = Tabla("SELECT OpeOco_Num, OpeMoc_Ins, OpeMoc_Uni FROM OpeOco INNER JOIN OpeMoc ON OpeMoc_Cve = OpeOco_Cve WHERE OpeOco_Conc = @p0 ORDER BY OpeOco_Num", strAno & "000001")
+        Assert.Equal({"00010 100001 8", "00020 100002 11"}, tab.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim & " " & r(1).ToString.Trim & " " & CDec(r(2)).ToString("0.##")).ToArray)
     End Sub
 
     <Fact>
