@@ -12,7 +12,7 @@ Public Class ConcursosTests
         Entorno.Preparar("000007")
         strAno = modAno
         modStaRep = 0
-        For Each strTabla In {"OpePco", "OpeMco", "OpeCon", "OpeMct", "OpeCot", "OpeMpr", "OpePre", "OpeIns", "OpePrv", "OpeCli", "OpeCiu"}
+        For Each strTabla In {"OpeMoc", "OpeOco", "OpePco", "OpeMco", "OpeCon", "OpeMct", "OpeCot", "OpeMpr", "OpePre", "OpeIns", "OpePrv", "OpeCli", "OpeCiu"}
             Ejecuta("DELETE FROM " & strTabla)
         Next
         Ejecuta("INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0001', 'MONTERREY')")
@@ -256,15 +256,11 @@ Public Class ConcursosTests
         ' Generar, sin imprimir, confirmando el aviso: una orden por proveedor con sus renglones.
         frm.txtAge.Text = "0001"
         frm.chkImp.Checked = False
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms
-                                     If f.GetType.Name = "MessageBoxForm" Then f.DialogResult = DialogResult.Yes : Exit For
-                                 Next
-                             End Sub
-        tmr.Start()
-        frm.GenerarToolStripButton.PerformClick()
-        tmr.Dispose()
+        Using avi As New Avisos
+            frm.GenerarToolStripButton.PerformClick()
+            Assert.StartsWith("Confirmar!", avi.Todos())
+            Assert.Single(avi.Textos)
+        End Using
         frm.Close()
         Dim tab = Tabla("SELECT OpeOco_Num, OpeMoc_Ins, OpeMoc_Uni FROM OpeOco INNER JOIN OpeMoc ON OpeMoc_Cve = OpeOco_Cve WHERE OpeOco_Conc = @p0 ORDER BY OpeOco_Num", strAno & "000001")
         Assert.Equal({"00010 100001 8", "00020 100002 11"}, tab.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim & " " & r(1).ToString.Trim & " " & CDec(r(2)).ToString("0.##")).ToArray)
