@@ -20,6 +20,9 @@ for _ in $(seq 1 100); do (exec 3<>/dev/tcp/127.0.0.1/"$sqlport") 2>/dev/null &&
 export SELRARIX_SMTP_PORT=${SELRARIX_SMTP_PORT:-2525}
 export SELRARIX_CORREO_DIR=$(mktemp -u /tmp/selrarix-correo.XXXXXX)
 /usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:$SELRARIX_SMTP_PORT -c aiosmtpd.handlers.Mailbox "$SELRARIX_CORREO_DIR" & pids+=($!)
+# Norretix web service stand-in (stubs/Norretix) at the address src/App.config names
+dotnet build -nologo -v q stubs/Norretix/Norretix.vbproj || exit 1
+dotnet stubs/Norretix/bin/Debug/net10.0/Norretix.dll --port 14380 & pids+=($!)
 # --- end of stand-ins ---
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
 xvfb-run -a mono "$runner/xunit.console.exe" tests/SelraRix.Tests/bin/Debug/net48/SelraRix.Tests.dll -noshadow | tee /tmp/selrarix-tests.log
