@@ -1,0 +1,115 @@
+Imports System.IO
+Imports System.Linq
+Imports SelraRix
+
+''' <summary>
+''' frmOrd_OrdenesDeCompra abierta como la abre el menú (mStaReq 0, mMet 0) con Show, sobre el
+''' catálogo de la licencia 000015, y frmOrd_ManEmailWA como la abre su botón de reenvío.
+''' </summary>
+Public Class OrdenCompraTests
+    Implements IDisposable
+
+    Private ReadOnly avi As New Avisos
+    Private ReadOnly strAno As String
+    Private ReadOnly strDir As String = Path.Combine(Path.GetTempPath(), "oc" & Guid.NewGuid.ToString("N").Substring(0, 8)) & "/"
+
+    Public Sub New()
+        Entorno.Preparar("000015")
+        strAno = modAno
+        modSistema = "13" : modVecFac = StrDup(250, "0") : modVecCom = StrDup(250, "0")
+        Mid(modVecCom, 2, 1) = "1" : Mid(modVecCom, 8, 1) = "1" : Mid(modVecCom, 21, 1) = "1" ' tabla de iva 1, pide unitario, "Exhibir"
+        modMesOpe = Format(Today, "MM") : modNomMes = "MES" : modTca = 1 : modAge = "0001" : modComent = "000000"
+        mMet = 0 : mStaReq = 0 : modTip = 0 : mCveIdeCli = "" : mVecAutPdv = ""
+        mPathOrdCom = strDir : mPathDocTrf = strDir
+        Directory.CreateDirectory(strDir & "Emisor")
+        mSvrSmtp = "127.0.0.1" : mPtoSmtp = If(Environment.GetEnvironmentVariable("SELRARIX_SMTP_PORT"), "2525") : mSegSmtp = "1"
+        mDeEmi = "compras@selrarix.test" : mPswEmi = "clave" : mDeEmiAlt = "" : mPswEmiAlt = "" : mAsuEmi = " Orden de compra" : mCopia = ""
+        For Each strSql As String In {"DELETE FROM OpeOco", "DELETE FROM OpeMoc", "DELETE FROM OpeEnv", "UPDATE OpeFol SET OpeFol_Oco = 0, OpeFol_Imp = 0",
+                "DELETE FROM OpeCiu", "INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0001', 'MONTERREY')",
+                "DELETE FROM OpePrv",
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Ciu, OpePrv_Ema) VALUES ('00010', 'BBB020202BB1', 'ACEROS SA', '0001', 'ventas@aceros.test')",
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Ciu) VALUES ('00020', 'AAA010101AAA', 'FACTURERA SA', '0001')",
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu) VALUES ('99001', 'MANTENIMIENTO', '0001')",
+                "DELETE FROM OpeIns", "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100001', 'TORNILLO', 'PZA', '1')",
+                "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100002', 'TUERCA', 'PZA', '1')",
+                "DELETE FROM OpeAlm", "INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'CENTRAL')",
+                "DELETE FROM OpeAge", "INSERT INTO OpeAge VALUES ('0001', 'JUAN COMPRAS')",
+                "DELETE FROM OpeIva", "INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por) VALUES ('1', 16)"}
+            Entorno.Consulta(modstrcnnBDOpe, strSql)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        avi.Dispose()
+    End Sub
+
+    Private Shared Sub Tecla(ByVal ctl As Control, ByVal key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(key)})
+    End Sub
+
+    ''' <summary>Pulsa el botón y, en el diálogo de tipo T que abre, hace accion (que lo cierra).</summary>
+    Private Shared Sub EnDialogo(Of T As Form)(ByVal btn As ToolStripItem, ByVal accion As Action(Of T))
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As Form In Application.OpenForms
+                                     If TypeOf frm Is T Then
+                                         tmr.Stop()
+                                         accion(CType(frm, T))
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        btn.PerformClick()
+        tmr.Dispose()
+    End Sub
+
+    ''' <summary>La orden abierta como la abre el menú, con proveedor, almacén y dos renglones capturados.</summary>
+    Private Function Orden(ByVal strPrv As String) As frmOrd_OrdenesDeCompra
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = strPrv
+        frm.txtAlm.Text = "001"
+        For Each r As String() In {New String() {"00001", "10", "2.50"}, New String() {"00002", "4", "1.25"}}
+            frm.txtTipIns.Text = "1" : frm.txtIns.Text = r(0)
+            frm.txtCan.Text = r(1) : Tecla(frm.txtCan, Keys.Enter)
+            frm.txtUni.Text = r(2) : Tecla(frm.txtUni, Keys.Enter)
+        Next
+        Return frm
+    End Function
+
+    Private Function Imprime(ByVal btn As ToolStripItem) As String
+        Dim strTitulo As String = Nothing
+        EnDialogo(Of frmOrd_ImpReportes)(btn, Sub(f)
+                                                  strTitulo = f.Text & " " & modRep
+                                                  f.Close()
+                                              End Sub)
+        Return strTitulo
+    End Function
+
+    Private Function Lineas(ByVal strClave As String) As String()
+        Using cnn As New SqlClient.SqlConnection(modstrcnnBDOpe)
+            Dim tab As New DataTable
+            Call New SqlClient.SqlDataAdapter("SELECT aIns, aCan, aUni, aNum FROM vwMoc WHERE aCve = '" & strClave & "' ORDER BY aIns", cnn).Fill(tab)
+            Return tab.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim & " " & CDec(r(1)).ToString("0.##") & " " & CDec(r(2)).ToString("0.##") & " " & r(3).ToString).ToArray
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub Orden_grabada_con_folio_e_impresa_en_pdf()
+        Dim frm = Orden("00010")
+        Assert.Equal("", avi.Todos())
+        Assert.Equal("ORDEN DE COMPRA 37", Imprime(frm.ImprimirToolStripButton))
+        Dim strClave = strAno & "000001"
+        Assert.Equal(1, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeFol_Oco FROM OpeFol")))
+        Assert.Equal({"100001 10 2.5 00010", "100002 4 1.25 00010"}, Lineas(strClave))
+        Assert.Equal("001", CStr(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeOco_Alm FROM OpeOco WHERE OpeOco_Cve = '" & strClave & "'")))
+        Assert.True(File.Exists(strDir & Today.Year & "/000001 " & Format(Today, "dd-MM-yyyy") & " ACEROS SA.pdf"))
+        ' Guardar toma el siguiente folio de sp_FolioOco.
+        frm.Close()
+        frm = Orden("00010")
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal(2, Lineas(strAno & "000002").Length)
+        frm.Close()
+    End Sub
+End Class
