@@ -23,7 +23,7 @@ Public Class OrdenCompraTests
         mPathOrdCom = strDir : mPathDocTrf = strDir
         Directory.CreateDirectory(strDir & "Emisor")
         mSvrSmtp = "127.0.0.1" : mPtoSmtp = If(Environment.GetEnvironmentVariable("SELRARIX_SMTP_PORT"), "2525") : mSegSmtp = "1"
-        mDeEmi = "compras@selrarix.test" : mPswEmi = "clave" : mDeEmiAlt = "" : mPswEmiAlt = "" : mAsuEmi = " Orden de compra" : mCopia = ""
+        mDeEmi = "compras@selrarix.test" : mPswEmi = "clave" : mDeEmiAlt = "" : mPswEmiAlt = "" : mAsuEmi = " Orden de compra" : mCopia = "" : modNombreEmpresa = "EMPRESA DE PRUEBA"
         For Each strSql As String In {"DELETE FROM OpeOco", "DELETE FROM OpeMoc", "DELETE FROM OpeEnv", "UPDATE OpeFol SET OpeFol_Oco = 0, OpeFol_Imp = 0",
                 "DELETE FROM OpeCiu", "INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0001', 'MONTERREY')",
                 "DELETE FROM OpePrv",
@@ -110,6 +110,27 @@ Public Class OrdenCompraTests
         frm = Orden("00010")
         frm.GuardarToolStripButton.PerformClick()
         Assert.Equal(2, Lineas(strAno & "000002").Length)
+        frm.Close()
+    End Sub
+    Private Shared Function Correos(ByVal strPara As String) As String()
+        Dim strDirCorreo As String = Path.Combine(If(Environment.GetEnvironmentVariable("SELRARIX_CORREO_DIR"), "/tmp/selrarix-correo"), "new")
+        Return Directory.GetFiles(strDirCorreo).Select(Function(f) File.ReadAllText(f)).Where(Function(t) t.Contains("To: " & strPara)).ToArray
+    End Function
+
+    <Fact>
+    Public Sub Orden_con_correo_llega_con_su_pdf_y_queda_en_OpeEnv()
+        Mid(modVecCom, 103, 1) = "1" : Mid(modVecFac, 91, 1) = "1" ' correo al imprimir (PDF) y al grabar (CSV)
+        Dim strPara = "prv" & Guid.NewGuid.ToString("N").Substring(0, 8) & "@example.test"
+        Entorno.Consulta(modstrcnnBDOpe, "UPDATE OpePrv SET OpePrv_Ema = '" & strPara & "' WHERE OpePrv_Cve = '00010'")
+        Dim frm = Orden("00010")
+        Imprime(frm.ImprimirToolStripButton)
+        Assert.Equal("", avi.Todos())
+        Dim strMsgs = Correos(strPara)
+        Assert.Equal(2, strMsgs.Length)
+        Assert.Contains(strMsgs, Function(m) m.Contains(".csv") AndAlso m.Contains("Subject: Orden de Compra OC F000001"))
+        Dim strPdf = strMsgs.Single(Function(m) m.Contains(".pdf"))
+        Assert.Contains(Convert.ToBase64String(File.ReadAllBytes(strDir & Today.Year & "/000001 " & Format(Today, "dd-MM-yyyy") & " ACEROS SA.pdf")).Substring(0, 60), strPdf.Replace(vbCrLf, ""))
+        Assert.Equal(2, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeEnv WHERE OpeEnv_Ema = '" & strPara & "' AND OpeEnv_Msg = 'Documento PDF enviado - Ord.'")))
         frm.Close()
     End Sub
 End Class
