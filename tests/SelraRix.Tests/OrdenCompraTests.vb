@@ -47,8 +47,8 @@ Public Class OrdenCompraTests
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(key)})
     End Sub
 
-    ''' <summary>Pulsa el botón y, en el diálogo de tipo T que abre, hace accion (que lo cierra).</summary>
-    Private Shared Sub EnDialogo(Of T As Form)(ByVal btn As ToolStripItem, ByVal accion As Action(Of T))
+    ''' <summary>Hace clic y, en el diálogo de tipo T que abre, hace accion (que lo cierra).</summary>
+    Private Shared Sub EnDialogo(Of T As Form)(ByVal clic As Action, ByVal accion As Action(Of T))
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In Application.OpenForms
@@ -60,27 +60,30 @@ Public Class OrdenCompraTests
                                  Next
                              End Sub
         tmr.Start()
-        btn.PerformClick()
+        clic()
         tmr.Dispose()
     End Sub
 
     ''' <summary>La orden abierta como la abre el menú, con proveedor, almacén y dos renglones capturados.</summary>
-    Private Function Orden(ByVal strPrv As String) As frmOrd_OrdenesDeCompra
+    Private Function Orden(ByVal strPrv As String, Optional ByVal strUni As String = "2.50") As frmOrd_OrdenesDeCompra
         Dim frm As New frmOrd_OrdenesDeCompra
         frm.Show()
         frm.txtPrv.Text = strPrv
         frm.txtAlm.Text = "001"
-        For Each r As String() In {New String() {"00001", "10", "2.50"}, New String() {"00002", "4", "1.25"}}
-            frm.txtTipIns.Text = "1" : frm.txtIns.Text = r(0)
-            frm.txtCan.Text = r(1) : Tecla(frm.txtCan, Keys.Enter)
-            frm.txtUni.Text = r(2) : Tecla(frm.txtUni, Keys.Enter)
-        Next
+        Linea(frm, "00001", "10", strUni)
+        Linea(frm, "00002", "4", "1.25")
         Return frm
     End Function
 
+    Private Shared Sub Linea(ByVal frm As frmOrd_OrdenesDeCompra, ByVal strIns As String, ByVal strCan As String, ByVal strUni As String)
+        frm.txtTipIns.Text = "1" : frm.txtIns.Text = strIns
+        frm.txtCan.Text = strCan : Tecla(frm.txtCan, Keys.Enter)
+        frm.txtUni.Text = strUni : Tecla(frm.txtUni, Keys.Enter)
+    End Sub
+
     Private Function Imprime(ByVal btn As ToolStripItem) As String
         Dim strTitulo As String = Nothing
-        EnDialogo(Of frmOrd_ImpReportes)(btn, Sub(f)
+        EnDialogo(Of frmOrd_ImpReportes)(AddressOf btn.PerformClick, Sub(f)
                                                   strTitulo = f.Text & " " & modRep
                                                   f.Close()
                                               End Sub)
@@ -131,6 +134,60 @@ Public Class OrdenCompraTests
         Dim strPdf = strMsgs.Single(Function(m) m.Contains(".pdf"))
         Assert.Contains(Convert.ToBase64String(File.ReadAllBytes(strDir & Today.Year & "/000001 " & Format(Today, "dd-MM-yyyy") & " ACEROS SA.pdf")).Substring(0, 60), strPdf.Replace(vbCrLf, ""))
         Assert.Equal(2, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeEnv WHERE OpeEnv_Ema = '" & strPara & "' AND OpeEnv_Msg = 'Documento PDF enviado - Ord.'")))
+        frm.Close()
+    End Sub
+    Private Shared Function Oco(ByVal strCol As String, ByVal strClave As String) As String
+        Return CStr(Entorno.Consulta(modstrcnnBDOpe, "SELECT " & strCol & " FROM OpeOco WHERE OpeOco_Cve = '" & strClave & "'"))
+    End Function
+
+    <Fact>
+    Public Sub Requisicion_autorizada_se_carga_en_una_orden()
+        Dim frm = Orden("99001")
+        Assert.Equal({"Requisición", "Depto"}, {frm.Label2.Text, frm.Label4.Text})
+        frm.chkFac.Checked = True
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal("1", Oco("OpeOco_Sfa", strAno & "000001"))
+        Assert.Equal("1", frm.lblOcPen.Text)
+        ' La requisición pendiente se elige en la consulta de órdenes y sus renglones pasan a la orden.
+        frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001"
+        EnDialogo(Of frmOrd_ConsultarOrdCom)(AddressOf frm.ConsultarRequisicionesToolStripMenuItem.PerformClick, Sub(f) f.InsertarToolStripButton.PerformClick())
+        Assert.Equal("000001", frm.lblOc.Text)
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal({"100001 10 2.5 00010", "100002 4 1.25 00010"}, Lineas(strAno & "000002"))
+        Assert.Equal("0", Oco("OpeOco_Sfa", strAno & "000001"))
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Exhibir_imprime_no_registrado_y_no_deja_la_orden()
+        Dim frm = Orden("00010")
+        Assert.Equal("ORDEN DE COMPRA 20", Imprime(frm.Imprimir2ToolStripButton))
+        Assert.Equal("NO REGISTRADO", modMsgTra)
+        Assert.Equal({"100001", "100002"}, modDataView.Cast(Of DataRowView).Select(Function(r) r("aIns").ToString.Trim).ToArray)
+        Assert.Equal(strAno & "100001", modDataView(0)("aCve").ToString)
+        Assert.Equal(0, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeOco")) + CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeMoc")))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Proveedor_de_la_consulta_y_de_la_alta_llegan_al_campo()
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        EnDialogo(Of frmOrd_ConsultaProveedores)(AddressOf frm.mncPrv.PerformClick, Sub(f)
+                                                                 f.grdCat.CurrentRowIndex = 1
+                                                                 f.InsertarToolStripButton.PerformClick()
+                                                             End Sub)
+        Assert.Equal({"00020", "FACTURERA SA"}, {frm.txtPrv.Text, frm.lblPrv.Text})
+        EnDialogo(Of frmOrd_AltaProv)(AddressOf frm.mnuAltPrv.PerformClick, Sub(f)
+                                                         f.txtPrv.Text = "00305" : f.txtNom.Text = "DISTRIBUIDORA DEL MAR" : f.txtCiu.Text = "0001"
+                                                         f.GuardarToolStripButton.PerformClick()
+                                                         f.Close()
+                                                     End Sub)
+        frm.txtPrv.Text = "00305"
+        Assert.Equal("DISTRIBUIDORA DEL MAR", frm.lblPrv.Text)
+        Assert.True(frm.txtIns.Enabled)
+        Assert.Equal("", avi.Todos())
         frm.Close()
     End Sub
 End Class
