@@ -175,10 +175,10 @@ Partial Public Class frmOrd_OrdenesDeCompra
         decTotSub = 0
         decTotIva = 0
         For intI = 1 To intReg Step 1
-            strClaveIns = CType(davCdx.Item(grdCdx.CurrentRowIndex).Item("aIns"), String)
+            strClaveIns = CType(davCdx.Item(intI - 1).Item("aIns"), String)
             ' Line amount is quantity times unit price. For example, 3 × 10.50 = 31.50. At a 16
             ' rate that adds 5.04 of IVA.
-            decTem = CType(davCdx.Item(grdCdx.CurrentRowIndex).Item("aCan"), Decimal) * CType(davCdx.Item(grdCdx.CurrentRowIndex).Item("aUni"), Decimal)
+            decTem = CType(davCdx.Item(intI - 1).Item("aCan"), Decimal) * CType(davCdx.Item(intI - 1).Item("aUni"), Decimal)
             decTotSub += decTem
             ' Unchecked uses the single rate decPiv for every row. Checked calls Leer_Costo_PorIva
             ' per row, after strClaveIns is set, and uses decPorIva.

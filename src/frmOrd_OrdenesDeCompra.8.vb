@@ -474,13 +474,13 @@ Partial Public Class frmOrd_OrdenesDeCompra
             For intI = 0 To davCdx.Count - 1
                 grdCdx.CurrentRowIndex = intI
                 Try
-                    strCveIns = davCdx(grdCdx.CurrentRowIndex)("aIns").Trim
+                    strCveIns = davCdx(intI)("aIns").Trim
                 Catch ex As Exception
                     strCveIns = ""
                 End Try
 
                 Try
-                    decCan = davCdx(grdCdx.CurrentRowIndex)("aCan")
+                    decCan = davCdx(intI)("aCan")
                 Catch ex As Exception
                     decCan = 0
                 End Try

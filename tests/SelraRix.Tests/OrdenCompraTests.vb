@@ -23,7 +23,7 @@ Public Class OrdenCompraTests
         mPathOrdCom = strDir : mPathDocTrf = strDir
         Directory.CreateDirectory(strDir & "Emisor")
         mSvrSmtp = "127.0.0.1" : mPtoSmtp = If(Environment.GetEnvironmentVariable("SELRARIX_SMTP_PORT"), "2525") : mSegSmtp = "1"
-        mDeEmi = "compras@selrarix.test" : mPswEmi = "clave" : mDeEmiAlt = "" : mPswEmiAlt = "" : mAsuEmi = " Orden de compra" : mCopia = "" : modNombreEmpresa = "EMPRESA DE PRUEBA"
+        mDeEmi = "compras@selrarix.test" : mPswEmi = "clave" : mDeEmiAlt = "" : mPswEmiAlt = "" : mAsuEmi = " Orden de compra" : mMsgEmi = "Se adjunta orden de compra" : mCopia = "" : modNombreEmpresa = "EMPRESA DE PRUEBA"
         For Each strSql As String In {"DELETE FROM OpeOco", "DELETE FROM OpeMoc", "DELETE FROM OpeEnv", "UPDATE OpeFol SET OpeFol_Oco = 0, OpeFol_Imp = 0",
                 "DELETE FROM OpeCiu", "INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0001', 'MONTERREY')",
                 "DELETE FROM OpePrv",
@@ -65,12 +65,12 @@ Public Class OrdenCompraTests
     End Sub
 
     ''' <summary>La orden abierta como la abre el menú, con proveedor, almacén y dos renglones capturados.</summary>
-    Private Function Orden(ByVal strPrv As String, Optional ByVal strUni As String = "2.50") As frmOrd_OrdenesDeCompra
+    Private Function Orden(ByVal strPrv As String) As frmOrd_OrdenesDeCompra
         Dim frm As New frmOrd_OrdenesDeCompra
         frm.Show()
         frm.txtPrv.Text = strPrv
         frm.txtAlm.Text = "001"
-        Linea(frm, "00001", "10", strUni)
+        Linea(frm, "00001", "10", "2.50")
         Linea(frm, "00002", "4", "1.25")
         Return frm
     End Function
@@ -102,6 +102,7 @@ Public Class OrdenCompraTests
     Public Sub Orden_grabada_con_folio_e_impresa_en_pdf()
         Dim frm = Orden("00010")
         Assert.Equal("", avi.Todos())
+        Assert.Equal({"30.00", "4.80", "34.80"}, {frm.lblSub.Text, frm.txtIva.Text, frm.lblTot.Text})
         Assert.Equal("ORDEN DE COMPRA 37", Imprime(frm.ImprimirToolStripButton))
         Dim strClave = strAno & "000001"
         Assert.Equal(1, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeFol_Oco FROM OpeFol")))
@@ -123,17 +124,22 @@ Public Class OrdenCompraTests
     <Fact>
     Public Sub Orden_con_correo_llega_con_su_pdf_y_queda_en_OpeEnv()
         Mid(modVecCom, 103, 1) = "1" : Mid(modVecFac, 91, 1) = "1" ' correo al imprimir (PDF) y al grabar (CSV)
+        Mid(modVecCom, 171, 1) = "1" : mVecAutPdv = StrDup(39, "0") & "1" ' y WhatsApp del PDF
+        Dim strBuzon As String = Path.Combine(Path.GetTempPath(), "buzon" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("MENSAJERIA_BUZON", strBuzon)
         Dim strPara = "prv" & Guid.NewGuid.ToString("N").Substring(0, 8) & "@example.test"
-        Entorno.Consulta(modstrcnnBDOpe, "UPDATE OpePrv SET OpePrv_Ema = '" & strPara & "' WHERE OpePrv_Cve = '00010'")
+        Entorno.Consulta(modstrcnnBDOpe, "UPDATE OpePrv SET OpePrv_Ema = '" & strPara & "', OpePrv_Tel = '5215550001111' WHERE OpePrv_Cve = '00010'")
         Dim frm = Orden("00010")
         Imprime(frm.ImprimirToolStripButton)
         Assert.Equal("", avi.Todos())
         Dim strMsgs = Correos(strPara)
         Assert.Equal(2, strMsgs.Length)
         Assert.Contains(strMsgs, Function(m) m.Contains(".csv") AndAlso m.Contains("Subject: Orden de Compra OC F000001"))
+        Assert.Equal({"000001," & Format(Today, "dd-MM-yyyy") & ",00010,", "100001,10.00", "100002,4.00"}, File.ReadAllLines(Directory.GetFiles(strDir & "Emisor").Single()))
         Dim strPdf = strMsgs.Single(Function(m) m.Contains(".pdf"))
         Assert.Contains(Convert.ToBase64String(File.ReadAllBytes(strDir & Today.Year & "/000001 " & Format(Today, "dd-MM-yyyy") & " ACEROS SA.pdf")).Substring(0, 60), strPdf.Replace(vbCrLf, ""))
         Assert.Equal(2, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeEnv WHERE OpeEnv_Ema = '" & strPara & "' AND OpeEnv_Msg = 'Documento PDF enviado - Ord.'")))
+        Assert.Contains("Para: +5215550001111", File.ReadAllText(Directory.GetFiles(strBuzon).Single()))
         frm.Close()
     End Sub
     Private Shared Function Oco(ByVal strCol As String, ByVal strClave As String) As String
@@ -188,6 +194,80 @@ Public Class OrdenCompraTests
         Assert.Equal("DISTRIBUIDORA DEL MAR", frm.lblPrv.Text)
         Assert.True(frm.txtIns.Enabled)
         Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+    <Fact>
+    Public Sub Proveedor_sin_nombre_deja_su_clave_y_limpia_el_nombre_anterior()
+        ' GAPS 9 #4: el Catch del nombre limpiaba la clave (txtPrv) y dejaba el nombre del proveedor anterior.
+        Entorno.Consulta(modstrcnnBDOpe, "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Ciu) VALUES ('00030', '0001')")
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00010"
+        frm.txtPrv.Text = "00030"
+        Assert.Equal({"00030", ""}, {frm.txtPrv.Text, frm.lblPrv.Text})
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Proveedor_bloqueado_con_nombre_de_cuenta_se_rechaza()
+        ' GAPS 9 #6: la prueba del "*" leía strNomPrv, que Leer_Prv sobrescribe con el nombre de la cuenta (ordinal 17).
+        Entorno.Consulta(modstrcnnBDOpe, "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu, OpePrv_NomCta) VALUES ('00040', '*BLOQUEADO', '0001', 'BANCO DEL NORTE')")
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00040"
+        Assert.Equal({"", ""}, {frm.txtPrv.Text, frm.lblPrv.Text})
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Exhibir_rechazado_no_cambia_el_folio_de_la_siguiente_orden()
+        ' GAPS 9 #7: las salidas de "Exhibir" dejaban bolImp en True y Guardar tomaba el folio de sp_FolioImp.
+        Mid(modVecCom, 15, 1) = "0" ' no se permiten órdenes en cero
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001"
+        Linea(frm, "00001", "10", "0")
+        frm.Imprimir2ToolStripButton.PerformClick()
+        Assert.Equal("No se permite registrar órdenes de compra en cero.", frm.ErrorProv.GetError(frm.lblTot))
+        Linea(frm, "00002", "4", "1.25")
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal(2, Lineas(strAno & "000001").Length)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Baja_de_ordenes_abre_despues_de_la_consulta_de_insumos()
+        ' GAPS 9 #24: la consulta de insumos deja modTip en 4 y frmOrd_ManBorOrdCom lo usa como índice de cmbTipo.
+        Dim frm = Orden("00010")
+        frm.GuardarToolStripButton.PerformClick()
+        EnDialogo(Of frmOrd_ConsultaInsumos)(AddressOf frm.mnuConIns.PerformClick, Sub(f) f.Close())
+        Dim bolAbrio As Boolean
+        EnDialogo(Of frmOrd_ManBorOrdCom)(AddressOf frm.mnuBorrar.PerformClick, Sub(f)
+                                                                                      bolAbrio = True
+                                                                                      f.Close()
+                                                                                  End Sub)
+        Assert.True(bolAbrio)
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Reenvio_por_WhatsApp_va_al_numero_escrito()
+        ' GAPS 9 #26: el WhatsApp iba a strTel (último proveedor leído), no al número de txtPara.
+        Dim strBuzon As String = Path.Combine(Path.GetTempPath(), "buzon" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("MENSAJERIA_BUZON", strBuzon)
+        mVecAutPdv = StrDup(39, "0") & "1"
+        File.WriteAllText(strDir & "000001.pdf", "%PDF-1.4 prueba")
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        EnDialogo(Of frmOrd_ManEmailWA)(AddressOf frm.ReenviarWhatsAppToolStripButton1.PerformClick, Sub(f)
+                                                                                                          f.txtPara.Text = "5215550002222"
+                                                                                                          f.lblPdf.Text = strDir & "000001.pdf"
+                                                                                                          f.btnEnviar.PerformClick()
+                                                                                                          f.Close()
+                                                                                                      End Sub)
+        Assert.Contains("WhatsApp enviado a 5215550002222", avi.Todos())
+        Assert.Contains("Para: +5215550002222", File.ReadAllText(Directory.GetFiles(strBuzon).Single()))
         frm.Close()
     End Sub
 End Class
