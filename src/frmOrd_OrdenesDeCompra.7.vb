@@ -34,7 +34,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                     Try
                         lblPrv.Text = darProveedores.GetString(2).Trim()
                     Catch ex As Exception
-                        txtPrv.Text = ""
+                        lblPrv.Text = ""
                     End Try
                     strNomPrv = lblPrv.Text
                     Try
