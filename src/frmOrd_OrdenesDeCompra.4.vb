@@ -122,7 +122,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 txtPrv.Focus()
             Else
                 ' A name starting with "*" marks a blocked supplier.
-                If Mid(strNomPrv, 1, 1) = "*" Then
+                If Mid(lblPrv.Text, 1, 1) = "*" Then
                     Beep()
                     MessageBox.Show("Proveedor no autorizado...", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     txtPrv.Text = ""
