@@ -474,7 +474,6 @@ Partial Public Class frmOrd_OrdenesDeCompra
     ''' again after printing.
     ''' </summary>
     Private Sub Imprimir2ToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Imprimir2ToolStripButton.Click
-        bolImp = True
         Cursor.Current = Cursors.WaitCursor
         If Mid(modVecCom, 15, 1) = "0" Then
             If decTotTot = 0 Then
@@ -487,6 +486,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         If ValidaCampos() <> True Then
             Exit Sub
         End If
+        bolImp = True
         Proceso_Grabar()
         If radP.Checked = True Then
             modMoneda = "PESOS"
