@@ -438,12 +438,12 @@ Public Class frmOrd_ManEmailWA
         End If
     End Function
     ''' <summary>
-    ''' The number sent to is strTel from the last Leer_Prv call, not the text in txtPara. A "+" is
-    ''' added in front only when strTel is not empty, so mTel is either "" or "+" followed by the
-    ''' stored digits.
+    ''' The number sent to is the text in txtPara. A "+" is added in front only when it is not
+    ''' empty, so mTel is either "" or "+" followed by the digits.
     ''' </summary>
     Friend Sub Enviar_WhatsApp()
 
+        strTel = txtPara.Text.Trim
         mTel = strTel
         If Not strTel = "" Then
             mTel = "+" & strTel
