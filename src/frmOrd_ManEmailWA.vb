@@ -179,7 +179,7 @@ Public Class frmOrd_ManEmailWA
             If mDeEmiAlt = "" Then
                 smtpClient.Credentials = New System.Net.NetworkCredential(mDeEmi, mPswEmi)
             Else
-                smtpClient.Credentials = New System.Net.NetworkCredential(mDeEmiAlt, mPswEmi)
+                smtpClient.Credentials = New System.Net.NetworkCredential(mDeEmiAlt, mPswEmiAlt)
             End If
             smtpClient.Port = mPtoSmtp
             smtpClient.Host = mSvrSmtp

@@ -548,7 +548,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 If mDeEmiAlt = "" Then
                     Correo.Credentials = New System.Net.NetworkCredential(mDeEmi, mPswEmi)
                 Else
-                    Correo.Credentials = New System.Net.NetworkCredential(mDeEmiAlt, mPswEmi)
+                    Correo.Credentials = New System.Net.NetworkCredential(mDeEmiAlt, mPswEmiAlt)
                 End If
                 Correo.Port = mPtoSmtp
                 Correo.Host = mSvrSmtp

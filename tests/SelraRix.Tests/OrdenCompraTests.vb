@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports System.IO
 Imports System.Linq
 Imports SelraRix
@@ -268,6 +269,63 @@ Public Class OrdenCompraTests
                                                                                                       End Sub)
         Assert.Contains("WhatsApp enviado a 5215550002222", avi.Todos())
         Assert.Contains("Para: +5215550002222", File.ReadAllText(Directory.GetFiles(strBuzon).Single()))
+        frm.Close()
+    End Sub
+    ''' <summary>Servidor SMTP mínimo que pide AUTH LOGIN, anota usuario/clave y sólo acepta la clave "claveAlt".</summary>
+    Private Shared Function ServidorConClave(ByVal lstLogin As List(Of String)) As String
+        Dim lsn As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        lsn.Start()
+        Dim th As New Threading.Thread(
+            Sub()
+                Do
+                    Using cli = lsn.AcceptTcpClient(), st = cli.GetStream(), rd As New StreamReader(st), wr As New StreamWriter(st) With {.AutoFlush = True, .NewLine = vbCrLf}
+                        wr.WriteLine("220 prueba")
+                        Dim strLin As String = rd.ReadLine()
+                        Do While strLin IsNot Nothing AndAlso Not strLin.StartsWith("QUIT")
+                            Dim strPartes = strLin.Split(" "c)
+                            If strPartes(0) = "EHLO" Then
+                                wr.WriteLine("250-prueba") : wr.WriteLine("250 AUTH LOGIN")
+                            ElseIf strPartes(0) = "AUTH" Then
+                                If strPartes.Length < 3 Then wr.WriteLine("334 VXNlcm5hbWU6")
+                                Dim strUsr = Text.Encoding.UTF8.GetString(Convert.FromBase64String(If(strPartes.Length > 2, strPartes(2), rd.ReadLine())))
+                                wr.WriteLine("334 UGFzc3dvcmQ6")
+                                Dim strPsw = Text.Encoding.UTF8.GetString(Convert.FromBase64String(rd.ReadLine()))
+                                lstLogin.Add(strUsr & "/" & strPsw)
+                                wr.WriteLine(If(strPsw = "claveAlt", "235 ok", "535 clave incorrecta"))
+                            ElseIf strPartes(0) = "DATA" Then
+                                wr.WriteLine("354 ok")
+                                Do Until rd.ReadLine() = "." : Loop
+                                wr.WriteLine("250 ok")
+                            Else
+                                wr.WriteLine("250 ok")
+                            End If
+                            strLin = rd.ReadLine()
+                        Loop
+                        If strLin IsNot Nothing Then wr.WriteLine("221 adios")
+                    End Using
+                Loop
+            End Sub) With {.IsBackground = True}
+        th.Start()
+        Return CType(lsn.LocalEndpoint, Net.IPEndPoint).Port.ToString
+    End Function
+
+    <Fact>
+    Public Sub Correo_con_cuenta_alterna_entra_con_su_propia_clave()
+        ' GAPS 9 #8: con la cuenta alterna (Correo_ord.txt) el correo al grabar y el reenvío entraban con la clave de OpePrm.
+        Dim lstLogin As New List(Of String)
+        mPtoSmtp = ServidorConClave(lstLogin)
+        mDeEmiAlt = "alterno@selrarix.test" : mPswEmiAlt = "claveAlt"
+        Mid(modVecFac, 91, 1) = "1"
+        Dim frm = Orden("00010")
+        frm.GuardarToolStripButton.PerformClick()
+        EnDialogo(Of frmOrd_ManEmail2)(AddressOf frm.ReenviarToolStripButton.PerformClick, Sub(f)
+                                                                                              f.txtPara.Text = "ventas@aceros.test"
+                                                                                              f.lblPdf.Text = Directory.GetFiles(strDir & "Emisor").Single()
+                                                                                              f.btnEnviar.PerformClick()
+                                                                                              f.Close()
+                                                                                          End Sub)
+        Assert.Equal({"alterno@selrarix.test/claveAlt", "alterno@selrarix.test/claveAlt"}, lstLogin)
+        Assert.Equal("Correo Enviado...: Correo enviado a ventas@aceros.test", avi.Todos())
         frm.Close()
     End Sub
 End Class
