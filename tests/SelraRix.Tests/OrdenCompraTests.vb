@@ -141,6 +141,13 @@ Public Class OrdenCompraTests
         Assert.Contains(Convert.ToBase64String(File.ReadAllBytes(strDir & Today.Year & "/000001 " & Format(Today, "dd-MM-yyyy") & " ACEROS SA.pdf")).Substring(0, 60), strPdf.Replace(vbCrLf, ""))
         Assert.Equal(2, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeEnv WHERE OpeEnv_Ema = '" & strPara & "' AND OpeEnv_Msg = 'Documento PDF enviado - Ord.'")))
         Assert.Contains("Para: +5215550001111", File.ReadAllText(Directory.GetFiles(strBuzon).Single()))
+        ' La bitácora de correos de la barra los lista.
+        Dim intEnv As Integer
+        EnDialogo(Of frmOrd_ConEnv)(AddressOf frm.CorreosToolStripButton.PerformClick, Sub(f)
+                                                                                          intEnv = f.davEnv.Cast(Of DataRowView).Count(Function(r) r("aEma").ToString.Trim = strPara)
+                                                                                          f.Close()
+                                                                                      End Sub)
+        Assert.Equal(2, intEnv)
         frm.Close()
     End Sub
     Private Shared Function Oco(ByVal strCol As String, ByVal strClave As String) As String
@@ -326,6 +333,18 @@ Public Class OrdenCompraTests
                                                                                           End Sub)
         Assert.Equal({"alterno@selrarix.test/claveAlt", "alterno@selrarix.test/claveAlt"}, lstLogin)
         Assert.Equal("Correo Enviado...: Correo enviado a ventas@aceros.test", avi.Todos())
+        frm.Close()
+    End Sub
+    <Fact>
+    Public Sub Proveedor_en_la_lista_de_Norretix_se_rechaza()
+        ' modVecCom 163: el RFC se consulta en Norretix (su reemplazo lista AAA010101AAA).
+        Mid(modVecCom, 163, 1) = "1"
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00010"
+        Assert.Equal({"00010", "ACEROS SA"}, {frm.txtPrv.Text, frm.lblPrv.Text})
+        frm.txtPrv.Text = "00020"
+        Assert.Equal({"", ""}, {frm.txtPrv.Text, frm.lblPrv.Text})
         frm.Close()
     End Sub
 End Class
