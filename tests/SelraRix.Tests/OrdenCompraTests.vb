@@ -53,7 +53,7 @@ Public Class OrdenCompraTests
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In Application.OpenForms
-                                     If TypeOf frm Is T Then
+                                     If frm.GetType Is GetType(T) AndAlso frm.Modal Then
                                          tmr.Stop()
                                          accion(CType(frm, T))
                                          Exit For
@@ -337,8 +337,15 @@ Public Class OrdenCompraTests
     End Sub
     <Fact>
     Public Sub Proveedor_en_la_lista_de_Norretix_se_rechaza()
-        ' modVecCom 163: el RFC se consulta en Norretix (su reemplazo lista AAA010101AAA).
+        ' modVecCom 163: el RFC se consulta en Norretix (su reemplazo lista AAA010101AAA). Sobre el catálogo
+        ' de NorretixTests: el programa revisa sus tablas de Norretix una sola vez por proceso.
         Mid(modVecCom, 163, 1) = "1"
+        Entorno.Preparar("000010")
+        For Each strSql As String In {"DELETE FROM OpeCiu", "INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0001', 'MONTERREY')", "DELETE FROM OpePrv",
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Ciu) VALUES ('00010', 'BBB020202BB1', 'ACEROS SA', '0001')",
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Ciu) VALUES ('00020', 'AAA010101AAA', 'FACTURERA SA', '0001')"}
+            Entorno.Consulta(modstrcnnBDOpe, strSql)
+        Next
         Dim frm As New frmOrd_OrdenesDeCompra
         frm.Show()
         frm.txtPrv.Text = "00010"
