@@ -185,7 +185,7 @@ Public Class OrdenCompraTests
     End Sub
 
     <Fact>
-    Public Sub Proveedor_de_la_consulta_y_de_la_alta_llegan_al_campo()
+    Public Sub Proveedor_e_insumo_de_la_consulta_y_de_la_alta_llegan_al_campo()
         Dim frm As New frmOrd_OrdenesDeCompra
         frm.Show()
         EnDialogo(Of frmOrd_ConsultaProveedores)(AddressOf frm.mncPrv.PerformClick, Sub(f)
@@ -201,6 +201,11 @@ Public Class OrdenCompraTests
         frm.txtPrv.Text = "00305"
         Assert.Equal("DISTRIBUIDORA DEL MAR", frm.lblPrv.Text)
         Assert.True(frm.txtIns.Enabled)
+        EnDialogo(Of frmOrd_ConsultaInsumos)(AddressOf frm.mnuConIns.PerformClick, Sub(f)
+                                                                                   f.grdCat.CurrentRowIndex = 1
+                                                                                   f.InsertarToolStripButton.PerformClick()
+                                                                               End Sub)
+        Assert.Equal({"1", "00002", "TUERCA"}, {frm.txtTipIns.Text, frm.txtIns.Text, frm.lblIns.Text})
         Assert.Equal("", avi.Todos())
         frm.Close()
     End Sub
