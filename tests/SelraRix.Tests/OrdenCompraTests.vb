@@ -117,6 +117,7 @@ Public Class OrdenCompraTests
         Assert.Equal(2, Lineas(strAno & "000002").Length)
         frm.Close()
     End Sub
+
     Private Shared Function Correos(ByVal strPara As String) As String()
         Dim strDirCorreo As String = Path.Combine(If(Environment.GetEnvironmentVariable("SELRARIX_CORREO_DIR"), "/tmp/selrarix-correo"), "new")
         Return Directory.GetFiles(strDirCorreo).Select(Function(f) File.ReadAllText(f)).Where(Function(t) t.Contains("To: " & strPara)).ToArray
@@ -342,13 +343,13 @@ Public Class OrdenCompraTests
     End Sub
     <Fact>
     Public Sub Proveedor_en_la_lista_de_Norretix_se_rechaza()
-        ' modVecCom 163: el RFC se consulta en Norretix (su reemplazo lista AAA010101AAA). Sobre el catálogo
+        ' modVecCom 163: el RFC se consulta en Norretix (su reemplazo lista XEXX010101ZZZ). Sobre el catálogo
         ' de NorretixTests: el programa revisa sus tablas de Norretix una sola vez por proceso.
         Mid(modVecCom, 163, 1) = "1"
         Entorno.Preparar("000010")
         For Each strSql As String In {"DELETE FROM OpeCiu", "INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0001', 'MONTERREY')", "DELETE FROM OpePrv",
-                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Ciu) VALUES ('00010', 'BBB020202BB1', 'ACEROS SA', '0001')",
-                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Ciu) VALUES ('00020', 'AAA010101AAA', 'FACTURERA SA', '0001')"}
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Ciu) VALUES ('00010', 'DDD040404DD4', 'ACEROS SA', '0001')",
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Ciu) VALUES ('00020', 'XEXX010101ZZZ', 'FACTURERA SA', '0001')"}
             Entorno.Consulta(modstrcnnBDOpe, strSql)
         Next
         Dim frm As New frmOrd_OrdenesDeCompra
