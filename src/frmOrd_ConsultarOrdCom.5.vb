@@ -607,7 +607,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
 
             For intI = 0 To davCdxIns.Count - 1
                 Try
-                    dr1 = dasCdxIns.Tables("tabCdxIns").Rows(intI)
+                    dr1 = dasCdxIns.Tables("tblCdxIns").Rows(intI)
                     strClaveIns = dr1("aIns")
                     DecTipCam = dr1("aTca")
                     ' A rate below 1, including 0, is taken as 1 so the division cannot fail or

@@ -1,0 +1,151 @@
+Imports System.Data.SqlClient
+Imports SelraRix
+
+''' <summary>
+''' Las pantallas de órdenes ya grabadas: frmOrd_ConsultarOrdCom (como la abre el menú, modRep 0 y
+''' modTip 0), frmOrd_ManModOrdCom y frmOrd_ManBorOrdCom, con órdenes escritas como las escribe
+''' frmOrd_OrdenesDeCompra (INSERT de 14 valores en OpeOco, renglones en OpeMoc).
+''' </summary>
+Public Class OrdenesTests
+    Implements IDisposable
+
+    Private ReadOnly avi As New Avisos
+    Private ReadOnly strAno As String
+
+    Public Sub New()
+        Entorno.Preparar("000012")
+        strAno = modAno
+        modSistema = "13" : modVecCom = StrDup(250, "0") : modVecFac = StrDup(250, "0")
+        modRep = 0 : modTip = 0 : modStaRep = 0 : mReq = 0 : modClave = ""
+        Ejecuta("DELETE FROM OpeOco") : Ejecuta("DELETE FROM OpeMoc")
+        For Each strSql As String In {"DELETE FROM OpeCiu", "INSERT INTO OpeCiu VALUES ('0001', 'MONTERREY', 'NUEVO LEON')",
+                "DELETE FROM OpePrv", "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu) VALUES ('00010', 'ACEROS DEL NORTE', '0001')",
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu) VALUES ('00020', 'FIERROS SA', '0001')",
+                "DELETE FROM OpeIns", "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva, OpeIns_Uem, OpeIns_Emp) VALUES ('100001', 'TORNILLO', 'PZA', '1', 'CAJA', 12)",
+                "DELETE FROM OpeAlm", "INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'CENTRAL')",
+                "DELETE FROM OpeAge", "INSERT INTO OpeAge VALUES ('0001', 'JUAN COMPRAS')",
+                "DELETE FROM OpeIva", "INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por) VALUES ('1', 16)"}
+            Ejecuta(strSql)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        avi.Dispose()
+    End Sub
+
+    Private Sub Ejecuta(ByVal strSql As String)
+        Entorno.Consulta(modstrcnnBDOpe, strSql)
+    End Sub
+
+    ''' <summary>Una orden como Grabar_Doc y Grabar_Cdx de frmOrd_OrdenesDeCompra; renglones (Ins, Can, Uni, Sur).</summary>
+    Private Sub Orden(ByVal strClave As String, ByVal strPrv As String, ByVal datFec As Date, ByVal strMon As String, ByVal decTca As Decimal, ByVal strSfa As String, ParamArray renglones()() As Object)
+        Using cnn As New SqlConnection(modstrcnnBDOpe)
+            cnn.Open()
+            Dim cmd As New SqlCommand("INSERT INTO OpeOco VALUES (@Cve,@Num,@Fec,@Tca,@Piv,@Iva,@Mon,'1','0','__________',@Fec,@Sfa,'001','0001')", cnn)
+            cmd.Parameters.AddWithValue("@Cve", strClave) : cmd.Parameters.AddWithValue("@Num", strPrv)
+            cmd.Parameters.AddWithValue("@Fec", Format(datFec, "yyyyMMdd")) : cmd.Parameters.AddWithValue("@Tca", decTca)
+            cmd.Parameters.AddWithValue("@Piv", 16D) : cmd.Parameters.AddWithValue("@Iva", 0D)
+            cmd.Parameters.AddWithValue("@Mon", strMon) : cmd.Parameters.AddWithValue("@Sfa", strSfa)
+            cmd.ExecuteNonQuery()
+            For Each objRen As Object() In renglones
+                Dim cmdMoc As New SqlCommand("Insert OpeMoc (OpeMoc_Cve,OpeMoc_Ins,OpeMoc_Can,OpeMoc_Uni,OpeMoc_Sur,OpeMoc_Iva,OpeMoc_Txt) values (@aCve,@aIns,@aCan,@aUni,@aSur,@aIva,@aTxt)", cnn)
+                cmdMoc.Parameters.AddWithValue("@aCve", strClave)
+                cmdMoc.Parameters.AddWithValue("@aIns", objRen(0))
+                cmdMoc.Parameters.AddWithValue("@aCan", CDec(objRen(1)))
+                cmdMoc.Parameters.AddWithValue("@aUni", CDec(objRen(2)))
+                cmdMoc.Parameters.AddWithValue("@aSur", CDec(objRen(3)))
+                cmdMoc.Parameters.AddWithValue("@aIva", 0D)
+                cmdMoc.Parameters.AddWithValue("@aTxt", "TORNILLO 1/4")
+                cmdMoc.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    Private Function Campo(ByVal strClave As String, ByVal strCol As String) As String
+        Return CStr(Entorno.Consulta(modstrcnnBDOpe, "SELECT " & strCol & " FROM OpeOco WHERE OpeOco_Cve = '" & strClave & "'"))
+    End Function
+
+    Private Shared Sub Evento(ByVal ctl As Control, ByVal strMetodo As String)
+        GetType(Control).GetMethod(strMetodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Pone la rejilla de órdenes en el renglón de la clave y hace clic (o doble clic).</summary>
+    Private Shared Sub Elige(ByVal grd As DataGrid, ByVal strClave As String, Optional ByVal bolDoble As Boolean = False)
+        Dim dav As DataView = CType(grd.DataSource, DataView)
+        For intI As Integer = 0 To dav.Count - 1
+            If dav(intI)("aCve").ToString.Trim = strClave Then grd.CurrentRowIndex = intI
+        Next
+        Evento(grd, "OnClick")
+        If bolDoble Then Evento(grd, "OnDoubleClick")
+    End Sub
+
+    Private Shared Function Columna(ByVal dav As DataView, ByVal strCol As String) As String()
+        Return dav.Cast(Of DataRowView).Select(Function(r) r(strCol).ToString.Trim).ToArray
+    End Function
+
+    ''' <summary>Pulsa el botón; un timer toma modRep y la columna de modDataView que recibe frmOrd_ImpReportes y lo cierra.</summary>
+    Private Shared Function Imprime(ByVal boton As ToolStripButton, ByVal strCol As String) As String
+        Dim strVisto As String = Nothing
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frmImp = Application.OpenForms.OfType(Of frmOrd_ImpReportes)().FirstOrDefault()
+                                 If frmImp Is Nothing Then Exit Sub
+                                 tmr.Stop()
+                                 strVisto = modRep & ":" & String.Join(",", Columna(modDataView, strCol))
+                                 frmImp.Close()
+                             End Sub
+        tmr.Start()
+        boton.PerformClick()
+        tmr.Dispose()
+        Return strVisto
+    End Function
+
+    Private Function Bitacora() As String
+        Return CStr(Entorno.Consulta(modstrCnnBDSEG, "SELECT SegBitacora_Act FROM SegBitacora ORDER BY SegBitacora_Con DESC"))
+    End Function
+
+    Private Function Consultar() As frmOrd_ConsultarOrdCom
+        modRep = 0 : modTip = 0
+        Dim frm As New frmOrd_ConsultarOrdCom
+        frm.Show()
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub Consultar_lista_autoriza_e_imprime_la_orden_y_la_lista()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100001", 4, 50, 0})
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 2})
+        Dim frm = Consultar()
+        Assert.Equal({strAno & "000001", strAno & "000002"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aCve"))
+
+        Elige(frm.grdDoc, strAno & "000001", True)
+        Assert.Equal("1", Campo(strAno & "000001", "OpeOco_Sfa"))
+        Assert.Equal("ACEROS DEL NORTE", frm.lblPrv.Text)
+        Assert.Equal("200.00", frm.lblSub.Text)
+
+        Assert.Equal("37:100001", Imprime(frm.ImprimirToolStripButton, "aIns"))
+        frm.chkImpTod.Checked = True
+        frm.txtNombre.Text = "FIERROS"
+        Assert.Equal("39:" & strAno & "000002", Imprime(frm.ImprimirToolStripButton, "aCve"))
+
+        frm.txtNombre.Text = ""
+        frm.CalcularToolStripButton.PerformClick()
+        Assert.Equal({"200.00", "20.00"}, CType(frm.grdDoc.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CDec(r("aSub")).ToString("0.00")).ToArray)
+        frm.PendientesToolStripButton.PerformClick()
+        Assert.Equal({"0", "1"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aSta"))
+        Assert.Equal({"Confirmar autorizar..."}, avi.Textos.Select(Function(s) s.Split(":"c)(0)).ToArray)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Consultar_convierte_la_orden_en_dolares()
+        Orden(strAno & "000003", "00010", Today, "1", 20D, "1", {"100001", 3, 200, 0})
+        Dim frm = Consultar()
+        Elige(frm.grdDoc, strAno & "000003")
+        Assert.Equal("Dólares", frm.lblMon.Text)
+        Assert.Equal({"10"}, Columna(CType(frm.grdCdx.DataSource, DataView), "aUni").Select(Function(s) CDec(s).ToString("0")).ToArray)
+        Assert.Equal("30.00", frm.lblSub.Text)
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+End Class
