@@ -69,9 +69,9 @@ Partial Public Class frmOrd_ConsultarOrdCom
         ' be read.
         strAno = datFecha.Year.ToString
 
-        ' The database key is the four-digit year followed by the folio, so Mid(strClave, 5, 6)
-        ' later recovers the first six folio characters without the year.
-        strClave = strAno & strFol
+        ' The row's own key (its year, then the folio), so Mid(strClave, 5, 6) later recovers the
+        ' folio without the year.
+        strClave = davDoc.Item(grdDoc.CurrentRowIndex).Item("aCve").ToString.Trim
 
         Beep()
 

@@ -169,9 +169,8 @@ Partial Public Class frmOrd_ConsultarOrdCom
                 ' use the same index. Afterwards the selection is reset to the first row.
                 grdDoc.CurrentRowIndex = intJ
                 Try
-                    ' aFac is characters 5 to 10 of the order key, as built in Exhibe_Docs. It is
-                    ' used to look up the order's items by aOco.
-                    strFol = davDoc(grdDoc.CurrentRowIndex)("aFac")
+                    ' The order key (aCve), used to look up the order's items.
+                    strFol = davDoc(grdDoc.CurrentRowIndex)("aCve")
                 Catch exc As Exception
                     strFol = ""
                 End Try
@@ -208,9 +207,9 @@ Partial Public Class frmOrd_ConsultarOrdCom
             ' Clearing first empties the rows davCoc still points to, so a failed Fill leaves no
             ' items from the previous order and the order counts as fully received.
             dasCoc.Clear()
-            strCoc = "SELECT * FROM vwMoc WHERE aOco = @aOco AND aSur < aCan"
+            strCoc = "SELECT * FROM vwMoc WHERE aCve = @aCve AND aSur < aCan"
             dapCoc.SelectCommand = New SqlCommand(strCoc, cnnBDOpeCoc)
-            dapCoc.SelectCommand.Parameters.AddWithValue("@aOco", strFol)
+            dapCoc.SelectCommand.Parameters.AddWithValue("@aCve", strFol)
             dasCoc = New DataSet
             dapCoc.Fill(dasCoc, "tabCoc")
             datCoc = dasCoc.Tables("tabCoc")

@@ -458,8 +458,8 @@ Partial Public Class frmOrd_ConsultarOrdCom
                 FrmImp.ShowDialog()
                 Cursor.Current = Cursors.Default
                 strTipo = "R"
-                ' Mid(modClave, 5, 6) takes characters 5 through 10 of the key.
-                strActividad = "Reporte: Orden de Compra   " & Mid(modClave, 5, 6) & ", " & strFecOco & txtPrv.Text & "  " & lblPrv.Text.Trim & ", " & lblConc.Text.Trim & " " & dtpFec.Text
+                ' Mid(strClave, 5, 6) takes characters 5 through 10 of the key shown.
+                strActividad = "Reporte: Orden de Compra   " & Mid(strClave, 5, 6) & ", " & strFecOco & txtPrv.Text & "  " & lblPrv.Text.Trim & ", " & lblConc.Text.Trim & " " & dtpFec.Text
                 Registra_seguridad()
             Case True
 

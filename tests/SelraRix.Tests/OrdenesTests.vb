@@ -148,4 +148,52 @@ Public Class OrdenesTests
         Assert.Equal("", avi.Todos())
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub Consultar_copia_la_orden_al_servidor_corporativo()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0}, {"100001", 1, 5, 0})
+        modVecCom = StrDup(101, "0") & "1" & StrDup(148, "0")
+        mUrlSvrCorp = modSvrSql : mLicSvrCorp = "000013" : mCveIdeCli = "00001" : modAge = "0001"
+        Dim strCorp As String = Entorno.Cadena("BDOpe_000013_" & modAno)
+        Entorno.Consulta(strCorp, "DELETE FROM OpePre")
+        Dim frm = Consultar()
+        Elige(frm.grdDoc, strAno & "000001")
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Contains("registrada en Servidor Corporativo", avi.Todos())
+        Assert.Equal(2, CInt(Entorno.Consulta(strCorp, "SELECT COUNT(*) FROM OpeMpr WHERE OpeMpr_Cve = (SELECT OpePre_Cve FROM OpePre WHERE OpePre_Hoj = '000001')")))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #21: la clave del año de operación con fecha de otro año se autoriza igual.</summary>
+    <Fact>
+    Public Sub Consultar_autoriza_la_orden_por_su_clave_aunque_la_fecha_sea_de_otro_año()
+        Orden(strAno & "000004", "00010", New Date(CInt(strAno) - 1, 12, 31), "0", 1D, "0", {"100001", 1, 5, 0})
+        Dim frm = Consultar()
+        Elige(frm.grdDoc, strAno & "000004", True)
+        Assert.Equal("1", Campo(strAno & "000004", "OpeOco_Sfa"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #22: el folio repetido de otro año no hace pendiente a la orden surtida.</summary>
+    <Fact>
+    Public Sub Pendientes_por_orden_no_por_folio()
+        Orden(CInt(strAno) - 1 & "000005", "00010", Today, "0", 1D, "1", {"100001", 5, 5, 0})
+        Orden(strAno & "000005", "00020", Today, "0", 1D, "1", {"100001", 2, 5, 2})
+        Dim frm = Consultar()
+        frm.PendientesToolStripButton.PerformClick()
+        Assert.Equal({"0", "1"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aSta"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #28: la bitácora de la impresión lleva el folio impreso, no el de la última consulta.</summary>
+    <Fact>
+    Public Sub Consultar_registra_el_folio_impreso()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        Dim frm = Consultar()
+        Elige(frm.grdDoc, strAno & "000001")
+        modClave = strAno & "000999"
+        Imprime(frm.ImprimirToolStripButton, "aIns")
+        Assert.StartsWith("Reporte: Orden de Compra   000001,", Bitacora())
+        frm.Close()
+    End Sub
 End Class
