@@ -12,7 +12,8 @@ Partial Public Class frmOrd_ManBorOrdCom
         strSistema = modSistema
         modClaveAlm = "" : modClaveIva = "" : modClavePrv = "" : modClaveIns = ""
         lblNomMes.Text = modNomMes
-        cmbTipo.SelectedIndex = modTip
+        ' Its openers set no modTip (the item lookups leave 4, past the 3 items); Cargar_Forma sets 0.
+        cmbTipo.SelectedIndex = 0
         Msg_Error()
 
         ' Establece 1) Supervisor(1)/ 0) Usuario Normal
@@ -430,9 +431,8 @@ Partial Public Class frmOrd_ManBorOrdCom
                 datFecha = Today.Date
             End Try
 
-            ' strAno is always taken from datFecha, so when aFec cannot be read the key uses the
-            ' current year. The key is the year followed by the folio.
-            strAno = datFecha.Year.ToString : strClave = strAno & strFol : Beep()
+            ' The key is the row's own aCve (its year followed by the folio).
+            strAno = datFecha.Year.ToString : strClave = davDoc(grdDoc.CurrentRowIndex)("aCve").ToString.Trim : Beep()
 
             ' Only the status values "0" and "1" can be toggled. Any other value does nothing.
             Select Case strSfa

@@ -48,7 +48,7 @@ Partial Public Class frmOrd_ManBorOrdCom
                 Try
                     lblPrv.Text = darProveedores.GetString(2).Trim
                 Catch exP As Exception
-                    txtPrv.Text = ""
+                    lblPrv.Text = ""
                 End Try
                 Try
                     lblDom.Text = darProveedores.GetString(3).Trim

@@ -94,9 +94,9 @@ Partial Public Class frmOrd_ManBorOrdCom
                 objfrmImpRepOco.Dispose()
                 System.Windows.Forms.Cursor.Current = Cursors.Default
                 strTipo = "R"
-                ' Mid takes characters 5 through 10 of modClave, since Mid counts from 1.
+                ' Mid takes characters 5 through 10 of strClave (the key shown), since Mid counts from 1.
                 strActividad = "Reporte: Orden de Compra   " & _
-                                Mid(modClave, 5, 6) & ", " & strFecOco & _
+                                Mid(strClave, 5, 6) & ", " & strFecOco & _
                                 txtPrv.Text & "  " & lblPrv.Text.Trim + _
                                 ", " + lblConc.Text.Trim + " " + dtpFec.Text
                 Registra_seguridad()
@@ -194,7 +194,7 @@ Partial Public Class frmOrd_ManBorOrdCom
                 For intI = 0 To (davDoc.Count - 1)
                     PBar1.PerformStep()
                     Try
-                        dr2 = dasDoc.Tables("tabDoc").Rows(intI)
+                        dr2 = davDoc(intI).Row
                         strClave = dr2.Item("aCve")
                         Leer_Cdx2()
                         ' Starts at "1" so that an order with no items in tblCdx2 keeps "1" and is

@@ -196,4 +196,89 @@ Public Class OrdenesTests
         Assert.StartsWith("Reporte: Orden de Compra   000001,", Bitacora())
         frm.Close()
     End Sub
+
+    Private Function Borrar() As frmOrd_ManBorOrdCom
+        Dim frm As New frmOrd_ManBorOrdCom
+        frm.Show()
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub Borrar_imprime_y_borra_la_orden_elegida()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 0})
+        Dim frm = Borrar()
+        Elige(frm.grdDoc, strAno & "000002")
+        Assert.Equal("FIERROS SA", frm.lblPrv.Text)
+        Assert.Equal("37:100001", Imprime(frm.ImprimirToolStripButton, "aIns"))
+        frm.chkImpTod.Checked = True
+        Assert.Equal("39:" & strAno & "000001," & strAno & "000002", Imprime(frm.ImprimirToolStripButton, "aCve"))
+        frm.BorrarToolStripButton.PerformClick()
+        Assert.Null(Campo(strAno & "000002", "OpeOco_Cve"))
+        Assert.Equal(0, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeMoc WHERE OpeMoc_Cve = '" & strAno & "000002'")))
+        Assert.Equal({strAno & "000001"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aCve"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #21 en frmOrd_ManBorOrdCom: autoriza por la clave del renglón.</summary>
+    <Fact>
+    Public Sub Borrar_autoriza_la_orden_por_su_clave()
+        Orden(strAno & "000004", "00010", New Date(CInt(strAno) - 1, 12, 31), "0", 1D, "0", {"100001", 1, 5, 0})
+        Dim frm = Borrar()
+        Elige(frm.grdDoc, strAno & "000004", True)
+        Assert.Equal("1", Campo(strAno & "000004", "OpeOco_Sfa"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #23: "Borrar todo" sólo borra las órdenes surtidas que muestra el filtro.</summary>
+    <Fact>
+    Public Sub Borrar_todo_solo_las_surtidas_que_se_ven()
+        Orden(strAno & "000001", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 2})
+        Orden(strAno & "000002", "00010", Today, "0", 1D, "1", {"100001", 2, 10, 2})
+        Orden(strAno & "000003", "00010", Today, "0", 1D, "1", {"100001", 2, 10, 1})
+        Dim frm = Borrar()
+        frm.txtNombre.Text = "ACEROS"
+        frm.BorrarTodoToolStripButton.PerformClick()
+        Assert.Equal({strAno & "000001", strAno & "000003"}, Columna(New DataView(CType(frm.grdDoc.DataSource, DataView).Table), "aCve"))
+        Assert.NotNull(Campo(strAno & "000001", "OpeOco_Cve"))
+        Assert.Null(Campo(strAno & "000002", "OpeOco_Cve"))
+        Assert.NotNull(Campo(strAno & "000003", "OpeOco_Cve"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #4: un proveedor sin nombre deja su clave y limpia el nombre anterior.</summary>
+    <Fact>
+    Public Sub Borrar_proveedor_sin_nombre()
+        Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Ciu) VALUES ('00030', '0001')")
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        Orden(strAno & "000002", "00030", Today, "0", 1D, "1", {"100001", 2, 10, 0})
+        Dim frm = Borrar()
+        Elige(frm.grdDoc, strAno & "000001")
+        Elige(frm.grdDoc, strAno & "000002")
+        Assert.Equal("00030", frm.txtPrv.Text)
+        Assert.Equal("", frm.lblPrv.Text)
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #28 en frmOrd_ManBorOrdCom.</summary>
+    <Fact>
+    Public Sub Borrar_registra_el_folio_impreso()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        Dim frm = Borrar()
+        Elige(frm.grdDoc, strAno & "000001")
+        modClave = strAno & "000999"
+        Imprime(frm.ImprimirToolStripButton, "aIns")
+        Assert.StartsWith("Reporte: Orden de Compra   000001,", Bitacora())
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #24: abierta tras la captura de órdenes, que deja modTip en 4.</summary>
+    <Fact>
+    Public Sub Borrar_abre_despues_de_la_captura_de_ordenes()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        modTip = 4
+        Dim frm = Borrar()
+        Assert.Equal({strAno & "000001"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aCve"))
+        frm.Close()
+    End Sub
 End Class
