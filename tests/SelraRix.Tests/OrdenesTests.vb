@@ -16,12 +16,13 @@ Public Class OrdenesTests
         Entorno.Preparar("000012")
         strAno = modAno
         modSistema = "13" : modVecCom = StrDup(250, "0") : modVecFac = StrDup(250, "0")
-        modRep = 0 : modTip = 0 : modStaRep = 0 : mReq = 0 : modClave = ""
+        modRep = 0 : modTip = 0 : modStaRep = 0 : mReq = 0 : modClave = "" : modMesOpe = Format(Today, "MM")
         Ejecuta("DELETE FROM OpeOco") : Ejecuta("DELETE FROM OpeMoc")
         For Each strSql As String In {"DELETE FROM OpeCiu", "INSERT INTO OpeCiu VALUES ('0001', 'MONTERREY', 'NUEVO LEON')",
                 "DELETE FROM OpePrv", "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu) VALUES ('00010', 'ACEROS DEL NORTE', '0001')",
                 "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu) VALUES ('00020', 'FIERROS SA', '0001')",
                 "DELETE FROM OpeIns", "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva, OpeIns_Uem, OpeIns_Emp) VALUES ('100001', 'TORNILLO', 'PZA', '1', 'CAJA', 12)",
+                "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100002', 'PERNO', 'PZA', '1')",
                 "DELETE FROM OpeAlm", "INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'CENTRAL')",
                 "DELETE FROM OpeAge", "INSERT INTO OpeAge VALUES ('0001', 'JUAN COMPRAS')",
                 "DELETE FROM OpeIva", "INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por) VALUES ('1', 16)"}
@@ -279,6 +280,59 @@ Public Class OrdenesTests
         modTip = 4
         Dim frm = Borrar()
         Assert.Equal({strAno & "000001"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aCve"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>frmOrd_ManModOrdCom: Consultar abre frmOrd_ConsultarOrdCom (modRep 15); un timer elige la orden e Insertar la trae.</summary>
+    Private Function Modificar(ByVal strClave As String) As frmOrd_ManModOrdCom
+        Dim frm As New frmOrd_ManModOrdCom
+        frm.Show()
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frmCon = Application.OpenForms.OfType(Of frmOrd_ConsultarOrdCom)().FirstOrDefault()
+                                 If frmCon Is Nothing Then Exit Sub
+                                 tmr.Stop()
+                                 Elige(frmCon.grdDoc, strClave)
+                                 frmCon.InsertarToolStripButton.PerformClick()
+                             End Sub
+        tmr.Start()
+        frm.ConsultarToolStripButton.PerformClick()
+        tmr.Dispose()
+        Return frm
+    End Function
+
+    ''' <summary>Hace clic en el renglón de la rejilla de renglones (el manejador toma la posición del ratón).</summary>
+    Private Shared Sub ClicRenglon(ByVal grd As DataGrid, ByVal intRen As Integer)
+        grd.CurrentRowIndex = intRen
+        Dim rec As Drawing.Rectangle = grd.GetCellBounds(intRen, 0)
+        Cursor.Position = grd.PointToScreen(New Drawing.Point(rec.X + 3, rec.Y + 3))
+        Application.DoEvents()
+        Evento(grd, "OnClick")
+    End Sub
+
+    <Fact>
+    Public Sub Modificar_cambia_encabezado_y_renglon()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100002", 4, 50, 0}, {"100002", 1, 5, 0})
+        Dim frm = Modificar(strAno & "000001")
+        Assert.Equal(15, modRep)
+        Assert.Equal("000001", frm.txtFac.Text)
+        Assert.Equal("ACEROS DEL NORTE", frm.lblPrv.Text)
+        frm.txtPrv.Text = "20" : Evento(frm.txtPrv, "OnLostFocus")
+        frm.chkFac.Checked = True
+        ClicRenglon(frm.grdCdx, 0)
+        Assert.Equal("4.0000", frm.txtCan.Text)
+        frm.txtCan.Text = "6" : frm.txtUni.Text = "50"
+        frm.btnGrabar.PerformClick()
+        frm.GuardarToolStripButton.PerformClick()
+        Dim dav As New DataView(New DataTable)
+        Using dap As New SqlDataAdapter("SELECT * FROM vwMoc WHERE aCve = '" & strAno & "000001' ORDER BY aCon", modstrcnnBDOpe)
+            dap.Fill(dav.Table)
+        End Using
+        Assert.Equal({"00020", "00020"}, Columna(dav, "aNum"))
+        Assert.Equal({"1", "1"}, Columna(dav, "aSfa"))
+        Assert.Equal({"6", "1"}, Columna(dav, "aCan").Select(Function(s) CDec(s).ToString("0")).ToArray)
+        Assert.Equal({"300", "5"}, Columna(dav, "aExt").Select(Function(s) CDec(s).ToString("0")).ToArray)
+        Assert.Equal("", avi.Todos())
         frm.Close()
     End Sub
 End Class
