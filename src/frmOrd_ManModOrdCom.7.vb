@@ -214,6 +214,8 @@ Partial Public Class frmOrd_ManModOrdCom
         Dim objForma As New frmOrd_ImpReportes
         objForma.ShowDialog()
         objForma.Dispose()
+        ' Built before Finalizar_grabar clears the order's fields.
+        strActividad = "Reporte: Orden de Compra " & txtFac.Text & ", " & dtpFec.Value.ToShortDateString & ", " & txtPrv.Text & "  " & lblPrv.Text.Trim
 
         Finalizar_grabar()
         Inicializar_Totales()
@@ -226,7 +228,6 @@ Partial Public Class frmOrd_ManModOrdCom
         fra2.Enabled = False
         Cursor.Current = Cursors.Default
         strTipo = "R"
-        strActividad = "Reporte: Orden de Compra " & txtFac.Text & ", " & dtpFec.Value.ToShortDateString & ", " & txtPrv.Text & "  " & lblPrv.Text.Trim
         Registra_seguridad()
 
     End Sub

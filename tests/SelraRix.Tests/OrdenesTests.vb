@@ -335,4 +335,14 @@ Public Class OrdenesTests
         Assert.Equal("", avi.Todos())
         frm.Close()
     End Sub
+
+    ''' <summary>GAPS §9 #28 en frmOrd_ManModOrdCom: Imprimir graba, imprime la orden (37) y registra su folio.</summary>
+    <Fact>
+    Public Sub Modificar_imprime_y_registra_el_folio()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100002", 4, 50, 0})
+        Dim frm = Modificar(strAno & "000001")
+        Assert.Equal("37:100002", Imprime(frm.ImprimirToolStripButton, "aIns"))
+        Assert.StartsWith("Reporte: Orden de Compra 000001,", Bitacora())
+        frm.Close()
+    End Sub
 End Class
