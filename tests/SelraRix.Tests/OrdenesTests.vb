@@ -345,4 +345,24 @@ Public Class OrdenesTests
         Assert.StartsWith("Reporte: Orden de Compra 000001,", Bitacora())
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub Modificar_orden_en_dolares_se_graba_en_pesos()
+        Orden(strAno & "000003", "00010", Today, "1", 20D, "1", {"100002", 3, 200, 0}, {"100002", 1, 40, 0})
+        Dim frm = Modificar(strAno & "000003")
+        Assert.True(frm.radD.Checked)
+        Assert.Equal({"10", "2"}, Columna(CType(frm.grdCdx.DataSource, DataView), "aUni").Select(Function(s) CDec(s).ToString("0")).ToArray)
+        ClicRenglon(frm.grdCdx, 0)
+        frm.txtCan.Text = "5" : frm.txtUni.Text = "10"
+        frm.btnGrabar.PerformClick()
+        frm.GuardarToolStripButton.PerformClick()
+        Dim dav As New DataView(New DataTable)
+        Using dap As New SqlDataAdapter("SELECT * FROM vwMoc ORDER BY aCon", modstrcnnBDOpe)
+            dap.Fill(dav.Table)
+        End Using
+        Assert.Equal({"5:200", "1:40"}, dav.Cast(Of DataRowView).Select(Function(r) CDec(r("aCan")).ToString("0") & ":" & CDec(r("aUni")).ToString("0")).ToArray)
+        Assert.Equal("1", Campo(strAno & "000003", "OpeOco_Mon"))
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
 End Class
