@@ -66,8 +66,8 @@ Public Class OrdenesTests
         Return CStr(Entorno.Consulta(modstrcnnBDOpe, "SELECT " & strCol & " FROM OpeOco WHERE OpeOco_Cve = '" & strClave & "'"))
     End Function
 
-    Private Shared Sub Evento(ByVal ctl As Control, ByVal strMetodo As String)
-        GetType(Control).GetMethod(strMetodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {EventArgs.Empty})
+    Private Shared Sub Evento(ByVal ctl As Control, ByVal strMetodo As String, Optional ByVal e As EventArgs = Nothing)
+        GetType(Control).GetMethod(strMetodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {If(e, EventArgs.Empty)})
     End Sub
 
     ''' <summary>Pone la rejilla de órdenes en el renglón de la clave y hace clic (o doble clic).</summary>
@@ -362,6 +362,37 @@ Public Class OrdenesTests
         End Using
         Assert.Equal({"5:200", "1:40"}, dav.Cast(Of DataRowView).Select(Function(r) CDec(r("aCan")).ToString("0") & ":" & CDec(r("aUni")).ToString("0")).ToArray)
         Assert.Equal("1", Campo(strAno & "000003", "OpeOco_Mon"))
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Modificar_actualiza_el_status_de_todas_las_ordenes()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100002", 4, 50, 4})
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100002", 2, 10, 1})
+        Dim frm As New frmOrd_ManModOrdCom
+        frm.Show()
+        frm.StatusToolStripButton1.PerformClick()
+        Assert.Contains("2 órdenes de compra. " & vbCr & "1 órdenes de compra surtidas totalmente." & vbCr & "1 órdenes de compra pendientes", avi.Todos())
+        Assert.Equal("0", Campo(strAno & "000001", "OpeOco_Sfa"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Modificar_borra_un_renglon_y_agrega_otro()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100002", 4, 50, 0}, {"100002", 1, 5, 0})
+        Dim frm = Modificar(strAno & "000001")
+        ClicRenglon(frm.grdCdx, 0)
+        frm.btnBorrar.PerformClick()
+        frm.txtTipIns.Text = "1" : frm.txtIns.Text = "00002"
+        frm.txtCan.Text = "3" : frm.txtUni.Text = "7"
+        Evento(frm.txtCan, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        frm.GuardarToolStripButton.PerformClick()
+        Dim dav As New DataView(New DataTable)
+        Using dap As New SqlDataAdapter("SELECT * FROM vwMoc ORDER BY aCon", modstrcnnBDOpe)
+            dap.Fill(dav.Table)
+        End Using
+        Assert.Equal({"1:5", "3:7"}, dav.Cast(Of DataRowView).Select(Function(r) CDec(r("aCan")).ToString("0") & ":" & CDec(r("aUni")).ToString("0")).ToArray)
         Assert.Equal("", avi.Todos())
         frm.Close()
     End Sub
