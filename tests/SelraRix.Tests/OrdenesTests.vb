@@ -130,6 +130,12 @@ Public Class OrdenesTests
         Assert.Equal("39:" & strAno & "000002", Imprime(frm.ImprimirToolStripButton, "aCve"))
 
         frm.txtNombre.Text = ""
+        frm.chkR.Checked = True
+        Assert.Equal("39:100001", Imprime(frm.ImprimirToolStripButton, "aIns"))
+        frm.chkImpTod.Checked = False
+        frm.txtFactura.Text = "000002"
+        Assert.Equal({strAno & "000002"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aCve"))
+        frm.txtFactura.Text = ""
         frm.CalcularToolStripButton.PerformClick()
         Assert.Equal({"200.00", "20.00"}, CType(frm.grdDoc.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CDec(r("aSub")).ToString("0.00")).ToArray)
         frm.PendientesToolStripButton.PerformClick()
@@ -214,6 +220,9 @@ Public Class OrdenesTests
         Assert.Equal("37:100001", Imprime(frm.ImprimirToolStripButton, "aIns"))
         frm.chkImpTod.Checked = True
         Assert.Equal("39:" & strAno & "000001," & strAno & "000002", Imprime(frm.ImprimirToolStripButton, "aCve"))
+        frm.CalcularToolStripButton.PerformClick()
+        Assert.Equal({"200.00", "20.00"}, CType(frm.grdDoc.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CDec(r("aSub")).ToString("0.00")).ToArray)
+        Elige(frm.grdDoc, strAno & "000002")
         frm.BorrarToolStripButton.PerformClick()
         Assert.Null(Campo(strAno & "000002", "OpeOco_Cve"))
         Assert.Equal(0, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeMoc WHERE OpeMoc_Cve = '" & strAno & "000002'")))
