@@ -1,0 +1,408 @@
+Imports System.Data.SqlClient
+Imports SelraRix
+
+''' <summary>
+''' Las pantallas de órdenes ya grabadas: frmOrd_ConsultarOrdCom (como la abre el menú, modRep 0 y
+''' modTip 0), frmOrd_ManModOrdCom y frmOrd_ManBorOrdCom, con órdenes escritas como las escribe
+''' frmOrd_OrdenesDeCompra (INSERT de 14 valores en OpeOco, renglones en OpeMoc).
+''' </summary>
+Public Class OrdenesTests
+    Implements IDisposable
+
+    Private ReadOnly avi As New Avisos
+    Private ReadOnly strAno As String
+
+    Public Sub New()
+        Entorno.Preparar("000012")
+        strAno = modAno
+        modSistema = "13" : modVecCom = StrDup(250, "0") : modVecFac = StrDup(250, "0")
+        modRep = 0 : modTip = 0 : modStaRep = 0 : mReq = 0 : modClave = "" : modMesOpe = Format(Today, "MM")
+        Ejecuta("DELETE FROM OpeOco") : Ejecuta("DELETE FROM OpeMoc")
+        For Each strSql As String In {"DELETE FROM OpeCiu", "INSERT INTO OpeCiu VALUES ('0001', 'MONTERREY', 'NUEVO LEON')",
+                "DELETE FROM OpePrv", "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu) VALUES ('00010', 'ACEROS DEL NORTE', '0001')",
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu) VALUES ('00020', 'FIERROS SA', '0001')",
+                "DELETE FROM OpeIns", "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva, OpeIns_Uem, OpeIns_Emp) VALUES ('100001', 'TORNILLO', 'PZA', '1', 'CAJA', 12)",
+                "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100002', 'PERNO', 'PZA', '1')",
+                "DELETE FROM OpeAlm", "INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'CENTRAL')",
+                "DELETE FROM OpeAge", "INSERT INTO OpeAge VALUES ('0001', 'JUAN COMPRAS')",
+                "DELETE FROM OpeIva", "INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por) VALUES ('1', 16)"}
+            Ejecuta(strSql)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        avi.Dispose()
+    End Sub
+
+    Private Sub Ejecuta(ByVal strSql As String)
+        Entorno.Consulta(modstrcnnBDOpe, strSql)
+    End Sub
+
+    ''' <summary>Una orden como Grabar_Doc y Grabar_Cdx de frmOrd_OrdenesDeCompra; renglones (Ins, Can, Uni, Sur).</summary>
+    Private Sub Orden(ByVal strClave As String, ByVal strPrv As String, ByVal datFec As Date, ByVal strMon As String, ByVal decTca As Decimal, ByVal strSfa As String, ParamArray renglones()() As Object)
+        Using cnn As New SqlConnection(modstrcnnBDOpe)
+            cnn.Open()
+            Dim cmd As New SqlCommand("INSERT INTO OpeOco VALUES (@Cve,@Num,@Fec,@Tca,@Piv,@Iva,@Mon,'1','0','__________',@Fec,@Sfa,'001','0001')", cnn)
+            cmd.Parameters.AddWithValue("@Cve", strClave) : cmd.Parameters.AddWithValue("@Num", strPrv)
+            cmd.Parameters.AddWithValue("@Fec", Format(datFec, "yyyyMMdd")) : cmd.Parameters.AddWithValue("@Tca", decTca)
+            cmd.Parameters.AddWithValue("@Piv", 16D) : cmd.Parameters.AddWithValue("@Iva", 0D)
+            cmd.Parameters.AddWithValue("@Mon", strMon) : cmd.Parameters.AddWithValue("@Sfa", strSfa)
+            cmd.ExecuteNonQuery()
+            For Each objRen As Object() In renglones
+                Dim cmdMoc As New SqlCommand("Insert OpeMoc (OpeMoc_Cve,OpeMoc_Ins,OpeMoc_Can,OpeMoc_Uni,OpeMoc_Sur,OpeMoc_Iva,OpeMoc_Txt) values (@aCve,@aIns,@aCan,@aUni,@aSur,@aIva,@aTxt)", cnn)
+                cmdMoc.Parameters.AddWithValue("@aCve", strClave)
+                cmdMoc.Parameters.AddWithValue("@aIns", objRen(0))
+                cmdMoc.Parameters.AddWithValue("@aCan", CDec(objRen(1)))
+                cmdMoc.Parameters.AddWithValue("@aUni", CDec(objRen(2)))
+                cmdMoc.Parameters.AddWithValue("@aSur", CDec(objRen(3)))
+                cmdMoc.Parameters.AddWithValue("@aIva", 0D)
+                cmdMoc.Parameters.AddWithValue("@aTxt", "TORNILLO 1/4")
+                cmdMoc.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    Private Function Campo(ByVal strClave As String, ByVal strCol As String) As String
+        Return CStr(Entorno.Consulta(modstrcnnBDOpe, "SELECT " & strCol & " FROM OpeOco WHERE OpeOco_Cve = '" & strClave & "'"))
+    End Function
+
+    Private Shared Sub Evento(ByVal ctl As Control, ByVal strMetodo As String, Optional ByVal e As EventArgs = Nothing)
+        GetType(Control).GetMethod(strMetodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {If(e, EventArgs.Empty)})
+    End Sub
+
+    ''' <summary>Pone la rejilla de órdenes en el renglón de la clave y hace clic (o doble clic).</summary>
+    Private Shared Sub Elige(ByVal grd As DataGrid, ByVal strClave As String, Optional ByVal bolDoble As Boolean = False)
+        Dim dav As DataView = CType(grd.DataSource, DataView)
+        For intI As Integer = 0 To dav.Count - 1
+            If dav(intI)("aCve").ToString.Trim = strClave Then grd.CurrentRowIndex = intI
+        Next
+        Evento(grd, "OnClick")
+        If bolDoble Then Evento(grd, "OnDoubleClick")
+    End Sub
+
+    Private Shared Function Columna(ByVal dav As DataView, ByVal strCol As String) As String()
+        Return dav.Cast(Of DataRowView).Select(Function(r) r(strCol).ToString.Trim).ToArray
+    End Function
+
+    ''' <summary>Pulsa el botón; un timer toma modRep y la columna de modDataView que recibe frmOrd_ImpReportes y lo cierra.</summary>
+    Private Shared Function Imprime(ByVal boton As ToolStripButton, ByVal strCol As String) As String
+        Dim strVisto As String = Nothing
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frmImp = Application.OpenForms.OfType(Of frmOrd_ImpReportes)().FirstOrDefault()
+                                 If frmImp Is Nothing Then Exit Sub
+                                 tmr.Stop()
+                                 strVisto = modRep & ":" & String.Join(",", Columna(modDataView, strCol))
+                                 frmImp.Close()
+                             End Sub
+        tmr.Start()
+        boton.PerformClick()
+        tmr.Dispose()
+        Return strVisto
+    End Function
+
+    Private Function Bitacora() As String
+        Return CStr(Entorno.Consulta(modstrCnnBDSEG, "SELECT SegBitacora_Act FROM SegBitacora ORDER BY SegBitacora_Con DESC"))
+    End Function
+
+    Private Function Consultar() As frmOrd_ConsultarOrdCom
+        modRep = 0 : modTip = 0
+        Dim frm As New frmOrd_ConsultarOrdCom
+        frm.Show()
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub Consultar_lista_autoriza_e_imprime_la_orden_y_la_lista()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100001", 4, 50, 0})
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 2})
+        Dim frm = Consultar()
+        Assert.Equal({strAno & "000001", strAno & "000002"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aCve"))
+
+        Elige(frm.grdDoc, strAno & "000001", True)
+        Assert.Equal("1", Campo(strAno & "000001", "OpeOco_Sfa"))
+        Assert.Equal("ACEROS DEL NORTE", frm.lblPrv.Text)
+        Assert.Equal("200.00", frm.lblSub.Text)
+
+        Assert.Equal("37:100001", Imprime(frm.ImprimirToolStripButton, "aIns"))
+        frm.chkImpTod.Checked = True
+        frm.txtNombre.Text = "FIERROS"
+        Assert.Equal("39:" & strAno & "000002", Imprime(frm.ImprimirToolStripButton, "aCve"))
+
+        frm.txtNombre.Text = ""
+        frm.chkR.Checked = True
+        Assert.Equal("39:100001", Imprime(frm.ImprimirToolStripButton, "aIns"))
+        frm.chkImpTod.Checked = False
+        frm.txtFactura.Text = "000002"
+        Assert.Equal({strAno & "000002"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aCve"))
+        frm.txtFactura.Text = ""
+        frm.CalcularToolStripButton.PerformClick()
+        Assert.Equal({"200.00", "20.00"}, CType(frm.grdDoc.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CDec(r("aSub")).ToString("0.00")).ToArray)
+        frm.PendientesToolStripButton.PerformClick()
+        Assert.Equal({"0", "1"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aSta"))
+        Assert.Equal({"Confirmar autorizar..."}, avi.Textos.Select(Function(s) s.Split(":"c)(0)).ToArray)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Consultar_convierte_la_orden_en_dolares()
+        Orden(strAno & "000003", "00010", Today, "1", 20D, "1", {"100001", 3, 200, 0})
+        Dim frm = Consultar()
+        Elige(frm.grdDoc, strAno & "000003")
+        Assert.Equal("Dólares", frm.lblMon.Text)
+        Assert.Equal({"10"}, Columna(CType(frm.grdCdx.DataSource, DataView), "aUni").Select(Function(s) CDec(s).ToString("0")).ToArray)
+        Assert.Equal("30.00", frm.lblSub.Text)
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Consultar_copia_la_orden_al_servidor_corporativo()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0}, {"100001", 1, 5, 0})
+        modVecCom = StrDup(101, "0") & "1" & StrDup(148, "0")
+        mUrlSvrCorp = modSvrSql : mLicSvrCorp = "000013" : mCveIdeCli = "00001" : modAge = "0001"
+        Dim strCorp As String = Entorno.Cadena("BDOpe_000013_" & modAno)
+        Entorno.Consulta(strCorp, "DELETE FROM OpePre")
+        Dim frm = Consultar()
+        Elige(frm.grdDoc, strAno & "000001")
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Contains("registrada en Servidor Corporativo", avi.Todos())
+        Assert.Equal(2, CInt(Entorno.Consulta(strCorp, "SELECT COUNT(*) FROM OpeMpr WHERE OpeMpr_Cve = (SELECT OpePre_Cve FROM OpePre WHERE OpePre_Hoj = '000001')")))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #21: la clave del año de operación con fecha de otro año se autoriza igual.</summary>
+    <Fact>
+    Public Sub Consultar_autoriza_la_orden_por_su_clave_aunque_la_fecha_sea_de_otro_año()
+        Orden(strAno & "000004", "00010", New Date(CInt(strAno) - 1, 12, 31), "0", 1D, "0", {"100001", 1, 5, 0})
+        Dim frm = Consultar()
+        Elige(frm.grdDoc, strAno & "000004", True)
+        Assert.Equal("1", Campo(strAno & "000004", "OpeOco_Sfa"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #22: el folio repetido de otro año no hace pendiente a la orden surtida.</summary>
+    <Fact>
+    Public Sub Pendientes_por_orden_no_por_folio()
+        Orden(CInt(strAno) - 1 & "000005", "00010", Today, "0", 1D, "1", {"100001", 5, 5, 0})
+        Orden(strAno & "000005", "00020", Today, "0", 1D, "1", {"100001", 2, 5, 2})
+        Dim frm = Consultar()
+        frm.PendientesToolStripButton.PerformClick()
+        Assert.Equal({"0", "1"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aSta"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #28: la bitácora de la impresión lleva el folio impreso, no el de la última consulta.</summary>
+    <Fact>
+    Public Sub Consultar_registra_el_folio_impreso()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        Dim frm = Consultar()
+        Elige(frm.grdDoc, strAno & "000001")
+        modClave = strAno & "000999"
+        Imprime(frm.ImprimirToolStripButton, "aIns")
+        Assert.StartsWith("Reporte: Orden de Compra   000001,", Bitacora())
+        frm.Close()
+    End Sub
+
+    Private Function Borrar() As frmOrd_ManBorOrdCom
+        Dim frm As New frmOrd_ManBorOrdCom
+        frm.Show()
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub Borrar_imprime_y_borra_la_orden_elegida()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 0})
+        Dim frm = Borrar()
+        Elige(frm.grdDoc, strAno & "000002")
+        Assert.Equal("FIERROS SA", frm.lblPrv.Text)
+        Assert.Equal("37:100001", Imprime(frm.ImprimirToolStripButton, "aIns"))
+        frm.chkImpTod.Checked = True
+        Assert.Equal("39:" & strAno & "000001," & strAno & "000002", Imprime(frm.ImprimirToolStripButton, "aCve"))
+        frm.CalcularToolStripButton.PerformClick()
+        Assert.Equal({"200.00", "20.00"}, CType(frm.grdDoc.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CDec(r("aSub")).ToString("0.00")).ToArray)
+        Elige(frm.grdDoc, strAno & "000002")
+        frm.BorrarToolStripButton.PerformClick()
+        Assert.Null(Campo(strAno & "000002", "OpeOco_Cve"))
+        Assert.Equal(0, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeMoc WHERE OpeMoc_Cve = '" & strAno & "000002'")))
+        Assert.Equal({strAno & "000001"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aCve"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #21 en frmOrd_ManBorOrdCom: autoriza por la clave del renglón.</summary>
+    <Fact>
+    Public Sub Borrar_autoriza_la_orden_por_su_clave()
+        Orden(strAno & "000004", "00010", New Date(CInt(strAno) - 1, 12, 31), "0", 1D, "0", {"100001", 1, 5, 0})
+        Dim frm = Borrar()
+        Elige(frm.grdDoc, strAno & "000004", True)
+        Assert.Equal("1", Campo(strAno & "000004", "OpeOco_Sfa"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #23: "Borrar todo" sólo borra las órdenes surtidas que muestra el filtro.</summary>
+    <Fact>
+    Public Sub Borrar_todo_solo_las_surtidas_que_se_ven()
+        Orden(strAno & "000001", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 2})
+        Orden(strAno & "000002", "00010", Today, "0", 1D, "1", {"100001", 2, 10, 2})
+        Orden(strAno & "000003", "00010", Today, "0", 1D, "1", {"100001", 2, 10, 1})
+        Dim frm = Borrar()
+        frm.txtNombre.Text = "ACEROS"
+        frm.BorrarTodoToolStripButton.PerformClick()
+        Assert.Equal({strAno & "000001", strAno & "000003"}, Columna(New DataView(CType(frm.grdDoc.DataSource, DataView).Table), "aCve"))
+        Assert.NotNull(Campo(strAno & "000001", "OpeOco_Cve"))
+        Assert.Null(Campo(strAno & "000002", "OpeOco_Cve"))
+        Assert.NotNull(Campo(strAno & "000003", "OpeOco_Cve"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #4: un proveedor sin nombre deja su clave y limpia el nombre anterior.</summary>
+    <Fact>
+    Public Sub Borrar_proveedor_sin_nombre()
+        Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Ciu) VALUES ('00030', '0001')")
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        Orden(strAno & "000002", "00030", Today, "0", 1D, "1", {"100001", 2, 10, 0})
+        Dim frm = Borrar()
+        Elige(frm.grdDoc, strAno & "000001")
+        Elige(frm.grdDoc, strAno & "000002")
+        Assert.Equal("00030", frm.txtPrv.Text)
+        Assert.Equal("", frm.lblPrv.Text)
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #28 en frmOrd_ManBorOrdCom.</summary>
+    <Fact>
+    Public Sub Borrar_registra_el_folio_impreso()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        Dim frm = Borrar()
+        Elige(frm.grdDoc, strAno & "000001")
+        modClave = strAno & "000999"
+        Imprime(frm.ImprimirToolStripButton, "aIns")
+        Assert.StartsWith("Reporte: Orden de Compra   000001,", Bitacora())
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #24: abierta tras la captura de órdenes, que deja modTip en 4.</summary>
+    <Fact>
+    Public Sub Borrar_abre_despues_de_la_captura_de_ordenes()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        modTip = 4
+        Dim frm = Borrar()
+        Assert.Equal({strAno & "000001"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aCve"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>frmOrd_ManModOrdCom: Consultar abre frmOrd_ConsultarOrdCom (modRep 15); un timer elige la orden e Insertar la trae.</summary>
+    Private Function Modificar(ByVal strClave As String) As frmOrd_ManModOrdCom
+        Dim frm As New frmOrd_ManModOrdCom
+        frm.Show()
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frmCon = Application.OpenForms.OfType(Of frmOrd_ConsultarOrdCom)().FirstOrDefault()
+                                 If frmCon Is Nothing Then Exit Sub
+                                 tmr.Stop()
+                                 Elige(frmCon.grdDoc, strClave)
+                                 frmCon.InsertarToolStripButton.PerformClick()
+                             End Sub
+        tmr.Start()
+        frm.ConsultarToolStripButton.PerformClick()
+        tmr.Dispose()
+        Return frm
+    End Function
+
+    ''' <summary>Hace clic en el renglón de la rejilla de renglones (el manejador toma la posición del ratón).</summary>
+    Private Shared Sub ClicRenglon(ByVal grd As DataGrid, ByVal intRen As Integer)
+        grd.CurrentRowIndex = intRen
+        Dim rec As Drawing.Rectangle = grd.GetCellBounds(intRen, 0)
+        Cursor.Position = grd.PointToScreen(New Drawing.Point(rec.X + 3, rec.Y + 3))
+        Application.DoEvents()
+        Evento(grd, "OnClick")
+    End Sub
+
+    <Fact>
+    Public Sub Modificar_cambia_encabezado_y_renglon()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100002", 4, 50, 0}, {"100002", 1, 5, 0})
+        Dim frm = Modificar(strAno & "000001")
+        Assert.Equal(15, modRep)
+        Assert.Equal("000001", frm.txtFac.Text)
+        Assert.Equal("ACEROS DEL NORTE", frm.lblPrv.Text)
+        frm.txtPrv.Text = "20" : Evento(frm.txtPrv, "OnLostFocus")
+        frm.chkFac.Checked = True
+        ClicRenglon(frm.grdCdx, 0)
+        Assert.Equal("4.0000", frm.txtCan.Text)
+        frm.txtCan.Text = "6" : frm.txtUni.Text = "50"
+        frm.btnGrabar.PerformClick()
+        frm.GuardarToolStripButton.PerformClick()
+        Dim dav As New DataView(New DataTable)
+        Using dap As New SqlDataAdapter("SELECT * FROM vwMoc WHERE aCve = '" & strAno & "000001' ORDER BY aCon", modstrcnnBDOpe)
+            dap.Fill(dav.Table)
+        End Using
+        Assert.Equal({"00020", "00020"}, Columna(dav, "aNum"))
+        Assert.Equal({"1", "1"}, Columna(dav, "aSfa"))
+        Assert.Equal({"6", "1"}, Columna(dav, "aCan").Select(Function(s) CDec(s).ToString("0")).ToArray)
+        Assert.Equal({"300", "5"}, Columna(dav, "aExt").Select(Function(s) CDec(s).ToString("0")).ToArray)
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    ''' <summary>GAPS §9 #28 en frmOrd_ManModOrdCom: Imprimir graba, imprime la orden (37) y registra su folio.</summary>
+    <Fact>
+    Public Sub Modificar_imprime_y_registra_el_folio()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100002", 4, 50, 0})
+        Dim frm = Modificar(strAno & "000001")
+        Assert.Equal("37:100002", Imprime(frm.ImprimirToolStripButton, "aIns"))
+        Assert.StartsWith("Reporte: Orden de Compra 000001,", Bitacora())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Modificar_orden_en_dolares_se_graba_en_pesos()
+        Orden(strAno & "000003", "00010", Today, "1", 20D, "1", {"100002", 3, 200, 0}, {"100002", 1, 40, 0})
+        Dim frm = Modificar(strAno & "000003")
+        Assert.True(frm.radD.Checked)
+        Assert.Equal({"10", "2"}, Columna(CType(frm.grdCdx.DataSource, DataView), "aUni").Select(Function(s) CDec(s).ToString("0")).ToArray)
+        ClicRenglon(frm.grdCdx, 0)
+        frm.txtCan.Text = "5" : frm.txtUni.Text = "10"
+        frm.btnGrabar.PerformClick()
+        frm.GuardarToolStripButton.PerformClick()
+        Dim dav As New DataView(New DataTable)
+        Using dap As New SqlDataAdapter("SELECT * FROM vwMoc ORDER BY aCon", modstrcnnBDOpe)
+            dap.Fill(dav.Table)
+        End Using
+        Assert.Equal({"5:200", "1:40"}, dav.Cast(Of DataRowView).Select(Function(r) CDec(r("aCan")).ToString("0") & ":" & CDec(r("aUni")).ToString("0")).ToArray)
+        Assert.Equal("1", Campo(strAno & "000003", "OpeOco_Mon"))
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Modificar_actualiza_el_status_de_todas_las_ordenes()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100002", 4, 50, 4})
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100002", 2, 10, 1})
+        Dim frm As New frmOrd_ManModOrdCom
+        frm.Show()
+        frm.StatusToolStripButton1.PerformClick()
+        Assert.Contains("2 órdenes de compra. " & vbCr & "1 órdenes de compra surtidas totalmente." & vbCr & "1 órdenes de compra pendientes", avi.Todos())
+        Assert.Equal("0", Campo(strAno & "000001", "OpeOco_Sfa"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Modificar_borra_un_renglon_y_agrega_otro()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100002", 4, 50, 0}, {"100002", 1, 5, 0})
+        Dim frm = Modificar(strAno & "000001")
+        ClicRenglon(frm.grdCdx, 0)
+        frm.btnBorrar.PerformClick()
+        frm.txtTipIns.Text = "1" : frm.txtIns.Text = "00002"
+        frm.txtCan.Text = "3" : frm.txtUni.Text = "7"
+        Evento(frm.txtCan, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        frm.GuardarToolStripButton.PerformClick()
+        Dim dav As New DataView(New DataTable)
+        Using dap As New SqlDataAdapter("SELECT * FROM vwMoc ORDER BY aCon", modstrcnnBDOpe)
+            dap.Fill(dav.Table)
+        End Using
+        Assert.Equal({"1:5", "3:7"}, dav.Cast(Of DataRowView).Select(Function(r) CDec(r("aCan")).ToString("0") & ":" & CDec(r("aUni")).ToString("0")).ToArray)
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+End Class
