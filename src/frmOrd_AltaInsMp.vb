@@ -10,16 +10,8 @@ Namespace SelraRix
 ''' política de compra) para asignar el del insumo.
 ''' </summary>
 Public Class frmOrd_AltaInsMp
-    Inherits System.Windows.Forms.Form
+    Inherits frmOrd_AltaCatalogo
 
-    Private components As System.ComponentModel.IContainer
-    Friend WithEvents ErrorProv As System.Windows.Forms.ErrorProvider
-    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
-    Friend WithEvents NuevoToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents GuardarToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ConsultarToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents PicLogo As System.Windows.Forms.PictureBox
-    Friend WithEvents lblModif As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
@@ -43,13 +35,6 @@ Public Class frmOrd_AltaInsMp
     Friend WithEvents cmnuGpo As System.Windows.Forms.ContextMenu
     Friend WithEvents mnuGpoPolCom As System.Windows.Forms.MenuItem
 
-    Private cnnBDOpe As New SqlConnection
-    Private cmdIns As New SqlCommand
-    Private darIns As SqlDataReader
-    Private strIns As String
-    Private strDatos As String
-    Private cmdDatos As New SqlCommand
-    Private bolExisteIns As Boolean
     Private decValor As Decimal
     Private cnnBDOpeIva As New SqlConnection
     Private cmdIva As New SqlCommand
@@ -57,28 +42,17 @@ Public Class frmOrd_AltaInsMp
     Private strIva As String
     Private bolExisteIva As Boolean
     Private strClaveIns As String
-    Private MsgErr(10) As String
 
     Public Sub New()
         InitializeComponent()
-    End Sub
-
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing AndAlso components IsNot Nothing Then
-            components.Dispose()
-        End If
-        MyBase.Dispose(disposing)
+        txtClave = txtIns : txtDatos = New TextBox() {txtDes, txtUco, txtCms1, txtTabIva, txtGpo, txtSel, txtUem, txtEmp}
+        strNombre = "Insumo"
+        strCat = "SELECT * FROM OpeIns WHERE OpeIns_Cve = @Clave"
+        strModif = "UPDATE OpeIns SET OpeIns_Des = @Des, OpeIns_Uco = @Uco, OpeIns_Pco = @Pco, OpeIns_Iva = @Iva, OpeIns_Gpo = @Gpo, OpeIns_Sel = @Sel, OpeIns_Uem = @Uem, OpeIns_Emp = @Emp, OpeIns_Tip = @Tip WHERE OpeIns_Cve = @Clave"
+        strAlta = "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva, OpeIns_Gpo, OpeIns_Sel, OpeIns_Uem, OpeIns_Emp, OpeIns_Tip) VALUES (@Clave, @Des, @Uco, @Pco, @Iva, @Gpo, @Sel, @Uem, @Emp, @Tip)"
     End Sub
 
     Private Sub InitializeComponent()
-        Me.components = New System.ComponentModel.Container
-        Me.ErrorProv = New System.Windows.Forms.ErrorProvider(Me.components)
-        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
-        Me.NuevoToolStripButton = New System.Windows.Forms.ToolStripButton("&Nuevo")
-        Me.GuardarToolStripButton = New System.Windows.Forms.ToolStripButton("&Guardar")
-        Me.ConsultarToolStripButton = New System.Windows.Forms.ToolStripButton("&Consultar")
-        Me.PicLogo = New System.Windows.Forms.PictureBox
-        Me.lblModif = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
@@ -101,12 +75,6 @@ Public Class frmOrd_AltaInsMp
         Me.txtSel = New System.Windows.Forms.TextBox
         Me.txtUem = New System.Windows.Forms.TextBox
         Me.txtEmp = New System.Windows.Forms.TextBox
-        Me.ErrorProv.ContainerControl = Me
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NuevoToolStripButton, Me.GuardarToolStripButton, Me.ConsultarToolStripButton})
-        Me.PicLogo.Location = New System.Drawing.Point(440, 30) : Me.PicLogo.Size = New System.Drawing.Size(64, 64)
-        Me.PicLogo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.lblModif.Location = New System.Drawing.Point(330, 40) : Me.lblModif.AutoSize = True
-        Me.lblModif.Text = "Modificación" : Me.lblModif.ForeColor = System.Drawing.Color.Red : Me.lblModif.Visible = False
         Me.Label1.Location = New System.Drawing.Point(12, 43) : Me.Label1.AutoSize = True : Me.Label1.Text = "Insumo"
         Me.txtTipIns.Location = New System.Drawing.Point(140, 40) : Me.txtTipIns.Size = New System.Drawing.Size(20, 20) : Me.txtTipIns.MaxLength = 1
         Me.Label10.Location = New System.Drawing.Point(230, 43) : Me.Label10.AutoSize = True : Me.Label10.Text = "(tipo 0, 1 o 3 y número)"
@@ -132,40 +100,14 @@ Public Class frmOrd_AltaInsMp
         Me.mnuGpoPolCom.Text = "&Consultar grupos"
         Me.cmnuGpo.MenuItems.Add(Me.mnuGpoPolCom)
         Me.txtGpo.ContextMenu = Me.cmnuGpo
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.ToolStrip1, Me.PicLogo, Me.lblModif, Me.Label1, Me.txtTipIns, Me.txtIns, Me.Label10, Me.Label2, Me.txtDes, Me.Label3, Me.txtUco, Me.Label4, Me.txtCms1, Me.Label5, Me.txtTabIva, Me.Label6, Me.txtGpo, Me.Label7, Me.txtSel, Me.Label8, Me.txtUem, Me.Label9, Me.txtEmp})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.txtTipIns, Me.txtIns, Me.Label10, Me.Label2, Me.txtDes, Me.Label3, Me.txtUco, Me.Label4, Me.txtCms1, Me.Label5, Me.txtTabIva, Me.Label6, Me.txtGpo, Me.Label7, Me.txtSel, Me.Label8, Me.txtUem, Me.Label9, Me.txtEmp})
         Me.ClientSize = New System.Drawing.Size(520, 323)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
-        Me.MaximizeBox = False
         Me.Name = "frmOrd_AltaInsMp"
         Me.Text = "Alta de insumos"
     End Sub
 
-    Private Sub frmOrd_AltaInsMp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Msg_Error()
-        Inicializar_camposTxt()
-        Dim objResize As New claseResizeForm
-        objResize.ResizeForm(Me, mWidht, mHeight)
-        Me.CenterToScreen()
-        Dim objLogo As New claseLogoSierra
-        objLogo.clase_ExhibeLogo()
-        Try
-            Me.PicLogo.Image = objLogo.clase_picLogo1c
-        Catch ex As Exception
-        End Try
-        Try
-            Me.Icon = objLogo.clase_icon
-        Catch ex As Exception
-        End Try
-        txtTipIns.Focus()
-    End Sub
-
-    Private Sub txtTipIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTipIns.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
-            e.Handled = True
-        ElseIf Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
-        Else
-            e.Handled = True
-        End If
+    Private Sub txtNumero_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTipIns.KeyPress, txtTabIva.KeyPress, txtGpo.KeyPress, txtSel.KeyPress
+        Tecla_numero(e)
     End Sub
 
     Private Sub txtTipIns_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTipIns.TextChanged
@@ -182,39 +124,8 @@ Public Class frmOrd_AltaInsMp
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtIns.Focus()
     End Sub
 
-    Private Sub txtIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIns.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
-            e.Handled = True
-        ElseIf Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
-        Else
-            e.Handled = True
-        End If
-    End Sub
-
-    Private Sub txtIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIns.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtDes.Focus()
-    End Sub
-
-    Private Sub txtIns_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIns.LostFocus
-        If Len(txtIns.Text) = 0 Or Len(txtTipIns.Text) = 0 Then Exit Sub
-        ' Rellena con ceros a la izquierda: "5" queda "00005".
-        txtIns.Text = StrDup(5 - Len(txtIns.Text), "0") & txtIns.Text
-        ErrorProv.SetError(txtIns, "")
-        Leer_Ins()
-        lblModif.Visible = bolExisteIns
-    End Sub
-
     Private Sub txtTexto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDes.KeyPress, txtUco.KeyPress, txtUem.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
-    End Sub
-
-    Private Sub txtClave_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTabIva.KeyPress, txtGpo.KeyPress, txtSel.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
-            e.Handled = True
-        ElseIf Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
-        Else
-            e.Handled = True
-        End If
     End Sub
 
     Private Sub txtTabIva_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTabIva.LostFocus
@@ -241,22 +152,8 @@ Public Class frmOrd_AltaInsMp
         End If
     End Sub
 
-    Private Sub txtCms1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCms1.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
-            e.Handled = True
-        ElseIf Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Or e.KeyChar = "." Then
-        Else
-            e.Handled = True
-        End If
-    End Sub
-
-    Private Sub txtImporte_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEmp.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
-            e.Handled = True
-        ElseIf Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Or e.KeyChar = "." Then
-        Else
-            e.Handled = True
-        End If
+    Private Sub txtImporte_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCms1.KeyPress, txtEmp.KeyPress
+        Tecla_importe(e)
     End Sub
 
     Private Sub txtCms1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCms1.LostFocus
@@ -267,175 +164,63 @@ Public Class frmOrd_AltaInsMp
         Try : txtEmp.Text = Format(CDec(txtEmp.Text), "##0.0000") : Catch ex As Exception : txtEmp.Text = Format(0, "##0.0000") : End Try
     End Sub
 
-    Private Sub txtDes_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDes.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtUco.Focus()
-        If e.KeyCode = Keys.Up Then txtIns.Focus()
+    Protected Overrides Function Campo_inicial() As TextBox
+        Return txtTipIns
+    End Function
+
+    Protected Overrides Function Clave() As String
+        Return strClaveIns
+    End Function
+
+    Protected Overrides Sub Salir_Clave()
+        If Len(txtTipIns.Text) = 0 Then Exit Sub
+        MyBase.Salir_Clave()
     End Sub
 
-    Private Sub txtUco_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUco.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtCms1.Focus()
-        If e.KeyCode = Keys.Up Then txtDes.Focus()
+    Protected Overrides Sub Leer_Clave()
+        ' La clave del insumo es el tipo seguido del número, sin separador.
+        strClaveIns = txtTipIns.Text & txtIns.Text
+        MyBase.Leer_Clave()
     End Sub
 
-    Private Sub txtCms1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCms1.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtTabIva.Focus()
-        If e.KeyCode = Keys.Up Then txtUco.Focus()
-    End Sub
-
-    Private Sub txtTabIva_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTabIva.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtGpo.Focus()
-        If e.KeyCode = Keys.Up Then txtCms1.Focus()
-    End Sub
-
-    Private Sub txtGpo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtGpo.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtSel.Focus()
-        If e.KeyCode = Keys.Up Then txtTabIva.Focus()
-    End Sub
-
-    Private Sub txtSel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSel.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtUem.Focus()
-        If e.KeyCode = Keys.Up Then txtGpo.Focus()
-    End Sub
-
-    Private Sub txtUem_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUem.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtEmp.Focus()
-        If e.KeyCode = Keys.Up Then txtSel.Focus()
-    End Sub
-
-    Private Sub txtEmp_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEmp.KeyDown
-        If e.KeyCode = Keys.Up Then txtUem.Focus()
-    End Sub
-
-    Private Sub NuevoToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NuevoToolStripButton.Click
-        Inicializar_camposTxt()
-        txtTipIns.Focus()
-    End Sub
-
-    Private Sub GuardarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuardarToolStripButton.Click
-        If ValidaCampos() = False Then Exit Sub
-        Grabar_Ins()
-        Inicializar_camposTxt()
-        txtTipIns.Focus()
-    End Sub
-
-    Private Sub ConsultarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConsultarToolStripButton.Click
+    Protected Overrides Function Consultar_Clave() As String
         modClaveIns = ""
         ' Sin tipo capturado se pasan todos los tipos (4) a la consulta.
         If Len(txtTipIns.Text) = 0 Then modTip = 4 Else modTip = CInt(Val(txtTipIns.Text))
         Dim frmB As New frmOrd_ConsultaInsumos
         frmB.ShowDialog()
-        If modClaveIns = "" Then
-            txtIns.Focus()
-        Else
-            ' La consulta regresa la clave completa: el primer carácter es el tipo.
-            txtTipIns.Text = Mid(modClaveIns, 1, 1) : txtIns.Text = Mid(modClaveIns, 2)
-            Leer_Ins()
-            lblModif.Visible = bolExisteIns
-            txtDes.Focus()
-        End If
+        If modClaveIns = "" Then Return ""
+        ' La consulta regresa la clave completa: el primer carácter es el tipo y el resto el número.
+        txtTipIns.Text = Mid(modClaveIns, 1, 1)
+        Return Mid(modClaveIns, 2)
+    End Function
+
+    Protected Overrides Sub Cargar_Datos(ByVal dar As SqlDataReader)
+        Cargar_Texto(txtDes, dar, 1)
+        Cargar_Texto(txtUco, dar, 2)
+        Cargar_Importe(txtCms1, dar, 4)
+        Cargar_Texto(txtTabIva, dar, 14)
+        Cargar_Texto(txtGpo, dar, 3)
+        Cargar_Texto(txtSel, dar, 5)
+        Cargar_Texto(txtUem, dar, 38)
+        Cargar_Importe(txtEmp, dar, 37)
     End Sub
 
-    Private Sub Leer_Ins()
-        ' La clave del insumo es el tipo seguido del número, sin separador.
-        strClaveIns = txtTipIns.Text & txtIns.Text
-        Try
-            bolExisteIns = False
-            txtDes.Text = "" : txtUco.Text = "" : txtCms1.Text = "" : txtTabIva.Text = "" : txtGpo.Text = "" : txtSel.Text = "" : txtUem.Text = "" : txtEmp.Text = ""
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
-            strIns = "SELECT * FROM OpeIns WHERE OpeIns_Cve = @Clave"
-            cmdIns = New SqlCommand(strIns, cnnBDOpe)
-            cmdIns.Parameters.AddWithValue("@Clave", strClaveIns)
-            darIns = cmdIns.ExecuteReader()
-            If darIns.HasRows Then
-                If darIns.Read Then
-                    Try
-                        txtDes.Text = darIns.GetString(1).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtUco.Text = darIns.GetString(2).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtCms1.Text = Format(darIns.GetDecimal(4), "##0.0000")
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtTabIva.Text = darIns.GetString(14).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtGpo.Text = darIns.GetString(3).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtSel.Text = darIns.GetString(5).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtUem.Text = darIns.GetString(38).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtEmp.Text = Format(darIns.GetDecimal(37), "##0.0000")
-                    Catch ex As Exception
-                    End Try
-                    bolExisteIns = True
-                End If
-            End If
-        Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
-        Finally
-            cmdIns.Dispose()
-            If darIns IsNot Nothing Then darIns.Close()
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
-        End Try
+    Protected Overrides Sub Parametros_Datos(ByVal cmd As SqlCommand)
+        cmd.Parameters.AddWithValue("@Tip", txtTipIns.Text)
+        cmd.Parameters.AddWithValue("@Des", txtDes.Text.Trim)
+        cmd.Parameters.AddWithValue("@Uco", txtUco.Text.Trim)
+        Try : decValor = CDec(txtCms1.Text) : Catch ex As Exception : decValor = 0 : End Try
+        cmd.Parameters.AddWithValue("@Pco", decValor)
+        cmd.Parameters.AddWithValue("@Iva", txtTabIva.Text.Trim)
+        cmd.Parameters.AddWithValue("@Gpo", txtGpo.Text.Trim)
+        cmd.Parameters.AddWithValue("@Sel", txtSel.Text.Trim)
+        cmd.Parameters.AddWithValue("@Uem", txtUem.Text.Trim)
+        Try : decValor = CDec(txtEmp.Text) : Catch ex As Exception : decValor = 0 : End Try
+        cmd.Parameters.AddWithValue("@Emp", decValor)
     End Sub
 
-    Private Sub Grabar_Ins()
-        Try
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
-            If bolExisteIns = True Then
-                strDatos = "UPDATE OpeIns SET OpeIns_Des = @Des, OpeIns_Uco = @Uco, OpeIns_Pco = @Pco, OpeIns_Iva = @Iva, OpeIns_Gpo = @Gpo, OpeIns_Sel = @Sel, OpeIns_Uem = @Uem, OpeIns_Emp = @Emp, OpeIns_Tip = @Tip WHERE OpeIns_Cve = @Clave"
-            Else
-                strDatos = "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva, OpeIns_Gpo, OpeIns_Sel, OpeIns_Uem, OpeIns_Emp, OpeIns_Tip) VALUES (@Clave, @Des, @Uco, @Pco, @Iva, @Gpo, @Sel, @Uem, @Emp, @Tip)"
-            End If
-            cmdDatos = New SqlCommand(strDatos, cnnBDOpe)
-            cmdDatos.Parameters.AddWithValue("@Clave", strClaveIns)
-            cmdDatos.Parameters.AddWithValue("@Tip", txtTipIns.Text)
-            cmdDatos.Parameters.AddWithValue("@Des", txtDes.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Uco", txtUco.Text.Trim)
-            Try : decValor = CDec(txtCms1.Text) : Catch ex As Exception : decValor = 0 : End Try
-            cmdDatos.Parameters.AddWithValue("@Pco", decValor)
-            cmdDatos.Parameters.AddWithValue("@Iva", txtTabIva.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Gpo", txtGpo.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Sel", txtSel.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Uem", txtUem.Text.Trim)
-            Try : decValor = CDec(txtEmp.Text) : Catch ex As Exception : decValor = 0 : End Try
-            cmdDatos.Parameters.AddWithValue("@Emp", decValor)
-            cmdDatos.ExecuteNonQuery()
-            If bolExisteIns = True Then
-                strTipo = "M"
-                strActividad = "Modificación: Insumo " & strClaveIns & " " & txtDes.Text.Trim
-            Else
-                strTipo = "A"
-                strActividad = "Alta: Insumo " & strClaveIns & " " & txtDes.Text.Trim
-            End If
-            Registra_seguridad()
-            Beep()
-        Catch ex As Exception
-            MessageBox.Show("Error al actualizar datos: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
-        Finally
-            cmdDatos.Dispose()
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
-        End Try
-    End Sub
-
-    Private Function ValidaCampos() As Boolean
+    Protected Overrides Function ValidaCampos() As Boolean
         Select Case txtTipIns.Text
             Case "0", "1", "3" : ErrorProv.SetError(txtTipIns, "")
             Case Else
@@ -444,22 +229,7 @@ Public Class frmOrd_AltaInsMp
                 txtTipIns.Focus()
                 Return False
         End Select
-        If Len(txtIns.Text.Trim) = 0 Then
-            Beep()
-            ErrorProv.SetError(txtIns, MsgErr(0))
-            txtIns.Focus()
-            Return False
-        Else
-            ErrorProv.SetError(txtIns, "")
-        End If
-        If Len(txtDes.Text.Trim) = 0 Then
-            Beep()
-            ErrorProv.SetError(txtDes, MsgErr(0))
-            txtDes.Focus()
-            Return False
-        Else
-            ErrorProv.SetError(txtDes, "")
-        End If
+        If MyBase.ValidaCampos() = False Then Return False
         If Len(txtTabIva.Text) = 0 Then txtTabIva.Text = "1"
         Leer_Iva()
         If bolExisteIva = False Then
@@ -495,31 +265,9 @@ Public Class frmOrd_AltaInsMp
         End Try
     End Sub
 
-    Private Sub Inicializar_camposTxt()
-        txtTipIns.Text = "" : txtIns.Text = "" : txtDes.Text = "" : txtUco.Text = "" : txtCms1.Text = "" : txtTabIva.Text = "" : txtGpo.Text = "" : txtSel.Text = "" : txtUem.Text = "" : txtEmp.Text = ""
-        bolExisteIns = False
-        lblModif.Visible = False
-        ErrorProv.SetError(txtTipIns, "")
-        ErrorProv.SetError(txtIns, "")
-        ErrorProv.SetError(txtDes, "")
-        ErrorProv.SetError(txtUco, "")
-        ErrorProv.SetError(txtCms1, "")
-        ErrorProv.SetError(txtTabIva, "")
-        ErrorProv.SetError(txtGpo, "")
-        ErrorProv.SetError(txtSel, "")
-        ErrorProv.SetError(txtUem, "")
-        ErrorProv.SetError(txtEmp, "")
-    End Sub
-
-    Private Sub Msg_Error()
-        MsgErr(0) = "Este campo requiere información"
-        MsgErr(1) = "No se permite la comilla"
-        MsgErr(2) = "Sólo números"
-        MsgErr(3) = "Sólo letras"
-        MsgErr(4) = "Seleccione una fecha"
-        MsgErr(5) = "Opción inválida"
-        MsgErr(6) = "No existe la clave de ciudad"
-        MsgErr(7) = "No existe la tabla de iva"
+    Protected Overrides Sub Inicializar_camposTxt()
+        txtTipIns.Text = "" : ErrorProv.SetError(txtTipIns, "")
+        MyBase.Inicializar_camposTxt()
     End Sub
 End Class
 End Namespace

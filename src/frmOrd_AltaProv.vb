@@ -7,16 +7,8 @@ Namespace SelraRix
 ''' el nombre se guarda tal como se escribe, con su marca.
 ''' </summary>
 Public Class frmOrd_AltaProv
-    Inherits System.Windows.Forms.Form
+    Inherits frmOrd_AltaCatalogo
 
-    Private components As System.ComponentModel.IContainer
-    Friend WithEvents ErrorProv As System.Windows.Forms.ErrorProvider
-    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
-    Friend WithEvents NuevoToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents GuardarToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ConsultarToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents PicLogo As System.Windows.Forms.PictureBox
-    Friend WithEvents lblModif As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
@@ -46,40 +38,23 @@ Public Class frmOrd_AltaProv
     Friend WithEvents txtCta2 As System.Windows.Forms.TextBox
     Friend WithEvents txtNomCta2 As System.Windows.Forms.TextBox
 
-    Private cnnBDOpe As New SqlConnection
-    Private cmdPrv As New SqlCommand
-    Private darPrv As SqlDataReader
-    Private strPrv As String
-    Private strDatos As String
-    Private cmdDatos As New SqlCommand
-    Private bolExistePrv As Boolean
     Private bolExisteCiu As Boolean
     Private cnnBDOpeCiu As New SqlConnection
     Private cmdCiudades As New SqlCommand
     Private darCiudades As SqlDataReader
     Private strCiudades As String
-    Private MsgErr(10) As String
 
     Public Sub New()
         InitializeComponent()
-    End Sub
-
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing AndAlso components IsNot Nothing Then
-            components.Dispose()
-        End If
-        MyBase.Dispose(disposing)
+        txtClave = txtPrv
+        txtDatos = New TextBox() {txtNom, txtRfc, txtDom, txtCol, txtCiu, txtCp, txtTel, txtEma, txtEma2, txtCta, txtNomCta, txtCta2, txtNomCta2}
+        strNombre = "Proveedor"
+        strCat = "SELECT * FROM OpePrv WHERE OpePrv_Cve = @Clave"
+        strModif = "UPDATE OpePrv SET OpePrv_Nom = @Nom, OpePrv_Rfc = @Rfc, OpePrv_Dom = @Dom, OpePrv_Col = @Col, OpePrv_Ciu = @Ciu, OpePrv_Cp = @Cp, OpePrv_Tel = @Tel, OpePrv_Ema = @Ema, OpePrv_Ema2 = @Ema2, OpePrv_Cta = @Cta, OpePrv_NomCta = @NomCta, OpePrv_Cta2 = @Cta2, OpePrv_NomCta2 = @NomCta2 WHERE OpePrv_Cve = @Clave"
+        strAlta = "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Rfc, OpePrv_Dom, OpePrv_Col, OpePrv_Ciu, OpePrv_Cp, OpePrv_Tel, OpePrv_Ema, OpePrv_Ema2, OpePrv_Cta, OpePrv_NomCta, OpePrv_Cta2, OpePrv_NomCta2) VALUES (@Clave, @Nom, @Rfc, @Dom, @Col, @Ciu, @Cp, @Tel, @Ema, @Ema2, @Cta, @NomCta, @Cta2, @NomCta2)"
     End Sub
 
     Private Sub InitializeComponent()
-        Me.components = New System.ComponentModel.Container
-        Me.ErrorProv = New System.Windows.Forms.ErrorProvider(Me.components)
-        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
-        Me.NuevoToolStripButton = New System.Windows.Forms.ToolStripButton("&Nuevo")
-        Me.GuardarToolStripButton = New System.Windows.Forms.ToolStripButton("&Guardar")
-        Me.ConsultarToolStripButton = New System.Windows.Forms.ToolStripButton("&Consultar")
-        Me.PicLogo = New System.Windows.Forms.PictureBox
-        Me.lblModif = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
@@ -108,12 +83,6 @@ Public Class frmOrd_AltaProv
         Me.txtNomCta = New System.Windows.Forms.TextBox
         Me.txtCta2 = New System.Windows.Forms.TextBox
         Me.txtNomCta2 = New System.Windows.Forms.TextBox
-        Me.ErrorProv.ContainerControl = Me
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NuevoToolStripButton, Me.GuardarToolStripButton, Me.ConsultarToolStripButton})
-        Me.PicLogo.Location = New System.Drawing.Point(440, 30) : Me.PicLogo.Size = New System.Drawing.Size(64, 64)
-        Me.PicLogo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.lblModif.Location = New System.Drawing.Point(330, 40) : Me.lblModif.AutoSize = True
-        Me.lblModif.Text = "Modificación" : Me.lblModif.ForeColor = System.Drawing.Color.Red : Me.lblModif.Visible = False
         Me.Label1.Location = New System.Drawing.Point(12, 43) : Me.Label1.AutoSize = True : Me.Label1.Text = "Proveedor"
         Me.txtPrv.Location = New System.Drawing.Point(140, 40) : Me.txtPrv.Size = New System.Drawing.Size(60, 20) : Me.txtPrv.MaxLength = 5
         Me.Label2.Location = New System.Drawing.Point(12, 73) : Me.Label2.AutoSize = True : Me.Label2.Text = "Nombre"
@@ -142,325 +111,18 @@ Public Class frmOrd_AltaProv
         Me.txtCta2.Location = New System.Drawing.Point(140, 400) : Me.txtCta2.Size = New System.Drawing.Size(172, 20) : Me.txtCta2.MaxLength = 19
         Me.Label14.Location = New System.Drawing.Point(12, 433) : Me.Label14.AutoSize = True : Me.Label14.Text = "Nombre de la cuenta 2"
         Me.txtNomCta2.Location = New System.Drawing.Point(140, 430) : Me.txtNomCta2.Size = New System.Drawing.Size(280, 20) : Me.txtNomCta2.MaxLength = 100
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.ToolStrip1, Me.PicLogo, Me.lblModif, Me.Label1, Me.txtPrv, Me.Label2, Me.txtNom, Me.Label3, Me.txtRfc, Me.Label4, Me.txtDom, Me.Label5, Me.txtCol, Me.Label6, Me.txtCiu, Me.Label7, Me.txtCp, Me.Label8, Me.txtTel, Me.Label9, Me.txtEma, Me.Label10, Me.txtEma2, Me.Label11, Me.txtCta, Me.Label12, Me.txtNomCta, Me.Label13, Me.txtCta2, Me.Label14, Me.txtNomCta2})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.txtPrv, Me.Label2, Me.txtNom, Me.Label3, Me.txtRfc, Me.Label4, Me.txtDom, Me.Label5, Me.txtCol, Me.Label6, Me.txtCiu, Me.Label7, Me.txtCp, Me.Label8, Me.txtTel, Me.Label9, Me.txtEma, Me.Label10, Me.txtEma2, Me.Label11, Me.txtCta, Me.Label12, Me.txtNomCta, Me.Label13, Me.txtCta2, Me.Label14, Me.txtNomCta2})
         Me.ClientSize = New System.Drawing.Size(520, 473)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
-        Me.MaximizeBox = False
         Me.Name = "frmOrd_AltaProv"
         Me.Text = "Alta de proveedores"
-    End Sub
-
-    Private Sub frmOrd_AltaProv_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Msg_Error()
-        Inicializar_camposTxt()
-        Dim objResize As New claseResizeForm
-        objResize.ResizeForm(Me, mWidht, mHeight)
-        Me.CenterToScreen()
-        Dim objLogo As New claseLogoSierra
-        objLogo.clase_ExhibeLogo()
-        Try
-            Me.PicLogo.Image = objLogo.clase_picLogo1c
-        Catch ex As Exception
-        End Try
-        Try
-            Me.Icon = objLogo.clase_icon
-        Catch ex As Exception
-        End Try
-        txtPrv.Focus()
-    End Sub
-
-    Private Sub txtPrv_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPrv.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
-            e.Handled = True
-        ElseIf Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
-        Else
-            e.Handled = True
-        End If
-    End Sub
-
-    Private Sub txtPrv_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPrv.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtNom.Focus()
-    End Sub
-
-    Private Sub txtPrv_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrv.LostFocus
-        If Len(txtPrv.Text) = 0 Then Exit Sub
-        ' Rellena con ceros a la izquierda: "5" queda "00005".
-        txtPrv.Text = StrDup(5 - Len(txtPrv.Text), "0") & txtPrv.Text
-        ErrorProv.SetError(txtPrv, "")
-        Leer_Prv()
-        lblModif.Visible = bolExistePrv
     End Sub
 
     Private Sub txtTexto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNom.KeyPress, txtRfc.KeyPress, txtDom.KeyPress, txtCol.KeyPress, txtCp.KeyPress, txtTel.KeyPress, txtEma.KeyPress, txtEma2.KeyPress, txtCta.KeyPress, txtNomCta.KeyPress, txtCta2.KeyPress, txtNomCta2.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
     End Sub
 
-    Private Sub txtNom_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNom.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtRfc.Focus()
-        If e.KeyCode = Keys.Up Then txtPrv.Focus()
-    End Sub
-
-    Private Sub txtRfc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRfc.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtDom.Focus()
-        If e.KeyCode = Keys.Up Then txtNom.Focus()
-    End Sub
-
-    Private Sub txtDom_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDom.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtCol.Focus()
-        If e.KeyCode = Keys.Up Then txtRfc.Focus()
-    End Sub
-
-    Private Sub txtCol_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCol.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtCiu.Focus()
-        If e.KeyCode = Keys.Up Then txtDom.Focus()
-    End Sub
-
-    Private Sub txtCiu_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCiu.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtCp.Focus()
-        If e.KeyCode = Keys.Up Then txtCol.Focus()
-    End Sub
-
-    Private Sub txtCp_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCp.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtTel.Focus()
-        If e.KeyCode = Keys.Up Then txtCiu.Focus()
-    End Sub
-
-    Private Sub txtTel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTel.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtEma.Focus()
-        If e.KeyCode = Keys.Up Then txtCp.Focus()
-    End Sub
-
-    Private Sub txtEma_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEma.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtEma2.Focus()
-        If e.KeyCode = Keys.Up Then txtTel.Focus()
-    End Sub
-
-    Private Sub txtEma2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEma2.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtCta.Focus()
-        If e.KeyCode = Keys.Up Then txtEma.Focus()
-    End Sub
-
-    Private Sub txtCta_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCta.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtNomCta.Focus()
-        If e.KeyCode = Keys.Up Then txtEma2.Focus()
-    End Sub
-
-    Private Sub txtNomCta_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNomCta.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtCta2.Focus()
-        If e.KeyCode = Keys.Up Then txtCta.Focus()
-    End Sub
-
-    Private Sub txtCta2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCta2.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtNomCta2.Focus()
-        If e.KeyCode = Keys.Up Then txtNomCta.Focus()
-    End Sub
-
-    Private Sub txtNomCta2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNomCta2.KeyDown
-        If e.KeyCode = Keys.Up Then txtCta2.Focus()
-    End Sub
-
-    Private Sub NuevoToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NuevoToolStripButton.Click
-        Inicializar_camposTxt()
-        txtPrv.Focus()
-    End Sub
-
-    Private Sub GuardarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuardarToolStripButton.Click
-        If ValidaCampos() = False Then Exit Sub
-        Grabar_Prv()
-        Inicializar_camposTxt()
-        txtPrv.Focus()
-    End Sub
-
-    Private Sub ConsultarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConsultarToolStripButton.Click
-        modClavePrv = ""
-        Dim frmB As New frmOrd_ConsultaProveedores
-        frmB.ShowDialog()
-        If modClavePrv = "" Then
-            txtPrv.Focus()
-        Else
-            txtPrv.Text = modClavePrv
-            Leer_Prv()
-            lblModif.Visible = bolExistePrv
-            txtNom.Focus()
-        End If
-    End Sub
-
-    Private Sub Leer_Prv()
-        Try
-            bolExistePrv = False
-            txtNom.Text = "" : txtRfc.Text = "" : txtDom.Text = "" : txtCol.Text = "" : txtCiu.Text = "" : txtCp.Text = "" : txtTel.Text = "" : txtEma.Text = "" : txtEma2.Text = "" : txtCta.Text = "" : txtNomCta.Text = "" : txtCta2.Text = "" : txtNomCta2.Text = ""
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
-            strPrv = "SELECT * FROM OpePrv WHERE OpePrv_Cve = @Clave"
-            cmdPrv = New SqlCommand(strPrv, cnnBDOpe)
-            cmdPrv.Parameters.AddWithValue("@Clave", txtPrv.Text)
-            darPrv = cmdPrv.ExecuteReader()
-            If darPrv.HasRows Then
-                If darPrv.Read Then
-                    Try
-                        txtNom.Text = darPrv.GetString(2).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtRfc.Text = darPrv.GetString(1).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtDom.Text = darPrv.GetString(3).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtCol.Text = darPrv.GetString(4).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtCiu.Text = darPrv.GetString(5).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtCp.Text = darPrv.GetString(6).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtTel.Text = darPrv.GetString(7).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtEma.Text = darPrv.GetString(9).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtEma2.Text = darPrv.GetString(28).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtCta.Text = darPrv.GetString(16).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtNomCta.Text = darPrv.GetString(17).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtCta2.Text = darPrv.GetString(18).Trim
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        txtNomCta2.Text = darPrv.GetString(19).Trim
-                    Catch ex As Exception
-                    End Try
-                    bolExistePrv = True
-                End If
-            End If
-        Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
-        Finally
-            cmdPrv.Dispose()
-            If darPrv IsNot Nothing Then darPrv.Close()
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
-        End Try
-    End Sub
-
-    Private Sub Grabar_Prv()
-        Try
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
-            If bolExistePrv = True Then
-                strDatos = "UPDATE OpePrv SET OpePrv_Nom = @Nom, OpePrv_Rfc = @Rfc, OpePrv_Dom = @Dom, OpePrv_Col = @Col, OpePrv_Ciu = @Ciu, OpePrv_Cp = @Cp, OpePrv_Tel = @Tel, OpePrv_Ema = @Ema, OpePrv_Ema2 = @Ema2, OpePrv_Cta = @Cta, OpePrv_NomCta = @NomCta, OpePrv_Cta2 = @Cta2, OpePrv_NomCta2 = @NomCta2 WHERE OpePrv_Cve = @Clave"
-            Else
-                strDatos = "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Rfc, OpePrv_Dom, OpePrv_Col, OpePrv_Ciu, OpePrv_Cp, OpePrv_Tel, OpePrv_Ema, OpePrv_Ema2, OpePrv_Cta, OpePrv_NomCta, OpePrv_Cta2, OpePrv_NomCta2) VALUES (@Clave, @Nom, @Rfc, @Dom, @Col, @Ciu, @Cp, @Tel, @Ema, @Ema2, @Cta, @NomCta, @Cta2, @NomCta2)"
-            End If
-            cmdDatos = New SqlCommand(strDatos, cnnBDOpe)
-            cmdDatos.Parameters.AddWithValue("@Clave", txtPrv.Text)
-            cmdDatos.Parameters.AddWithValue("@Nom", txtNom.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Rfc", txtRfc.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Dom", txtDom.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Col", txtCol.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Ciu", txtCiu.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Cp", txtCp.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Tel", txtTel.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Ema", txtEma.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Ema2", txtEma2.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Cta", txtCta.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@NomCta", txtNomCta.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@Cta2", txtCta2.Text.Trim)
-            cmdDatos.Parameters.AddWithValue("@NomCta2", txtNomCta2.Text.Trim)
-            cmdDatos.ExecuteNonQuery()
-            If bolExistePrv = True Then
-                strTipo = "M"
-                strActividad = "Modificación: Proveedor " & txtPrv.Text & " " & txtNom.Text.Trim
-            Else
-                strTipo = "A"
-                strActividad = "Alta: Proveedor " & txtPrv.Text & " " & txtNom.Text.Trim
-            End If
-            Registra_seguridad()
-            Beep()
-        Catch ex As Exception
-            MessageBox.Show("Error al actualizar datos: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
-        Finally
-            cmdDatos.Dispose()
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
-        End Try
-    End Sub
-
-    Private Function ValidaCampos() As Boolean
-        If Len(txtPrv.Text.Trim) = 0 Then
-            Beep()
-            ErrorProv.SetError(txtPrv, MsgErr(0))
-            txtPrv.Focus()
-            Return False
-        Else
-            ErrorProv.SetError(txtPrv, "")
-        End If
-        If Len(txtNom.Text.Trim) = 0 Then
-            Beep()
-            ErrorProv.SetError(txtNom, MsgErr(0))
-            txtNom.Focus()
-            Return False
-        Else
-            ErrorProv.SetError(txtNom, "")
-        End If
-        Leer_Ciudad()
-        If bolExisteCiu = False Then
-            Beep()
-            ErrorProv.SetError(txtCiu, MsgErr(6))
-            txtCiu.Focus()
-            Return False
-        Else
-            ErrorProv.SetError(txtCiu, "")
-        End If
-        Return True
-    End Function
-
-    Private Sub Inicializar_camposTxt()
-        txtPrv.Text = "" : txtNom.Text = "" : txtRfc.Text = "" : txtDom.Text = "" : txtCol.Text = "" : txtCiu.Text = "" : txtCp.Text = "" : txtTel.Text = "" : txtEma.Text = "" : txtEma2.Text = "" : txtCta.Text = "" : txtNomCta.Text = "" : txtCta2.Text = "" : txtNomCta2.Text = ""
-        bolExistePrv = False
-        lblModif.Visible = False
-        ErrorProv.SetError(txtPrv, "")
-        ErrorProv.SetError(txtNom, "")
-        ErrorProv.SetError(txtRfc, "")
-        ErrorProv.SetError(txtDom, "")
-        ErrorProv.SetError(txtCol, "")
-        ErrorProv.SetError(txtCiu, "")
-        ErrorProv.SetError(txtCp, "")
-        ErrorProv.SetError(txtTel, "")
-        ErrorProv.SetError(txtEma, "")
-        ErrorProv.SetError(txtEma2, "")
-        ErrorProv.SetError(txtCta, "")
-        ErrorProv.SetError(txtNomCta, "")
-        ErrorProv.SetError(txtCta2, "")
-        ErrorProv.SetError(txtNomCta2, "")
-    End Sub
-
     Private Sub txtCiu_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCiu.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
-            e.Handled = True
-        ElseIf Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
-        Else
-            e.Handled = True
-        End If
+        Tecla_numero(e)
     End Sub
 
     Private Sub txtCiu_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCiu.LostFocus
@@ -492,15 +154,57 @@ Public Class frmOrd_AltaProv
         End Try
     End Sub
 
-    Private Sub Msg_Error()
-        MsgErr(0) = "Este campo requiere información"
-        MsgErr(1) = "No se permite la comilla"
-        MsgErr(2) = "Sólo números"
-        MsgErr(3) = "Sólo letras"
-        MsgErr(4) = "Seleccione una fecha"
-        MsgErr(5) = "Opción inválida"
-        MsgErr(6) = "No existe la clave de ciudad"
-        MsgErr(7) = "No existe la tabla de iva"
+    Protected Overrides Function Consultar_Clave() As String
+        modClavePrv = ""
+        Dim frmB As New frmOrd_ConsultaProveedores
+        frmB.ShowDialog()
+        Return modClavePrv
+    End Function
+
+    Protected Overrides Sub Cargar_Datos(ByVal dar As SqlDataReader)
+        Cargar_Texto(txtNom, dar, 2)
+        Cargar_Texto(txtRfc, dar, 1)
+        Cargar_Texto(txtDom, dar, 3)
+        Cargar_Texto(txtCol, dar, 4)
+        Cargar_Texto(txtCiu, dar, 5)
+        Cargar_Texto(txtCp, dar, 6)
+        Cargar_Texto(txtTel, dar, 7)
+        Cargar_Texto(txtEma, dar, 9)
+        Cargar_Texto(txtEma2, dar, 28)
+        Cargar_Texto(txtCta, dar, 16)
+        Cargar_Texto(txtNomCta, dar, 17)
+        Cargar_Texto(txtCta2, dar, 18)
+        Cargar_Texto(txtNomCta2, dar, 19)
     End Sub
+
+    Protected Overrides Sub Parametros_Datos(ByVal cmd As SqlCommand)
+        cmd.Parameters.AddWithValue("@Nom", txtNom.Text.Trim)
+        cmd.Parameters.AddWithValue("@Rfc", txtRfc.Text.Trim)
+        cmd.Parameters.AddWithValue("@Dom", txtDom.Text.Trim)
+        cmd.Parameters.AddWithValue("@Col", txtCol.Text.Trim)
+        cmd.Parameters.AddWithValue("@Ciu", txtCiu.Text.Trim)
+        cmd.Parameters.AddWithValue("@Cp", txtCp.Text.Trim)
+        cmd.Parameters.AddWithValue("@Tel", txtTel.Text.Trim)
+        cmd.Parameters.AddWithValue("@Ema", txtEma.Text.Trim)
+        cmd.Parameters.AddWithValue("@Ema2", txtEma2.Text.Trim)
+        cmd.Parameters.AddWithValue("@Cta", txtCta.Text.Trim)
+        cmd.Parameters.AddWithValue("@NomCta", txtNomCta.Text.Trim)
+        cmd.Parameters.AddWithValue("@Cta2", txtCta2.Text.Trim)
+        cmd.Parameters.AddWithValue("@NomCta2", txtNomCta2.Text.Trim)
+    End Sub
+
+    Protected Overrides Function ValidaCampos() As Boolean
+        If MyBase.ValidaCampos() = False Then Return False
+        Leer_Ciudad()
+        If bolExisteCiu = False Then
+            Beep()
+            ErrorProv.SetError(txtCiu, MsgErr(6))
+            txtCiu.Focus()
+            Return False
+        Else
+            ErrorProv.SetError(txtCiu, "")
+        End If
+        Return True
+    End Function
 End Class
 End Namespace
