@@ -1,0 +1,181 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports SelraRix
+
+''' <summary>
+''' El concurso de punta a punta por sus pantallas (captura de insumos, proveedores, cotizaciones,
+''' comparativo, borrado), como las abre el menú, sobre el catálogo de la licencia 000021.
+''' </summary>
+Public Class ConcursoFlujoTests
+    Private ReadOnly strAno As String
+
+    Public Sub New()
+        Entorno.Preparar("000021")
+        strAno = modAno
+        modStaRep = 0 : modRep = 0 : ModBan = 0 : modTca = 1
+        modMesOpe = CStr(Today.Month)
+        ' Banderas de OpePrm: iva por insumo (3) y precio capturado (8).
+        modVecCom = "001" & "0000" & "1" & StrDup(242, "0")
+        modVecFac = StrDup(250, "0")
+        For Each strTabla In {"OpeMoc", "OpeOco", "OpePco", "OpeMco", "OpeCon", "OpeMct", "OpeCot", "OpeIns", "OpePrv", "OpeCiu", "OpeIva", "OpeEnv"}
+            Ejecuta("DELETE FROM " & strTabla)
+        Next
+        Ejecuta("UPDATE OpeFol SET OpeFol_Con = 0, OpeFol_Oco = 0")
+        Ejecuta("INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por) VALUES ('1', 16)")
+        Ejecuta("INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0001', 'MONTERREY')")
+        Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu, OpePrv_Ema) VALUES ('00010', 'ACEROS SA', '0001', 'ventas@aceros.test')")
+        Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu, OpePrv_Ema) VALUES ('00020', 'FIERROS SA', '0001', 'ventas@fierros.test')")
+        Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva) VALUES ('100001', 'TORNILLO', 'PZA', 9, '1')")
+        Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva) VALUES ('100002', 'TUERCA', 'PZA', 11, '1')")
+    End Sub
+
+    Private Sub Ejecuta(ByVal strSql As String, ParamArray objValores() As Object)
+        Using cnn As New SqlConnection(modstrcnnBDOpe)
+            cnn.Open()
+            Dim cmd As New SqlCommand(strSql, cnn)
+            For intI = 0 To objValores.Length - 1
+                cmd.Parameters.AddWithValue("@p" & intI, objValores(intI))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>Renglones del SQL como textos "col1 col2 ..." (decimales sin ceros de sobra).</summary>
+    Private Function Filas(ByVal strSql As String, ParamArray objValores() As Object) As String()
+        Using cnn As New SqlConnection(modstrcnnBDOpe)
+            Dim dap As New SqlDataAdapter(strSql, cnn)
+            For intI = 0 To objValores.Length - 1
+                dap.SelectCommand.Parameters.AddWithValue("@p" & intI, objValores(intI))
+            Next
+            Dim tab As New DataTable
+            dap.Fill(tab)
+            Return tab.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0.##"), If(IsDBNull(o), "NULL", o.ToString.Trim))))).ToArray
+        End Using
+    End Function
+
+    Private Shared Sub Tecla(ByVal ctl As Control, ByVal tecla As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(tecla)})
+    End Sub
+
+    ''' <summary>Escribe en el campo y oprime Enter.</summary>
+    Private Shared Sub Captura(ByVal ctl As Control, ByVal strTexto As String)
+        ctl.Text = strTexto
+        Tecla(ctl, Keys.Enter)
+    End Sub
+
+    ''' <summary>Lleva la rejilla al renglón (por su CurrencyManager, como el ratón) y le hace clic.</summary>
+    Private Shared Sub Clic(ByVal grd As DataGrid, ByVal intRen As Integer)
+        ' En Mono, una excepción dentro del setter de CurrentCell (al agregar renglones desde el código)
+        ' deja la rejilla "atorada" y ya no sigue a su CurrencyManager; se libera como lo haría al volver.
+        GetType(DataGrid).GetField("setting_current_cell", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(grd, False)
+        grd.BindingContext(grd.DataSource, grd.DataMember).Position = intRen
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grd, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Pulsa el botón y, en el diálogo de tipo T que abre, hace accion (que lo cierra).</summary>
+    Private Shared Sub EnDialogo(Of T As Form)(ByVal btn As Object, ByVal accion As Action(Of T))
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As Form In Application.OpenForms
+                                     If TypeOf frm Is T Then
+                                         tmr.Stop()
+                                         accion(CType(frm, T))
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        If TypeOf btn Is ToolStripItem Then CType(btn, ToolStripItem).PerformClick() Else CType(btn, MenuItem).PerformClick()
+        tmr.Dispose()
+    End Sub
+
+    ''' <summary>Imprime con el botón y cierra frmOrd_ImpReportes; regresa la columna dada de modDataView.</summary>
+    Private Shared Function Imprimir(ByVal btn As ToolStripItem, ByVal strCol As String) As String()
+        EnDialogo(Of frmOrd_ImpReportes)(btn, Sub(f) f.Close())
+        Return modDataView.Cast(Of DataRowView).Select(Function(r) r(strCol).ToString.Trim).ToArray
+    End Function
+
+    Private Shared Function UltimaBitacora(ByVal strInicio As String) As String
+        Return CStr(Entorno.Consulta(modstrCnnBDSEG, "SELECT TOP 1 SegBitacora_Act FROM SegBitacora WHERE SegBitacora_Act LIKE '" & strInicio & "%' ORDER BY SegBitacora_Con DESC")).Trim
+    End Function
+
+    ''' <summary>Captura un renglón en la pantalla de concurso: tipo, insumo, cantidad, precio.</summary>
+    Private Shared Sub Renglon(ByVal frm As frmOrd_AltaConcursoIns, ByVal strIns As String, ByVal strCan As String, ByVal strUni As String)
+        frm.txtTipIns.Text = Mid(strIns, 1, 1)
+        frm.txtIns.Text = Mid(strIns, 2)
+        Captura(frm.txtCan, strCan)
+        Captura(frm.txtUni, strUni)
+    End Sub
+
+    Private Shared Sub Elige_Concurso(ByVal frm As frmOrd_AltaConcursoIns, ByVal strFolio As String)
+        EnDialogo(Of frmOrd_ConsultarConcursos)(frm.ConsultarToolStripButton, Sub(f)
+                                                                                   f.txtFactura.Text = strFolio
+                                                                                   f.InsertarToolStripButton.PerformClick()
+                                                                               End Sub)
+    End Sub
+
+    ''' <summary>Abre la cotización del proveedor en el concurso (como el menú: sin globales).</summary>
+    Private Shared Function Cotizacion(ByVal strConc As String, ByVal strPrv As String) As frmOrd_AltaCotiza
+        Dim frm As New frmOrd_AltaCotiza
+        frm.Show()
+        Captura(frm.txtConc, strConc)
+        Captura(frm.txtPrv, strPrv)
+        frm.txtCot.Text = "C-" & strPrv
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub Concurso_completo_por_sus_pantallas_genera_una_orden_por_proveedor()
+        ' Altas › Concurso › Insumos: dos renglones, folio de sp_FolioCon.
+        Dim frmIns As New frmOrd_AltaConcursoIns
+        frmIns.Show()
+        Assert.Equal("000001", frmIns.txtFac.Text)
+        Renglon(frmIns, "100001", "10", "10")
+        Renglon(frmIns, "100002", "5", "10")
+        frmIns.GuardarToolStripButton.PerformClick()
+        frmIns.Close()
+        Assert.Equal({strAno & "000001"}, Filas("SELECT OpeCon_Cve FROM OpeCon"))
+        Assert.Equal({"100001 10 TORNILLO", "100002 5 TUERCA"}, Filas("SELECT OpeMco_Ins, OpeMco_Can, OpeMco_Txt FROM OpeMco WHERE OpeMco_Cve = @p0 ORDER BY OpeMco_Ins", strAno & "000001"))
+
+        ' Altas › Concurso › Proveedores.
+        Dim frmPrv As New frmOrd_AltaConcursoPrv
+        frmPrv.Show()
+        frmPrv.txtConc.Text = "1"
+        frmPrv.txtPrv(1).Text = "10"
+        frmPrv.txtPrv(2).Text = "20"
+        frmPrv.GrabarToolStripButton.PerformClick()
+        frmPrv.Close()
+
+        ' Altas › Concurso › Cotizaciones: 00010 carga el concurso y cambia sus precios a 8 y 12.
+        Dim frmCot = Cotizacion("1", "10")
+        frmCot.mnuCarConc.PerformClick()
+        Clic(frmCot.grdCdx, 0) : frmCot.txtUni.Text = "8" : frmCot.btnGrabar.PerformClick()
+        Clic(frmCot.grdCdx, 1)
+        Assert.Equal("1 11.0000", frmCot.grdCdx.CurrentRowIndex & " " & frmCot.txtUni.Text)
+        frmCot.txtUni.Text = "12" : frmCot.btnGrabar.PerformClick()
+        frmCot.GuardarToolStripButton.PerformClick()
+        frmCot.Close()
+        ' 00020 carga el concurso con los precios de lista (9 y 11) e imprime su cotización (15).
+        frmCot = Cotizacion("1", "20")
+        frmCot.mnuCarConc.PerformClick()
+        Assert.Equal({"00020"}, Imprimir(frmCot.ImprimirToolStripButton, "aNum").Distinct.ToArray)
+        Assert.Equal(15, modRep)
+        Assert.Equal(4, Imprimir(frmCot.ImprimirTodasToolStripButton1, "aIns").Length)
+        Assert.Equal(14, modRep)
+        frmCot.Close()
+        Assert.Equal({"00010 100001 8", "00010 100002 12", "00020 100001 9", "00020 100002 11"}, Filas("SELECT OpeCot_Prv, OpeMct_Ins, OpeMct_Uni FROM OpeCot INNER JOIN OpeMct ON OpeMct_Cve = OpeCot_CveCot ORDER BY OpeCot_Prv, OpeMct_Ins"))
+
+        ' Reportes › Comparativo de precios, Generar: una orden por proveedor con sus renglones más baratos.
+        modStaRep = 1 : ModBan = 0
+        Dim frmCmp As New frmOrd_ConsultarComparativo
+        frmCmp.Show()
+        frmCmp.txtAge.Text = "0001"
+        frmCmp.chkImp.Checked = False
+        Using avi As New Avisos
+            frmCmp.GenerarToolStripButton.PerformClick()
+        End Using
+        frmCmp.Close()
+        Assert.Equal({"00010 100001 8", "00020 100002 11"}, Filas("SELECT OpeOco_Num, OpeMoc_Ins, OpeMoc_Uni FROM OpeOco INNER JOIN OpeMoc ON OpeMoc_Cve = OpeOco_Cve WHERE OpeOco_Conc = @p0 ORDER BY OpeOco_Num", strAno & "000001"))
+        Assert.Equal({strAno & "000001", strAno & "000002"}, Filas("SELECT OpeOco_Cve FROM OpeOco ORDER BY OpeOco_Cve"))
+    End Sub
+End Class
