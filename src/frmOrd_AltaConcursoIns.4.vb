@@ -466,7 +466,7 @@ Partial Public Class frmOrd_AltaConcursoIns
     End Sub
 
     Private Sub Finalizar_grabar()
-        Call Inicializar_Campos() : Call Exhibe_Parametros()
+        Call Inicializar_Campos() : Call Exhibe_Parametros() : bolExisteDoc = False
         btnBorrar.Visible = False : btnGrabar.Visible = False : btnLimpiar.Visible = False
         strClaveConc = StrDup(10, "0") : Call Leer_Cdx()
         If davCdx.Count > 0 Then Call ActivarInactivar_Grabar(True) Else Call ActivarInactivar_Grabar(False)

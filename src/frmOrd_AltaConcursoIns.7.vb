@@ -289,24 +289,21 @@ Partial Public Class frmOrd_AltaConcursoIns
         modStaRei = "" 'Concurso al contado 'Status de REINTDA
         modRep = 10 'Concurso normal
         modClavePol = ""
-        ' The folio is padded to six digits after the year, for example folio 42 gives year &
-        ' "000042". This matches the six characters read back with Mid(modClave, 5, 6).
-        strClave = modAno & StrDup(6 - Len(intFolio.ToString), "0") & intFolio.ToString
-        'Se ajusto el modo original para que considerara el año
+        ' strClave is the key Grabar_Doc just saved (new folio or the tender being modified).
         Carga_RegsFactura() 'Crear Tabla para Crystal
         ' The report reads rows from the global DataView filled by Carga_RegsFactura.
         modDataView = davCdxIns 'Asigna a la global el DataView utilizado para reporte
         modClavePol = ""
         Dim frmX As New frmOrd_ImpReportes
         frmX.ShowDialog()
+        ' Each print is logged for audit with type "R", with the folio and date shown before the reset.
+        strActividad = "Reporte: Concurso " & txtFac.Text.Trim & ", " & dtpFec.Value.ToShortDateString
         ' The form resets only after the report window closes.
         Finalizar_grabar()
         Inicializar_Totales() 'Inicializa los renglones
         Inicializar_Concurso()
         Cursor.Current = Cursors.Default
-        ' Each print is logged for audit with type "R".
         strTipo = "R"
-        strActividad = "Reporte: Concurso " & txtFac.Text.Trim & ", " & dtpFec.Value.ToShortDateString
         Registra_seguridad()
     End Sub
 

@@ -226,7 +226,7 @@ Partial Public Class frmOrd_AltaCotiza
                 drvNuevoCdx = davCdx.AddNew()
                 drvNuevoCdx.BeginEdit()
                 drvNuevoCdx("aIns") = strClaveIns.Trim
-                drvNuevoCdx("aDes") = lblIns.Text.Trim
+                drvNuevoCdx("aTxt") = lblIns.Text.Trim
                 drvNuevoCdx("aCan") = decCan
                 drvNuevoCdx("aUco") = lblUni.Text.Trim
                 drvNuevoCdx("aUni") = decUni
@@ -240,7 +240,7 @@ Partial Public Class frmOrd_AltaCotiza
         Else
             Try
                 davCdx(grdCdx.CurrentRowIndex).Item("aIns") = strClaveIns.Trim
-                davCdx(grdCdx.CurrentRowIndex).Item("aDes") = lblIns.Text.Trim
+                davCdx(grdCdx.CurrentRowIndex).Item("aTxt") = lblIns.Text.Trim
                 davCdx(grdCdx.CurrentRowIndex).Item("aCan") = decCan
                 davCdx(grdCdx.CurrentRowIndex).Item("aUco") = lblUni.Text.Trim
                 davCdx(grdCdx.CurrentRowIndex).Item("aUni") = decUni

@@ -160,6 +160,7 @@ Partial Public Class frmOrd_AltaCotiza
                 drwCdx("aUni") = decUni 'Precio unitario
                 drwCdx("aExt") = decExt 'Precio extendido
                 drwCdx("aTiv") = strTiv 'Tipo IVA
+                Definir_DecIvaIns() : drwCdx("aIva") = (decExt * decIvaIns) / 100 'IVA del renglón
                 drwCdx.EndEdit()
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString)

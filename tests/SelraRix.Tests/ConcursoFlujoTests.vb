@@ -178,4 +178,68 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"00010 100001 8", "00020 100002 11"}, Filas("SELECT OpeOco_Num, OpeMoc_Ins, OpeMoc_Uni FROM OpeOco INNER JOIN OpeMoc ON OpeMoc_Cve = OpeOco_Cve WHERE OpeOco_Conc = @p0 ORDER BY OpeOco_Num", strAno & "000001"))
         Assert.Equal({strAno & "000001", strAno & "000002"}, Filas("SELECT OpeOco_Cve FROM OpeOco ORDER BY OpeOco_Cve"))
     End Sub
+    ''' <summary>Da de alta por la pantalla el concurso 000001 con un renglón y lo deja consultado (Consultar).</summary>
+    Private Function Concurso_consultado() As frmOrd_AltaConcursoIns
+        Dim frm As New frmOrd_AltaConcursoIns
+        frm.Show()
+        Renglon(frm, "100001", "10", "10")
+        frm.GuardarToolStripButton.PerformClick()
+        Elige_Concurso(frm, "000001")
+        Assert.Equal("000001", frm.txtFac.Text)
+        Return frm
+    End Function
+
+    ' GAPS §9 #15: tras consultar un concurso, el siguiente nuevo tomaba el camino de modificación.
+    <Fact>
+    Public Sub Concurso_nuevo_tras_consultar_otro_se_da_de_alta()
+        Dim frm = Concurso_consultado()
+        frm.GuardarToolStripButton.PerformClick()
+        Renglon(frm, "100002", "5", "10")
+        frm.GuardarToolStripButton.PerformClick()
+        frm.Close()
+        Assert.Equal({strAno & "000001 100001", strAno & "000002 100002"}, Filas("SELECT OpeCon_Cve, OpeMco_Ins FROM OpeCon INNER JOIN OpeMco ON OpeMco_Cve = OpeCon_Cve ORDER BY OpeCon_Cve"))
+    End Sub
+
+    ' GAPS §9 #16: imprimir un concurso consultado imprimía los renglones del folio siguiente.
+    <Fact>
+    Public Sub Imprimir_un_concurso_consultado_imprime_sus_renglones()
+        Dim frm = Concurso_consultado()
+        Assert.Equal({strAno & "000001"}, Imprimir(frm.ImprimirToolStripButton, "aCve"))
+        Assert.Equal(10, modRep)
+        frm.Close()
+    End Sub
+
+    ' GAPS §9 #28: la bitácora anotaba el folio que muestra la pantalla ya limpia, no el impreso.
+    <Fact>
+    Public Sub Bitacora_de_impresion_anota_el_concurso_impreso()
+        Dim frm = Concurso_consultado()
+        Imprimir(frm.ImprimirToolStripButton, "aCve")
+        frm.Close()
+        Assert.StartsWith("Reporte: Concurso 000001,", UltimaBitacora("Reporte: Concurso"))
+    End Sub
+
+    ' GAPS §9 #17: el renglón tecleado en la cotización se grababa sin descripción (OpeMct_Txt).
+    <Fact>
+    Public Sub Renglon_tecleado_en_la_cotizacion_guarda_su_descripcion()
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
+        Dim frm = Cotizacion("1", "10")
+        frm.txtTipIns.Text = "1" : frm.txtIns.Text = "00001"
+        Captura(frm.txtCan, "10")
+        Captura(frm.txtUni, "8")
+        frm.GuardarToolStripButton.PerformClick()
+        frm.Close()
+        Assert.Equal({"100001 8 TORNILLO"}, Filas("SELECT OpeMct_Ins, OpeMct_Uni, OpeMct_Txt FROM OpeMct"))
+    End Sub
+
+    ' GAPS §9 #19: los renglones que "Cargar concurso" trae se grababan con OpeMct_Iva NULL.
+    <Fact>
+    Public Sub Concurso_cargado_en_la_cotizacion_guarda_el_iva_de_sus_renglones()
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
+        Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva, OpeMco_Txt) VALUES (@p0, '100001', 10, 0, 0, 'TORNILLO')", strAno & "000001")
+        Dim frm = Cotizacion("1", "10")
+        frm.mnuCarConc.PerformClick()
+        frm.GuardarToolStripButton.PerformClick()
+        frm.Close()
+        Assert.Equal({"100001 9 14.4"}, Filas("SELECT OpeMct_Ins, OpeMct_Uni, OpeMct_Iva FROM OpeMct"))
+    End Sub
 End Class
