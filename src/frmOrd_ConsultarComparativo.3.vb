@@ -80,7 +80,6 @@ Partial Public Class frmOrd_ConsultarComparativo
         '---- limpio los campos  
         modStaRei = ""              'Composición del reporte:
         modMsgTra = ""              ' Mensaje especial para reporte
-        modImptxt = ""              ' Impresora utilizada
         '----        
         modRep = 37
         strCveAge = txtAge.Text
@@ -510,6 +509,7 @@ Partial Public Class frmOrd_ConsultarComparativo
 
         ' Determina el precio más bajo de los que cotizaron.
         decBajo = 999999
+        intBajo = 0
         For intJ = 0 To davPrvConc.Count - 1
             Try
                 dr2 = dasPrvConc.Tables("tblPrvConc").Rows(intJ)
@@ -518,11 +518,10 @@ Partial Public Class frmOrd_ConsultarComparativo
                     strPos = dr2("aPos")
                     Call Leer_PrecioCotizado()
                     If Not bolExistePreCot Then
-                        ' A supplier without a quote gets price 0 and sets intBajo to 0. Position
-                        ' 0 matches no case in Calcular_TotalPrv, so an item left at 0 adds to no
-                        ' supplier total.
+                        ' A supplier without a quote gets price 0 and keeps the cheapest found so
+                        ' far. An item nobody quoted stays at position 0, which matches no case in
+                        ' Calcular_TotalPrv, so it adds to no supplier total.
                         decPre = 0
-                        intBajo = 0
                     End If
                     Call Asignar_Precio()
                     ' aPos is rewritten on every supplier pass, so the value kept for the item is

@@ -86,7 +86,7 @@ Partial Public Class frmOrd_ConsultarComparativo
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
 
-            strCdx = "SELECT * FROM vwComparativo WHERE aConc = " + PreparaStr(txtConc.Text)
+            strCdx = "SELECT * FROM vwComparativo WHERE aCve = " + PreparaStr(modAno & txtConc.Text)
 
             dapCdx.SelectCommand = New SqlCommand(strCdx, cnnBDOpe)
             dasCdx = New DataSet
@@ -197,6 +197,7 @@ Partial Public Class frmOrd_ConsultarComparativo
 #Region "Crear_OrdenesDeCompra"
 
     Private Sub Crear_OrdenesDeCompra()
+        intOc = 0
         If davPrvConc.Count > 0 Then
             intMax = intMaxPrv
             Parametros_ProgressBar()

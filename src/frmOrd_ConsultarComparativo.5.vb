@@ -82,7 +82,7 @@ Partial Public Class frmOrd_ConsultarComparativo
         Try
             cnnBDOpePorIva.ConnectionString = modstrcnnBDOpe
             cnnBDOpePorIva.Open()
-            strPorIva = "SELECT * FROM OpeIva WHERE OpeIva_Clave = " & PreparaStr(CStr(modTabIva))
+            strPorIva = "SELECT * FROM OpeIva WHERE OpeIva_Clave = " & PreparaStr(strTabIva)
             cmdPorIva = New SqlCommand(strPorIva, cnnBDOpePorIva)
             dapPorIva.SelectCommand = New SqlCommand(strPorIva, cnnBDOpePorIva)
             darPorIva = cmdPorIva.ExecuteReader

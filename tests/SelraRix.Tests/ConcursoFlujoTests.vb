@@ -242,4 +242,117 @@ Public Class ConcursoFlujoTests
         frm.Close()
         Assert.Equal({"100001 9 14.4"}, Filas("SELECT OpeMct_Ins, OpeMct_Uni, OpeMct_Iva FROM OpeMct"))
     End Sub
+
+    ''' <summary>
+    ''' Concurso 000001 del año dado (10 piezas de cada insumo) con sus proveedores invitados y cotizaciones,
+    ''' escrito en la base: "00010,8,12" = el proveedor cotiza 8 el 100001 y 12 el 100002 ("" = no cotiza).
+    ''' </summary>
+    Private Sub Concurso_cotizado(ByVal strAnoConc As String, ParamArray strCots() As String)
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Tca, OpeCon_Mon, OpeCon_Tiv, OpeCon_CotOpt, OpeCon_CotAct) VALUES (@p0, @p1, 1, '0', '1', 0, 0)", strAnoConc & "000001", Today)
+        For Each strIns In {"100001", "100002"}
+            Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva) VALUES (@p0, @p1, 10, 0, 0)", strAnoConc & "000001", strIns)
+        Next
+        For intP = 0 To strCots.Length - 1
+            Dim v = strCots(intP).Split(","c)
+            Ejecuta("INSERT INTO OpePco (OpePco_Cve, OpePco_Pos, OpePco_Prv) VALUES (@p0, @p1, @p2)", strAnoConc & "000001", Format(intP + 1, "00"), v(0))
+            Ejecuta("INSERT INTO OpeCot (OpeCot_CveCot, OpeCot_Prv, OpeCot_Conc, OpeCot_Cot, OpeCot_FecCot, OpeCot_Mon, OpeCot_Tiv) VALUES (@p0, @p1, '000001', 'C1', @p2, '0', '1')", v(0) & strAnoConc & "000001", v(0), Today)
+            For intI = 1 To 2
+                If v(intI) <> "" Then Ejecuta("INSERT INTO OpeMct (OpeMct_Cve, OpeMct_Ins, OpeMct_Can, OpeMct_Uni, OpeMct_Iva) VALUES (@p0, @p1, 10, @p2, 0)", v(0) & strAnoConc & "000001", "10000" & intI, CDec(v(intI)))
+            Next
+        Next
+    End Sub
+
+    ''' <summary>Reportes › Comparativo de precios como lo abre el menú (carga el primer concurso).</summary>
+    Private Shared Function Comparativo() As frmOrd_ConsultarComparativo
+        modStaRep = 1 : ModBan = 0
+        Dim frm As New frmOrd_ConsultarComparativo
+        frm.Show()
+        frm.txtAge.Text = "0001"
+        frm.chkImp.Checked = False
+        Return frm
+    End Function
+
+    ''' <summary>Pulsa Generar y confirma; regresa los avisos que se mostraron.</summary>
+    Private Shared Function Generar(ByVal frm As frmOrd_ConsultarComparativo) As String
+        Using avi As New Avisos
+            frm.GenerarToolStripButton.PerformClick()
+            Return avi.Todos()
+        End Using
+    End Function
+
+    Private Function Ordenes() As String()
+        Return Filas("SELECT OpeOco_Num, OpeMoc_Ins FROM OpeOco INNER JOIN OpeMoc ON OpeMoc_Cve = OpeOco_Cve ORDER BY OpeOco_Num, OpeMoc_Ins")
+    End Function
+
+    ' GAPS §9 #9: un proveedor sin cotización al final de la lista dejaba el insumo sin proveedor.
+    <Fact>
+    Public Sub Insumo_que_el_ultimo_proveedor_no_cotiza_va_al_mas_barato()
+        Concurso_cotizado(strAno, "00010,8,12", "00020,,11")
+        Dim frm = Comparativo()
+        Generar(frm)
+        frm.Close()
+        Assert.Equal({"00010 100001", "00020 100002"}, Ordenes())
+    End Sub
+
+    ' GAPS §9 #10: un segundo "Generar" en la misma pantalla sumaba las órdenes del primero en OpeCon_NumOc.
+    <Fact>
+    Public Sub Segundo_generar_anota_solo_sus_ordenes()
+        Concurso_cotizado(strAno, "00010,8,12", "00020,9,11")
+        Dim frm = Comparativo()
+        Generar(frm)
+        Generar(frm)
+        frm.Close()
+        Assert.Equal({"2"}, Filas("SELECT OpeCon_NumOc FROM OpeCon"))
+    End Sub
+
+    ' GAPS §9 #11: con iva por insumo, la tasa se buscaba con modTabIva y no con la tabla del insumo.
+    <Fact>
+    Public Sub Orden_generada_lleva_el_iva_de_la_tabla_del_insumo()
+        Concurso_cotizado(strAno, "00010,8,12", "00020,9,11")
+        Dim frm = Comparativo()
+        Generar(frm)
+        frm.Close()
+        ' 10 × 8 = 80 y 10 × 11 = 110 al 16 %.
+        Assert.Equal({"00010 12.8", "00020 17.6"}, Filas("SELECT OpeOco_Num, OpeOco_Iva FROM OpeOco ORDER BY OpeOco_Num"))
+    End Sub
+
+    ' GAPS §9 #13: el comparativo tomaba también los renglones del concurso del mismo número de otro año.
+    <Fact>
+    Public Sub Comparativo_solo_toma_el_concurso_del_año()
+        Concurso_cotizado(strAno, "00010,8,12")
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", CStr(CInt(strAno) - 1) & "000001", Today.AddYears(-1))
+        Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva) VALUES (@p0, '100001', 99, 0, 0)", CStr(CInt(strAno) - 1) & "000001")
+        Dim frm = Comparativo()
+        Assert.Equal({"10", "10"}, CType(frm.grdCdx.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CDec(r("aCan")).ToString("0.##")).ToArray)
+        frm.Close()
+    End Sub
+
+    ' GAPS §9 #12 y #14: cada orden impresa lleva su importe con letra y el correo adjunta su PDF de la carpeta del año.
+    <Fact>
+    Public Sub Generar_imprime_cada_orden_con_su_importe_y_la_envia_por_correo()
+        Concurso_cotizado(strAno, "00010,8,12", "00020,9,11")
+        Dim strCorreos As String = If(Environment.GetEnvironmentVariable("SELRARIX_CORREO_DIR"), "/tmp/selrarix-correo")
+        mSvrSmtp = "127.0.0.1" : mPtoSmtp = If(Environment.GetEnvironmentVariable("SELRARIX_SMTP_PORT"), "2525") : mSegSmtp = "1"
+        mDeEmi = "compras@selrarix.test" : mPswEmi = "clave" : mDeEmiAlt = "" : mCopia = "" : modNombreEmpresa = "EMPRESA DE PRUEBA"
+        mPathOrdCom = IO.Path.Combine(IO.Path.GetTempPath(), "concflujo-" & Guid.NewGuid.ToString("N")) & "/"
+        Mid(modVecCom, 103, 1) = "1"
+        Dim frm = Comparativo()
+        frm.chkImp.Checked = True
+        Dim lstImporte As New List(Of String)
+        Dim tmr As New Timer With {.Interval = 150}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f In Application.OpenForms.OfType(Of frmOrd_ImpReportes).ToList
+                                     lstImporte.Add(modRep & " " & modImptxt)
+                                     f.Close()
+                                 Next
+                             End Sub
+        tmr.Start()
+        Assert.Single(Generar(frm).Split("|"c))
+        tmr.Dispose()
+        frm.Close()
+        Assert.Equal(2, lstImporte.Count)
+        Assert.All(lstImporte, Sub(t) Assert.Matches("^37 \(.+ PESOS \d\d/100 ", t))
+        Assert.Equal({"00010 ventas@aceros.test Documento PDF enviado - Ord.", "00020 ventas@fierros.test Documento PDF enviado - Ord."}, Filas("SELECT OpeEnv_Prv, OpeEnv_Ema, OpeEnv_Msg FROM OpeEnv ORDER BY OpeEnv_Prv"))
+        Assert.Contains(IO.Directory.GetFiles(IO.Path.Combine(strCorreos, "new")).Select(Function(f) IO.File.ReadAllText(f)), Function(t) t.Contains("ventas@fierros.test") AndAlso t.Contains(".pdf"))
+    End Sub
 End Class
