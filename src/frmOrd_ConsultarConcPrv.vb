@@ -947,7 +947,7 @@ Public Class frmOrd_ConsultarConcPrv
         forma.ShowDialog()
         Cursor.Current = Cursors.Default
         strTipo = "R"
-        strActividad = "Reporte: Proveedores en concurso   " & Mid(modClave, 5, 6) & ", " & dtpFec.Text
+        strActividad = "Reporte: Proveedores en concurso   " & txtFac.Text & ", " & dtpFec.Text
         Registra_seguridad()
     End Sub
 

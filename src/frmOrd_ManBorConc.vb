@@ -835,7 +835,7 @@ Public Class frmOrd_ManBorConc
 
     End Sub
     ''' <summary>
-    ''' Sums aExt from vwMco for every contest in the table, not only the filtered rows. The results
+    ''' Sums aExt from vwMco for every contest the filter shows (davDoc). The results
     ''' are written to aSub and aTot in memory only; nothing is saved to the database. One
     ''' connection stays open for the whole loop.
     ''' </summary>
@@ -850,7 +850,7 @@ Public Class frmOrd_ManBorConc
             For intI = 0 To davDoc.Count - 1
                 PBar1.PerformStep()
                 Try
-                    dr1 = dasDoc.Tables("tabDoc").Rows(intI)
+                    dr1 = davDoc(intI).Row
                     Try
                         strClave = dr1("aCve")
                         strSum = "SELECT SUM(aExt) FROM vwMco WHERE aCve = " & PreparaStr(strClave)
@@ -1257,8 +1257,8 @@ Public Class frmOrd_ManBorConc
 
         strTipo = "R"
 
-        ' The log line uses modClave, which is set by double-clicking a contest, and not strClave.
-        strActividad = "Reporte: Concurso   " & Mid(modClave, 5, 6) & ", " & dtpFec.Text
+        ' The log line names the contest shown in txtFac.
+        strActividad = "Reporte: Concurso   " & txtFac.Text & ", " & dtpFec.Text
 
         Call Registra_seguridad()
     End Sub

@@ -335,6 +335,7 @@ Partial Public Class frmOrd_MenuPrincipal
     Private Sub BorrarConcursosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BorrarConcursosToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim frmNvo As New frmOrd_ManBorConc
+        modRep = 10
         frmNvo.ShowDialog()
         Cursor.Current = Cursors.Default
     End Sub

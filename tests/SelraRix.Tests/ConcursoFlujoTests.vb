@@ -355,4 +355,116 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"00010 ventas@aceros.test Documento PDF enviado - Ord.", "00020 ventas@fierros.test Documento PDF enviado - Ord."}, Filas("SELECT OpeEnv_Prv, OpeEnv_Ema, OpeEnv_Msg FROM OpeEnv ORDER BY OpeEnv_Prv"))
         Assert.Contains(IO.Directory.GetFiles(IO.Path.Combine(strCorreos, "new")).Select(Function(f) IO.File.ReadAllText(f)), Function(t) t.Contains("ventas@fierros.test") AndAlso t.Contains(".pdf"))
     End Sub
+
+    ''' <summary>Cierra cada frmOrd_ImpReportes que se abra mientras corre accion; regresa "modRep:renglones de modDataView" de cada uno.</summary>
+    Private Shared Function Reportes(ByVal accion As Action) As List(Of String)
+        Dim lst As New List(Of String)
+        Dim tmr As New Timer With {.Interval = 150}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f In Application.OpenForms.OfType(Of frmOrd_ImpReportes).ToList
+                                     lst.Add(modRep & ":" & modDataView.Count)
+                                     f.Close()
+                                 Next
+                             End Sub
+        tmr.Start()
+        accion()
+        tmr.Dispose()
+        Return lst
+    End Function
+
+    ''' <summary>Concursos 000001 (cotizado) y 000002 (un insumo a 5 × 10).</summary>
+    Private Sub Dos_concursos()
+        Concurso_cotizado(strAno, "00010,8,12", "00020,9,11")
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Tca, OpeCon_Iva, OpeCon_Mon, OpeCon_Tiv, OpeCon_CotOpt) VALUES (@p0, @p1, 1, 8, '0', '1', 0)", strAno & "000002", Today)
+        Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva) VALUES (@p0, '100002', 5, 10, 8)", strAno & "000002")
+    End Sub
+
+    ''' <summary>Mantenimiento › Borrar concursos, como lo abre el menú una vez mendado (modRep 10).</summary>
+    Private Shared Function Borrar_concursos() As frmOrd_ManBorConc
+        modStaRep = 0 : modRep = 10
+        Dim frm As New frmOrd_ManBorConc
+        frm.Show()
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub Borrar_concurso_quita_su_encabezado_renglones_y_proveedores()
+        Dos_concursos()
+        Dim frm = Borrar_concursos()
+        frm.txtFactura.Text = "000001"
+        Assert.Equal({"10:2"}, Reportes(Sub() frm.ImprimirToolStripButton.PerformClick()))
+        Assert.Equal({strAno & "000001"}, modDataView.Cast(Of DataRowView).Select(Function(r) r("aCve").ToString.Trim).Distinct.ToArray)
+        Using avi As New Avisos
+            frm.BorrarToolStripButton.PerformClick()
+            Assert.StartsWith("Aviso!: Desea borrar el concurso:", avi.Todos())
+        End Using
+        frm.Close()
+        Assert.Equal({strAno & "000002"}, Filas("SELECT OpeCon_Cve FROM OpeCon"))
+        Assert.Equal({strAno & "000002"}, Filas("SELECT DISTINCT OpeMco_Cve FROM OpeMco"))
+        Assert.Empty(Filas("SELECT * FROM OpePco"))
+    End Sub
+
+    ' GAPS §9 #23: con el filtro puesto, "Calcular" ponía los subtotales de otros concursos.
+    <Fact>
+    Public Sub Calcular_con_filtro_da_el_subtotal_del_concurso_que_se_ve()
+        Dos_concursos()
+        Dim frm = Borrar_concursos()
+        frm.txtFactura.Text = "000002"
+        frm.CalcularToolStripButton.PerformClick()
+        Dim dav = CType(frm.grdDoc.DataSource, DataView)
+        Assert.Equal({"000002 50 58"}, dav.Cast(Of DataRowView).Select(Function(r) r("aFol").ToString & " " & CDec(r("aSub")).ToString("0.##") & " " & CDec(r("aTot")).ToString("0.##")).ToArray)
+        frm.Close()
+    End Sub
+
+    ' GAPS §9 #27: el menú abría Borrar concursos sin modRep, e Imprimir repetía el reporte anterior.
+    <Fact>
+    Public Sub Borrar_concursos_desde_el_menu_imprime_el_concurso()
+        Dos_concursos()
+        modRep = 37 : modStaRep = 0 ' lo que deja la última orden de compra impresa
+        Dim avi As New Avisos ' cierra lo que el reporte equivocado llegue a mostrar
+        Dim frmMenu As New frmOrd_MenuPrincipal
+        Dim lst = Reportes(Sub() EnDialogo(Of frmOrd_ManBorConc)(frmMenu.BorrarConcursosToolStripMenuItem, Sub(f)
+                                                                                                            f.txtFactura.Text = "000002"
+                                                                                                            f.ImprimirToolStripButton.PerformClick()
+                                                                                                            f.Close()
+                                                                                                        End Sub))
+        avi.Dispose()
+        Assert.Equal({"10:1"}, lst)
+        Assert.Equal("100002", modDataView(0)("aIns").ToString.Trim)
+    End Sub
+
+    ' GAPS §9 #28: la bitácora anotaba el folio de la última consulta (modClave), no el impreso.
+    <Fact>
+    Public Sub Bitacoras_de_impresion_anotan_el_concurso_mostrado()
+        Dos_concursos()
+        modClave = "ANTERIOR99"
+        Dim frm = Borrar_concursos()
+        frm.txtFactura.Text = "000002"
+        Reportes(Sub() frm.ImprimirToolStripButton.PerformClick())
+        frm.Close()
+        Assert.StartsWith("Reporte: Concurso   000002,", UltimaBitacora("Reporte: Concurso   "))
+        modStaRep = 1 : ModBan = 0
+        Dim frmPrv As New frmOrd_ConsultarConcPrv
+        frmPrv.Show()
+        frmPrv.txtFactura.Text = "000002"
+        Reportes(Sub() frmPrv.ImprimirToolStripButton.PerformClick())
+        frmPrv.Close()
+        Assert.StartsWith("Reporte: Proveedores en concurso   000002,", UltimaBitacora("Reporte: Proveedores en concurso "))
+    End Sub
+
+    <Fact>
+    Public Sub Proveedores_en_concursos_imprime_los_del_concurso_y_los_de_todos()
+        Dos_concursos()
+        modStaRep = 1 : ModBan = 0
+        Dim frm As New frmOrd_ConsultarConcPrv
+        frm.Show()
+        frm.txtFactura.Text = "000001"
+        Dim lst = Reportes(Sub()
+                               frm.ImprimirToolStripButton.PerformClick()
+                               frm.ImprimirTodosToolStripButton.PerformClick()
+                           End Sub)
+        frm.Close()
+        Assert.Equal({"12:2", "13:2"}, lst)
+        Assert.Equal({"00010", "00020"}, modDataView.Cast(Of DataRowView).Select(Function(r) r("aPrv").ToString.Trim).ToArray)
+    End Sub
 End Class
