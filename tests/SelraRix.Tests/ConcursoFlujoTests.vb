@@ -250,7 +250,7 @@ Public Class ConcursoFlujoTests
     Private Sub Concurso_cotizado(ByVal strAnoConc As String, ParamArray strCots() As String)
         Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Tca, OpeCon_Mon, OpeCon_Tiv, OpeCon_CotOpt, OpeCon_CotAct) VALUES (@p0, @p1, 1, '0', '1', 0, 0)", strAnoConc & "000001", Today)
         For Each strIns In {"100001", "100002"}
-            Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva) VALUES (@p0, @p1, 10, 0, 0)", strAnoConc & "000001", strIns)
+            Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva, OpeMco_Txt) VALUES (@p0, @p1, 10, 0, 0, @p1)", strAnoConc & "000001", strIns)
         Next
         For intP = 0 To strCots.Length - 1
             Dim v = strCots(intP).Split(","c)
@@ -466,5 +466,18 @@ Public Class ConcursoFlujoTests
         frm.Close()
         Assert.Equal({"12:2", "13:2"}, lst)
         Assert.Equal({"00010", "00020"}, modDataView.Cast(Of DataRowView).Select(Function(r) r("aPrv").ToString.Trim).ToArray)
+    End Sub
+    <Fact>
+    Public Sub Comparativo_imprime_la_tabla_y_la_grafica_del_insumo_elegido()
+        Concurso_cotizado(strAno, "00010,8,12", "00020,9,11")
+        Dim frm = Comparativo()
+        Clic(frm.grdCdx, 1)
+        Assert.Equal({"16:2", "17:1"}, Reportes(Sub()
+                                                   frm.ImprimirToolStripButton.PerformClick()
+                                                   frm.FraficaToolStripButton.PerformClick()
+                                               End Sub))
+        Assert.StartsWith("100002", modTit)
+        Assert.Equal(2, CType(frm.grdCdx.DataSource, DataView).Count)
+        frm.Close()
     End Sub
 End Class
