@@ -47,7 +47,7 @@ Partial Public Class frmOrd_AltaConcursoIns
             Try
                 'Si el renglon ya existe en el Grid
                 davCdx(grdCdx.CurrentRowIndex).Item("aIns") = strClaveIns.Trim
-                davCdx(grdCdx.CurrentRowIndex).Item("aDes") = strDes.Trim
+                davCdx(grdCdx.CurrentRowIndex).Item("aTxt") = strDes.Trim
                 'Actualza el renglon
                 davCdx(grdCdx.CurrentRowIndex).Item("aCan") = decCan
                 davCdx(grdCdx.CurrentRowIndex).Item("aUco") = strUni.Trim

@@ -480,4 +480,18 @@ Public Class ConcursoFlujoTests
         Assert.Equal(2, CType(frm.grdCdx.DataSource, DataView).Count)
         frm.Close()
     End Sub
+    ' GAPS §9 #18: copiar una orden sobre el renglón elegido dejaba el texto viejo (escribía aDes, se graba aTxt).
+    <Fact>
+    Public Sub Orden_copiada_sobre_un_renglon_elegido_graba_su_texto()
+        Ejecuta("INSERT INTO OpeOco (OpeOco_Cve, OpeOco_Num, OpeOco_Fec, OpeOco_Tca, OpeOco_Mon, OpeOco_Tiv, OpeOco_Sta, OpeOco_Sfa) VALUES (@p0, '00010', @p1, 1, '0', '1', '0', '0')", strAno & "000001", Today)
+        Ejecuta("INSERT INTO OpeMoc (OpeMoc_Cve, OpeMoc_Ins, OpeMoc_Can, OpeMoc_Uni, OpeMoc_Sur, OpeMoc_Iva, OpeMoc_Txt) VALUES (@p0, '100002', 5, 3, 0, 0, 'TUERCA ESPECIAL')", strAno & "000001")
+        Dim frm As New frmOrd_AltaConcursoIns
+        frm.Show()
+        Renglon(frm, "100001", "10", "10")
+        Clic(frm.grdCdx, 0)
+        EnDialogo(Of frmOrd_ConsultarOrdCom)(frm.MenuItem4, Sub(f) f.InsertarToolStripButton.PerformClick())
+        frm.GuardarToolStripButton.PerformClick()
+        frm.Close()
+        Assert.Equal({"100002 5 TUERCA ESPECIAL"}, Filas("SELECT OpeMco_Ins, OpeMco_Can, OpeMco_Txt FROM OpeMco"))
+    End Sub
 End Class
