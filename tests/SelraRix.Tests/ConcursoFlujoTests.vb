@@ -166,14 +166,8 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"00010 100001 8", "00010 100002 12", "00020 100001 9", "00020 100002 11"}, Filas("SELECT OpeCot_Prv, OpeMct_Ins, OpeMct_Uni FROM OpeCot INNER JOIN OpeMct ON OpeMct_Cve = OpeCot_CveCot ORDER BY OpeCot_Prv, OpeMct_Ins"))
 
         ' Reportes › Comparativo de precios, Generar: una orden por proveedor con sus renglones más baratos.
-        modStaRep = 1 : ModBan = 0
-        Dim frmCmp As New frmOrd_ConsultarComparativo
-        frmCmp.Show()
-        frmCmp.txtAge.Text = "0001"
-        frmCmp.chkImp.Checked = False
-        Using avi As New Avisos
-            frmCmp.GenerarToolStripButton.PerformClick()
-        End Using
+        Dim frmCmp = Comparativo()
+        Generar(frmCmp)
         frmCmp.Close()
         Assert.Equal({"00010 100001 8", "00020 100002 11"}, Filas("SELECT OpeOco_Num, OpeMoc_Ins, OpeMoc_Uni FROM OpeOco INNER JOIN OpeMoc ON OpeMoc_Cve = OpeOco_Cve WHERE OpeOco_Conc = @p0 ORDER BY OpeOco_Num", strAno & "000001"))
         Assert.Equal({strAno & "000001", strAno & "000002"}, Filas("SELECT OpeOco_Cve FROM OpeOco ORDER BY OpeOco_Cve"))
