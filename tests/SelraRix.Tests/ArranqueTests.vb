@@ -16,9 +16,12 @@ Public Class ArranqueTests
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                     If TypeOf f Is frmOrd_MenuPrincipal OrElse Not f.Visible Then Continue For
+                                     If TypeOf f Is frmOrd_MenuPrincipal OrElse f.IsDisposed OrElse Not f.Visible Then Continue For
                                      lst.Add(f.GetType().Name & ":" & f.Text)
-                                     f.Close()
+                                     Try
+                                         f.Close()
+                                     Catch ex As ObjectDisposedException
+                                     End Try
                                  Next
                              End Sub
         tmr.Start()
@@ -37,5 +40,115 @@ Public Class ArranqueTests
         Assert.Equal({"MessageBoxForm:No autorizado", "frmOrd_CerrarSesion:Cerrar sesión"}, lst.ToArray())
         Assert.False(frm.Visible)
         Assert.False(modAccesoAutorizado)
+    End Sub
+
+    <Fact>
+    Public Sub Acceso_acepta_usuario_de_BDSeg_y_rechaza_contrasena_equivocada()
+        Entorno.Consulta(modstrCnnBDSEG, "DELETE FROM SegUsuarios WHERE SegUsuarios_Clave = '0T11'")
+        Entorno.Consulta(modstrCnnBDSEG, "INSERT INTO SegUsuarios (SegUsuarios_Clave, SegUsuarios_Nom, SegUsuarios_Psw) VALUES ('0T11', 'COMPRAS PRUEBA', 'abc123')")
+        modClaveUsuario = "" : modNombreUsuarioAcceso = ""
+        Dim frm As New frmOrd_Acceso
+        frm.Show()
+        frm.txtUsuario.Text = "0T11"
+        frm.txtPassword.Text = "otra"
+        frm.btnAceptar.PerformClick()
+        Assert.Equal("False", modPassword)
+        Assert.True(frm.Visible)
+        Assert.NotEqual("", frm.lblMensaje.Text)
+        frm.txtPassword.Text = "abc123"
+        frm.btnAceptar.PerformClick()
+        Assert.Equal("True", modPassword)
+        Assert.Equal("0T11", modClaveUsuario)
+        Assert.Equal("0T11", modClaveUsuarioAcceso)
+        Assert.Equal("COMPRAS PRUEBA", modNombreUsuarioAcceso)
+        Assert.False(frm.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Ano_de_operacion_cambia_modAno_y_las_bases()
+        Entorno.Consulta(modstrCnnBDSEG, "DELETE FROM SegAnos WHERE SegAnos_Clave = 'T011'")
+        Entorno.Consulta(modstrCnnBDSEG, "INSERT INTO SegAnos (SegAnos_Clave, SegAnos_Vector) VALUES ('T011', '" & Replace(Space(20), " ", "2019") & "')")
+        modstrBDCnt = "BDCnt_000011_" & modAno
+        modstrBDCxp = "BDCxp_000011_" & modAno
+        Dim frm As New frmOrd_AnoOperacion
+        frm.Show()
+        Assert.Equal(modAno, frm.cboAno.Text)
+        frm.cboAno.SelectedItem = "2019"
+        frm.btnAceptar.PerformClick()
+        Assert.Equal("2019", modAno)
+        Assert.Equal("BDOpe_000011_2019", modstrBDOpe)
+        Assert.Equal("BDCnt_000011_2019", modstrBDCnt)
+        Assert.Equal("BDCxp_000011_2019", modstrBDCxp)
+        Entorno.Consulta(modstrCnnBDSEG, "DELETE FROM SegAnos WHERE SegAnos_Clave = 'T011'")
+    End Sub
+
+    ''' <summary>Los 33 renglones del menú en el orden de las posiciones del vector de opciones.</summary>
+    Private Function Opciones(ByVal frm As frmOrd_MenuPrincipal) As ToolStripMenuItem()
+        Return {frm.OrdenesDeCompraToolStripMenuItem, frm.InsumosEnConcursoAltToolStripMenuItem, frm.ProveedoresEnConcursoAltToolStripMenuItem,
+            frm.CotizacionesDeConsursoAltToolStripMenuItem, frm.InsumosToolStripMenuItem, frm.ProveedoresToolStripMenuItem, frm.AlmacenesToolStripMenuItem,
+            frm.CiudadesToolStripMenuItem, frm.TablasDeIvaToolStripMenuItem, frm.GruposToolStripMenuItem, frm.SeleccionesToolStripMenuItem,
+            frm.AgrupacionesToolStripMenuItem, frm.InsumosToolStripMenuItem1, frm.ProveedoresToolStripMenuItem1, frm.AlmacenesToolStripMenuItem1,
+            frm.CiudadesToolStripMenuItem1, frm.TablasDeIvaToolStripMenuItem1, frm.GruposToolStripMenuItem1, frm.SeleccionesToolStripMenuItem1,
+            frm.AgrupacionesToolStripMenuItem1, frm.InsumosEnConcursoRepToolStripMenuItem, frm.ProveedoresEnConcursoRepToolStripMenuItem,
+            frm.CotizacionesDeProveedoresRepToolStripMenuItem, frm.ComparativoDePreciosToolStripMenuItem, frm.OrdenesDeCompraToolStripMenuItem,
+            frm.AnalisisDeConcursosToolStripMenuItem, frm.ParámetrosToolStripMenuItem, frm.DefinirToolStripMenuItem, frm.ModificarOCToolStripMenuItem1,
+            frm.BorrarOcToolStripMenuItem1, frm.BorrarConcursosToolStripMenuItem, frm.ConsultarSeguridadToolStripMenuItem, frm.BorrarSeguridadToolStripMenuItem}
+    End Function
+
+    ''' <summary>Corre, como el arranque tras las verificaciones, los pasos privados nombrados del menú.</summary>
+    Private Sub Arrancar(ByVal frm As frmOrd_MenuPrincipal, ByVal strVector As String, ByVal ParamArray pasos As String())
+        GetType(frmOrd_MenuPrincipal).GetField("strVectorOpciones", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm, strVector)
+        For Each strPaso As String In pasos
+            GetType(frmOrd_MenuPrincipal).GetMethod(strPaso, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, Nothing)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Autoriza_Opciones_habilita_solo_lo_que_permite_el_vector()
+        ' Posiciones 1 y 25 (las dos dan Ordenes de compra) iguales; las demás alternadas.
+        Dim strVector As String = "1010010011000100101100001101001010000"
+        Dim frm As New frmOrd_MenuPrincipal
+        Arrancar(frm, strVector, "Autoriza_Opciones")
+        Dim itms As ToolStripMenuItem() = Opciones(frm)
+        For intPos As Integer = 1 To 33
+            Assert.True(itms(intPos - 1).Enabled = (Mid(strVector, intPos, 1) = "1"), "posición " & intPos)
+        Next
+        frm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Cada_renglon_del_menu_abre_su_pantalla()
+        Dim frm As New frmOrd_MenuPrincipal
+        Arrancar(frm, StrDup(100, "1"), "Autoriza_Opciones", "Leer_Parametros", "Nombre_Mes", "Calcular_UltDia", "Autoriza_botones")
+        Dim esperado As New Dictionary(Of ToolStripMenuItem, String) From {
+            {frm.OrdenDeCompraToolStripMenuItem, "frmOrd_OrdenesDeCompra"}, {frm.InsumosEnConcursoAltToolStripMenuItem, "frmOrd_AltaConcursoIns"},
+            {frm.ProveedoresEnConcursoAltToolStripMenuItem, "frmOrd_AltaConcursoPrv"}, {frm.CotizacionesDeConsursoAltToolStripMenuItem, "frmOrd_AltaCotiza"},
+            {frm.InsumosToolStripMenuItem, "frmOrd_AltaInsMp"}, {frm.ProveedoresToolStripMenuItem, "frmOrd_AltaProv"}, {frm.AlmacenesToolStripMenuItem, "frmOrd_AltaAlm"},
+            {frm.CiudadesToolStripMenuItem, "frmOrd_AltaCiudades"}, {frm.TablasDeIvaToolStripMenuItem, "frmOrd_AltaIva"}, {frm.GruposToolStripMenuItem, "frmOrd_AltaGrupos"},
+            {frm.SeleccionesToolStripMenuItem, "frmOrd_AltaSel2"}, {frm.AgrupacionesToolStripMenuItem, "frmOrd_AltaAgrupaciones"},
+            {frm.InsumosToolStripMenuItem1, "frmOrd_ConsultaInsumos"}, {frm.ProveedoresToolStripMenuItem1, "frmOrd_ConsultaProveedores"},
+            {frm.AlmacenesToolStripMenuItem1, "frmord_ConsultaAlmacen"}, {frm.CiudadesToolStripMenuItem1, "frmOrd_ConsultaCiudades"},
+            {frm.TablasDeIvaToolStripMenuItem1, "frmOrd_ConsultarIvas"}, {frm.GruposToolStripMenuItem1, "frmOrd_ConsultaGrupos"},
+            {frm.SeleccionesToolStripMenuItem1, "frmOrd_ConsultaSelecciones"}, {frm.AgrupacionesToolStripMenuItem1, "frmOrd_ConsultarAgrupaciones"},
+            {frm.InsumosEnConcursoRepToolStripMenuItem, "frmOrd_ConsultarConcursos"}, {frm.ProveedoresEnConcursoRepToolStripMenuItem, "frmOrd_ConsultarConcPrv"},
+            {frm.CotizacionesDeProveedoresRepToolStripMenuItem, "frmOrd_ConsultarCotizaciones"}, {frm.ComparativoDePreciosToolStripMenuItem, "frmOrd_ConsultarComparativo"},
+            {frm.OrdenesDeCompraRepToolStripMenuItem, "frmOrd_ConsultarOrdCom"}, {frm.AnalisisDeConcursosToolStripMenuItem, "frmOrd_ConsultarConcursos"},
+            {frm.ParámetrosToolStripMenuItem, "frmOrd_ManParametros"}, {frm.DefinirToolStripMenuItem, "frmOrd_ManPeriodo"},
+            {frm.ModificarOCToolStripMenuItem1, "frmOrd_ManModOrdCom"}, {frm.BorrarOcToolStripMenuItem1, "frmOrd_ManBorOrdCom"},
+            {frm.BorrarConcursosToolStripMenuItem, "frmOrd_ManBorConc"}, {frm.ConsultarSeguridadToolStripMenuItem, "frmOrd_ConsultaSeguridad"},
+            {frm.BorrarSeguridadToolStripMenuItem, "frmOrd_BorrarSeguridad"}, {frm.ACercaDeToolStripMenuItem, "frmOrd_AcercaDe"},
+            {frm.OrdenesDeCompraToolStripMenuItem, "frmOrd_OrdenesDeCompra"}, {frm.PeríodoToolStripMenuItem1, "frmOrd_ManPeriodo"}}
+        Dim lstFaltan As New List(Of String)
+        For Each kv In esperado
+            Dim lst As New List(Of String)
+            Try
+                lst = Ventanas(Sub() kv.Key.PerformClick())
+            Catch ex As Exception
+                lst.Add(ex.GetType().Name & ": " & ex.Message)
+            End Try
+            If Not lst.Any(Function(v) v.StartsWith(kv.Value & ":")) Then lstFaltan.Add(kv.Key.Name & " -> " & String.Join(", ", lst))
+        Next
+        frm.Dispose()
+        Assert.True(lstFaltan.Count = 0, String.Join(vbLf, lstFaltan))
     End Sub
 End Class
