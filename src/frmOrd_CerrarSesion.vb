@@ -22,7 +22,7 @@ Public Class frmOrd_CerrarSesion
         Me.SuspendLayout()
         Me.lblPregunta.Location = New System.Drawing.Point(16, 16)
         Me.lblPregunta.Size = New System.Drawing.Size(240, 36)
-        Me.lblPregunta.Text = "¿Desea cerrar su sesión?" & vbCr & "(el próximo acceso pedirá usuario y contraseña)"
+        Me.lblPregunta.Text = "¿Desea cerrar su sesión?" & vbCrLf & "(el próximo acceso pedirá usuario y contraseña)"
         Me.btnSi.Location = New System.Drawing.Point(90, 60)
         Me.btnSi.Size = New System.Drawing.Size(80, 26)
         Me.btnSi.Text = "&Sí"
