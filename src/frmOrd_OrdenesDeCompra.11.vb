@@ -93,8 +93,9 @@ Partial Public Class frmOrd_OrdenesDeCompra
             If Not (dasCdxIns Is Nothing) Then
                 davCdxIns = New DataView
                 davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
-                ' Moves to the first row only when the grid already has a current row.
-                If grdCdx.CurrentRowIndex <> -1 Then
+                ' Moves to the first row only when the grid has a current row and rows (on Mono, selecting
+                ' in an empty grid throws).
+                If grdCdx.CurrentRowIndex <> -1 And davCdx.Count > 0 Then
                     grdCdx.Select(0)
                 End If
             End If
@@ -473,7 +474,6 @@ Partial Public Class frmOrd_OrdenesDeCompra
     ''' again after printing.
     ''' </summary>
     Private Sub Imprimir2ToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Imprimir2ToolStripButton.Click
-        bolImp = True
         Cursor.Current = Cursors.WaitCursor
         If Mid(modVecCom, 15, 1) = "0" Then
             If decTotTot = 0 Then
@@ -486,6 +486,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         If ValidaCampos() <> True Then
             Exit Sub
         End If
+        bolImp = True
         Proceso_Grabar()
         If radP.Checked = True Then
             modMoneda = "PESOS"

@@ -474,13 +474,13 @@ Partial Public Class frmOrd_OrdenesDeCompra
             For intI = 0 To davCdx.Count - 1
                 grdCdx.CurrentRowIndex = intI
                 Try
-                    strCveIns = davCdx(grdCdx.CurrentRowIndex)("aIns").Trim
+                    strCveIns = davCdx(intI)("aIns").Trim
                 Catch ex As Exception
                     strCveIns = ""
                 End Try
 
                 Try
-                    decCan = davCdx(grdCdx.CurrentRowIndex)("aCan")
+                    decCan = davCdx(intI)("aCan")
                 Catch ex As Exception
                     decCan = 0
                 End Try
@@ -548,7 +548,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 If mDeEmiAlt = "" Then
                     Correo.Credentials = New System.Net.NetworkCredential(mDeEmi, mPswEmi)
                 Else
-                    Correo.Credentials = New System.Net.NetworkCredential(mDeEmiAlt, mPswEmi)
+                    Correo.Credentials = New System.Net.NetworkCredential(mDeEmiAlt, mPswEmiAlt)
                 End If
                 Correo.Port = mPtoSmtp
                 Correo.Host = mSvrSmtp

@@ -79,8 +79,18 @@ Namespace SqlServer
             If TypeOf v Is Boolean Then Return If(CBool(v), 1D, 0D)
             Dim s As String = Convert.ToString(v, CultureInfo.InvariantCulture).Trim()
             Dim r As Decimal
+            If s = "" Then Return 0D
             If Decimal.TryParse(s, NumberStyles.Any, CultureInfo.InvariantCulture, r) Then Return r
             Throw New ErrorSql(8114, "Error converting data type varchar to numeric.")
+        End Function
+
+        ''' <summary>As ANumero, for values already stored: never fails (0 when not a number).</summary>
+        Public Function NumeroGuardado(v As Object) As Decimal
+            Try
+                Return ANumero(v)
+            Catch ex As ErrorSql
+                Return 0D
+            End Try
         End Function
 
         Public Function ATexto(v As Object) As String
@@ -137,8 +147,28 @@ Namespace SqlServer
             End Select
         End Function
 
+        Private Const ConAcento As String = "ÀÁÂÃÄÅàáâãäåÇçÈÉÊËèéêëÌÍÎÏìíîïÑñÒÓÔÕÖòóôõöÙÚÛÜùúûüÝýÿ"
+        Private Const SinAcento As String = "AAAAAAAAAAAACCEEEEEEEEIIIIIIIINNOOOOOOOOOOUUUUUUUUYYY"
+
+        Private Function Base(s As String) As String
+            Dim c As Char() = s.ToUpperInvariant().ToCharArray()
+            For i As Integer = 0 To c.Length - 1
+                Dim k As Integer = ConAcento.IndexOf(c(i))
+                If k >= 0 Then c(i) = SinAcento(k)
+            Next
+            Return New String(c)
+        End Function
+
+        ''' <summary>
+        ''' SQL Server's default comparison (case-insensitive, accent-sensitive, trailing blanks
+        ''' ignored): accented letters sort next to their base letter.
+        ''' </summary>
         Public Function CompararSql(a As String, b As String) As Integer
-            Return String.Compare(a.TrimEnd(" "c), b.TrimEnd(" "c), StringComparison.OrdinalIgnoreCase)
+            a = a.TrimEnd(" "c)
+            b = b.TrimEnd(" "c)
+            Dim r As Integer = String.CompareOrdinal(Base(a), Base(b))
+            If r <> 0 Then Return r
+            Return String.Compare(a, b, StringComparison.OrdinalIgnoreCase)
         End Function
 
         Public Function CompararFecha(a As String, b As String) As Integer
@@ -156,6 +186,7 @@ Namespace SqlServer
         Public EnProc As Boolean
         Public Retornar As Boolean
         Public Profundidad As Integer
+        Public SinCuenta As Boolean   ' SET NOCOUNT ON
     End Class
 
     Public Class Catalogo
@@ -166,7 +197,7 @@ Namespace SqlServer
 
         Private Sub New(nombre As String, archivo As String)
             strNombre = nombre
-            cnn = New SqliteConnection("Data Source=" & archivo & ";Default Timeout=30")
+            cnn = New SqliteConnection("Data Source=" & archivo & ";Default Timeout=30;Pooling=False")
             cnn.Open()
             Preparar()
         End Sub
@@ -181,10 +212,18 @@ Namespace SqlServer
 
         Public Shared Function Abrir(nombre As String) As Catalogo
             SyncLock Cerrojo
+                ' catalog names are not case-sensitive
                 Dim archivo As String = Path.Combine(CarpetaDatos, nombre & ".db")
-                If File.Exists(archivo) Then Return New Catalogo(nombre, archivo)
+                For Each f In Directory.GetFiles(CarpetaDatos, "*.db")
+                    If String.Equals(Path.GetFileName(f), nombre & ".db", StringComparison.OrdinalIgnoreCase) Then Return New Catalogo(nombre, f)
+                Next
                 Dim prefijo As String = nombre.Split("_"c)(0)
                 Dim script As String = Path.Combine(CarpetaSql, prefijo & ".sql")
+                If Directory.Exists(CarpetaSql) Then
+                    For Each f In Directory.GetFiles(CarpetaSql, "*.sql")
+                        If String.Equals(Path.GetFileName(f), prefijo & ".sql", StringComparison.OrdinalIgnoreCase) Then script = f
+                    Next
+                End If
                 Dim tmp As String = archivo & ".nuevo"
                 If File.Exists(tmp) Then File.Delete(tmp)
                 Dim c As New Catalogo(nombre, tmp)
@@ -193,9 +232,7 @@ Namespace SqlServer
                     For Each lote In Traductor.PartirGo(texto)
                         Dim r As New Respuesta()
                         c.EjecutarLote(lote, Nothing, r, False)
-                        If r.HuboError Then
-                            Console.Error.WriteLine("script " & script & ": error in batch: " & c.UltimoError & vbLf & lote)
-                        End If
+                        If r.HuboError Then Console.Error.WriteLine("  (in script " & script & ")")
                     Next
                 End If
                 c.Cerrar()
@@ -207,6 +244,7 @@ Namespace SqlServer
         End Function
 
         Public UltimoError As String = ""
+        Private bolSinCuenta As Boolean
 
         Private Sub Preparar()
             cnn.CreateCollation("SQLSRV", Function(a As String, b As String) Tipos.CompararSql(a, b))
@@ -265,7 +303,15 @@ Namespace SqlServer
                                             End Function)
             cnn.CreateFunction("convertir", Function(t As String, v As Object) Convertir(t, v, 0L))
             cnn.CreateFunction("convertir", Function(t As String, v As Object, e As Object) Convertir(t, v, e))
+            ' LIKE as SQL Server: case-insensitive for every letter, [abc] and [^abc] classes
+            cnn.CreateFunction("like", Function(patron As Object, valor As Object) Parecido(patron, valor, Nothing), True)
+            cnn.CreateFunction("like", Function(patron As Object, valor As Object, esc As Object) Parecido(patron, valor, esc), True)
             cnn.CreateFunction("db_name", Function() strNombre)
+            cnn.CreateFunction("es_fecha", Function(v As Object) As Long
+                                               Dim f As DateTime
+                                               If v Is Nothing OrElse TypeOf v Is DBNull Then Return 1L
+                                               Return If(Tipos.LeerFecha(v, f), 1L, 0L)
+                                           End Function, True)
             cnn.CreateFunction("tipo_sql", Function(decl As String, que As String) As Object
                                                Dim c As Columna = Tipos.DesdeDeclarado(decl)
                                                Select Case que
@@ -289,18 +335,19 @@ Namespace SqlServer
                                            End Function)
             Dim sql As String = "
 CREATE TABLE IF NOT EXISTS __proc (nombre TEXT PRIMARY KEY COLLATE NOCASE, parametros TEXT, cuerpo TEXT);
-CREATE TEMP VIEW sysobjects AS
+CREATE TABLE IF NOT EXISTS __tipos (vista TEXT COLLATE NOCASE, columna TEXT COLLATE NOCASE, decl TEXT, PRIMARY KEY (vista, columna));
+CREATE TEMP VIEW IF NOT EXISTS sysobjects AS
   SELECT name COLLATE SQLSRV AS name, rowid AS id, CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' ELSE 'K' END AS xtype,
          CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' ELSE 'K' END AS type, 1 AS uid
-  FROM main.sqlite_master WHERE name NOT LIKE 'sqlite_%' AND name <> '__proc' AND type IN ('table','view')
+  FROM main.sqlite_master WHERE name NOT LIKE 'sqlite_%' AND name NOT LIKE '\_\_%' ESCAPE '\' AND type IN ('table','view')
   UNION ALL SELECT nombre COLLATE SQLSRV, 1000000 + rowid, 'P', 'P', 1 FROM main.__proc;
-CREATE TEMP VIEW sys_objects AS SELECT name, id AS object_id, type, CASE type WHEN 'U' THEN 'USER_TABLE' WHEN 'V' THEN 'VIEW' ELSE 'SQL_STORED_PROCEDURE' END AS type_desc, 1 AS schema_id FROM sysobjects;
-CREATE TEMP VIEW sys_tables AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'U';
-CREATE TEMP VIEW sys_views AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'V';
-CREATE TEMP VIEW sys_procedures AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'P';
-CREATE TEMP VIEW INFORMATION_SCHEMA_TABLES AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME,
+CREATE TEMP VIEW IF NOT EXISTS sys_objects AS SELECT name, id AS object_id, type, CASE type WHEN 'U' THEN 'USER_TABLE' WHEN 'V' THEN 'VIEW' ELSE 'SQL_STORED_PROCEDURE' END AS type_desc, 1 AS schema_id FROM sysobjects;
+CREATE TEMP VIEW IF NOT EXISTS sys_tables AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'U';
+CREATE TEMP VIEW IF NOT EXISTS sys_views AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'V';
+CREATE TEMP VIEW IF NOT EXISTS sys_procedures AS SELECT name, object_id, 1 AS schema_id FROM sys_objects WHERE type = 'P';
+CREATE TEMP VIEW IF NOT EXISTS INFORMATION_SCHEMA_TABLES AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME,
   CASE xtype WHEN 'U' THEN 'BASE TABLE' ELSE 'VIEW' END AS TABLE_TYPE FROM sysobjects WHERE xtype IN ('U','V');
-CREATE TEMP VIEW INFORMATION_SCHEMA_COLUMNS AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE SQLSRV AS TABLE_NAME,
+CREATE TEMP VIEW IF NOT EXISTS INFORMATION_SCHEMA_COLUMNS AS SELECT db_name() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE SQLSRV AS TABLE_NAME,
   p.name COLLATE SQLSRV AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, p.dflt_value AS COLUMN_DEFAULT,
   CASE WHEN p.""notnull"" THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, tipo_sql(p.type, 'DATA_TYPE') AS DATA_TYPE,
   tipo_sql(p.type, 'LEN') AS CHARACTER_MAXIMUM_LENGTH, tipo_sql(p.type, 'LEN') AS CHARACTER_OCTET_LENGTH,
@@ -309,13 +356,62 @@ CREATE TEMP VIEW INFORMATION_SCHEMA_COLUMNS AS SELECT db_name() AS TABLE_CATALOG
   NULL AS CHARACTER_SET_CATALOG, NULL AS CHARACTER_SET_SCHEMA,
   CASE WHEN tipo_sql(p.type, 'LEN') IS NULL THEN NULL ELSE 'iso_1' END AS CHARACTER_SET_NAME, NULL AS COLLATION_CATALOG
   FROM main.sqlite_master m JOIN pragma_table_info(m.name) p
-  WHERE m.type IN ('table','view') AND m.name NOT LIKE 'sqlite_%' AND m.name <> '__proc';
-CREATE TEMP VIEW sys_columns AS SELECT (SELECT id FROM sysobjects o WHERE o.name = c.TABLE_NAME) AS object_id, COLUMN_NAME AS name, ORDINAL_POSITION AS column_id FROM INFORMATION_SCHEMA_COLUMNS c;
-CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid FROM sys_columns;"
+  WHERE m.type IN ('table','view') AND m.name NOT LIKE 'sqlite_%' AND m.name NOT LIKE '\_\_%' ESCAPE '\';
+CREATE TEMP VIEW IF NOT EXISTS INFORMATION_SCHEMA_VIEWS AS SELECT TABLE_CATALOG, TABLE_SCHEMA, TABLE_NAME, 'NONE' AS CHECK_OPTION, 'NO' AS IS_UPDATABLE
+  FROM INFORMATION_SCHEMA_TABLES WHERE TABLE_TYPE = 'VIEW';
+CREATE TEMP VIEW IF NOT EXISTS INFORMATION_SCHEMA_ROUTINES AS SELECT db_name() AS SPECIFIC_CATALOG, 'dbo' AS SPECIFIC_SCHEMA, name AS SPECIFIC_NAME,
+  db_name() AS ROUTINE_CATALOG, 'dbo' AS ROUTINE_SCHEMA, name AS ROUTINE_NAME, 'PROCEDURE' AS ROUTINE_TYPE, NULL AS CREATED, NULL AS LAST_ALTERED
+  FROM sysobjects WHERE xtype = 'P';
+CREATE TEMP VIEW IF NOT EXISTS sys_columns AS SELECT (SELECT id FROM sysobjects o WHERE o.name = c.TABLE_NAME) AS object_id, COLUMN_NAME AS name, ORDINAL_POSITION AS column_id FROM INFORMATION_SCHEMA_COLUMNS c;
+CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, column_id AS colid FROM sys_columns;"
             Using cmd As New SqliteCommand(sql, cnn)
                 cmd.ExecuteNonQuery()
             End Using
         End Sub
+
+        Private Shared ReadOnly Patrones As New Dictionary(Of String, System.Text.RegularExpressions.Regex)
+
+        Private Shared Function Parecido(patron As Object, valor As Object, esc As Object) As Object
+            If patron Is Nothing OrElse TypeOf patron Is DBNull OrElse valor Is Nothing OrElse TypeOf valor Is DBNull Then Return DBNull.Value
+            Dim p As String = Tipos.ATexto(patron)
+            Dim e As String = If(esc Is Nothing OrElse TypeOf esc Is DBNull, "", Tipos.ATexto(esc))
+            Dim rx As System.Text.RegularExpressions.Regex = Nothing
+            SyncLock Patrones
+                If Not Patrones.TryGetValue(p & ChrW(0) & e, rx) Then
+                    Dim sb As New StringBuilder("^")
+                    Dim i As Integer = 0
+                    While i < p.Length
+                        Dim c As Char = p(i)
+                        If e <> "" AndAlso c = e(0) AndAlso i + 1 < p.Length Then
+                            sb.Append(System.Text.RegularExpressions.Regex.Escape(p(i + 1).ToString()))
+                            i += 2
+                            Continue While
+                        End If
+                        Select Case c
+                            Case "%"c : sb.Append(".*")
+                            Case "_"c : sb.Append(".")
+                            Case "["c
+                                Dim k As Integer = p.IndexOf("]"c, i + 1)
+                                If k < 0 Then
+                                    sb.Append("\[")
+                                Else
+                                    Dim clase As String = p.Substring(i + 1, k - i - 1)
+                                    Dim neg As Boolean = clase.StartsWith("^")
+                                    If neg Then clase = clase.Substring(1)
+                                    sb.Append("[" & If(neg, "^", "") & clase.Replace("\", "\\").Replace("[", "\[") & "]")
+                                    i = k
+                                End If
+                            Case Else : sb.Append(System.Text.RegularExpressions.Regex.Escape(c.ToString()))
+                        End Select
+                        i += 1
+                    End While
+                    sb.Append("$")
+                    rx = New System.Text.RegularExpressions.Regex(sb.ToString(), System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Singleline Or System.Text.RegularExpressions.RegexOptions.CultureInvariant)
+                    Patrones(p & ChrW(0) & e) = rx
+                End If
+            End SyncLock
+            Return If(rx.IsMatch(Tipos.ATexto(valor)), 1L, 0L)
+        End Function
 
         Private Shared Function ParteFecha(p As String, v As Object) As Object
             Dim f As DateTime
@@ -411,7 +507,7 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
         ' ------------------------------------------------------------------ execution
 
         Public Sub EjecutarLote(sql As String, parametros As Dictionary(Of String, Object), r As Respuesta, enProc As Boolean)
-            Dim ctx As New Contexto With {.R = r, .EnProc = enProc}
+            Dim ctx As New Contexto With {.R = r, .EnProc = enProc, .SinCuenta = bolSinCuenta}
             If parametros IsNot Nothing Then
                 For Each kv In parametros
                     ctx.Vars(kv.Key) = kv.Value
@@ -423,21 +519,31 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                     EjecutarNodo(nd, ctx)
                     If ctx.Retornar Then Exit For
                 Next
-            Catch ex As ErrorSql
-                UltimoError = ex.Message
-                r.Error(ex.Numero, 16, ex.Message)
-            Catch ex As SqliteException
-                Dim e As ErrorSql = Traducir(ex)
-                UltimoError = e.Message
-                r.Error(e.Numero, 16, e.Message)
             Catch ex As Exception
-                UltimoError = ex.Message
-                r.Error(50000, 16, ex.Message)
+                Informar(ex, r, sql)
             End Try
         End Sub
 
+        ''' <summary>Sends an exception as a SQL Server error and logs it on stderr.</summary>
+        Private Sub Informar(ex As Exception, r As Respuesta, sql As String)
+            Dim e As ErrorSql
+            If TypeOf ex Is ErrorSql Then
+                e = DirectCast(ex, ErrorSql)
+            ElseIf TypeOf ex Is SqliteException Then
+                e = Traducir(DirectCast(ex, SqliteException))
+            Else
+                e = New ErrorSql(50000, ex.Message)
+            End If
+            UltimoError = e.Message
+            r.Error(e.Numero, 16, e.Message)
+            Dim texto As String = sql.Replace(vbCr, " ").Replace(vbLf, " ")
+            If texto.Length > 400 Then texto = texto.Substring(0, 400) & "..."
+            Console.Error.WriteLine("[" & strNombre & "] error " & e.Numero & ": " & e.Message &
+                                    If(TypeOf ex Is SqliteException, " (SQLite: " & ex.Message & ")", "") & " | " & texto)
+        End Sub
+
         Public Sub EjecutarProcedimientoRpc(nombre As String, parametros As List(Of KeyValuePair(Of String, Object)), r As Respuesta)
-            Dim ctx As New Contexto With {.R = r, .EnProc = True}
+            Dim ctx As New Contexto With {.R = r, .EnProc = True, .SinCuenta = bolSinCuenta}
             Try
                 Dim args As New List(Of KeyValuePair(Of String, Object))
                 For Each p In parametros
@@ -445,13 +551,8 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                 Next
                 Dim partes As String() = nombre.Split("."c)
                 LlamarProcedimiento(partes(partes.Length - 1).Trim("["c, "]"c), args, ctx)
-            Catch ex As ErrorSql
-                r.Error(ex.Numero, 16, ex.Message)
-            Catch ex As SqliteException
-                Dim e As ErrorSql = Traducir(ex)
-                r.Error(e.Numero, 16, e.Message)
             Catch ex As Exception
-                r.Error(50000, 16, ex.Message)
+                Informar(ex, r, "EXEC " & nombre)
             End Try
         End Sub
 
@@ -492,14 +593,21 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
             If m.Contains("values were supplied") OrElse m.Contains("values for") Then
                 Return New ErrorSql(213, "Column name or number of supplied values does not match table definition.")
             End If
+            x = Tras("CHECK constraint failed:")
+            If x <> "" Then
+                If x.StartsWith("largo_") Then Return New ErrorSql(8152, "String or binary data would be truncated.")
+                If x.StartsWith("numero_") Then Return New ErrorSql(8114, "Error converting data type varchar to numeric.")
+                If x.StartsWith("fecha_") Then Return New ErrorSql(241, "Conversion failed when converting date and/or time from character string.")
+                Return New ErrorSql(547, "The statement conflicted with the CHECK constraint '" & x & "'.")
+            End If
             x = Tras("duplicate column name:")
             If x <> "" Then Return New ErrorSql(2705, "Column names in each table must be unique. Column name '" & x & "' is specified more than once.")
-            x = Tras("syntax error")
             If m.Contains("syntax error") Then
                 Dim j As Integer = m.IndexOf("near """)
                 Dim cerca As String = If(j >= 0, m.Substring(j + 6).Split(""""c)(0), "")
                 Return New ErrorSql(102, "Incorrect syntax near '" & cerca & "'.")
             End If
+            If m.Contains("incomplete input") Then Return New ErrorSql(102, "Incorrect syntax near the end of the statement.")
             x = Tras("no such function:")
             If x <> "" Then Return New ErrorSql(195, "'" & x & "' is not a recognized built-in function name.")
             Return New ErrorSql(50000, m)
@@ -514,7 +622,7 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         If ctx.Retornar Then Return
                     Next
                 Case "IF"
-                    Dim cond As List(Of Tok) = Traductor.Reescribir(nd.Toks)
+                    Dim cond As List(Of Tok) = RW(ctx, nd.Toks)
                     Dim v As Object = Escalar("SELECT CASE WHEN " & Traductor.Unir(cond) & " THEN 1 ELSE 0 END", ctx)
                     If Tipos.ANumero(v) = 1 Then
                         If nd.Entonces IsNot Nothing Then EjecutarNodo(nd.Entonces, ctx)
@@ -527,6 +635,12 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
         End Sub
 
         Private Function NuevoComando(sql As String, ctx As Contexto) As SqliteCommand
+            ' a variable that was never declared or passed
+            For Each t In Traductor.Tokenizar(sql)
+                If t.Clase = ClaseTok.Variable AndAlso Not ctx.Vars.ContainsKey(t.Texto) Then
+                    Throw New ErrorSql(137, "Must declare the scalar variable """ & t.Texto & """.")
+                End If
+            Next
             Dim cmd As New SqliteCommand(sql, cnn)
             For Each kv In ctx.Vars
                 If sql.IndexOf(kv.Key, StringComparison.OrdinalIgnoreCase) >= 0 Then
@@ -552,7 +666,7 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
         End Function
 
         Private Sub Hecho(ctx As Contexto, intComando As Integer, filas As Long)
-            ctx.R.Done(If(ctx.EnProc, &HFF, &HFD), &H10 Or If(ctx.EnProc, 0, 1), intComando, filas)
+            ctx.R.Done(If(ctx.EnProc, &HFF, &HFD), If(ctx.SinCuenta, 0, &H10) Or If(ctx.EnProc, 0, 1), intComando, filas)
         End Sub
 
         Private Sub EjecutarSentencia(t As List(Of Tok), ctx As Contexto)
@@ -566,9 +680,9 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         AsignarSelect(t, ctx)
                         Return
                     End If
-                    Consulta(Traductor.Unir(Traductor.Reescribir(t)), ctx)
+                    Consulta(Traductor.Unir(RW(ctx, t)), ctx, t)
                 Case "INSERT", "UPDATE", "DELETE"
-                    Dim rt As List(Of Tok) = Traductor.Reescribir(t)
+                    Dim rt As List(Of Tok) = RW(ctx, t)
                     If p0 = "INSERT" Then ListaInsert(rt)
                     Dim sql As String = Traductor.Unir(rt)
                     Using cmd As SqliteCommand = NuevoComando(sql, ctx)
@@ -580,6 +694,14 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                     Dim sql As String = "DELETE FROM " & Traductor.Unir(Traductor.Reescribir(resto))
                     Using cmd As SqliteCommand = NuevoComando(sql, ctx)
                         cmd.ExecuteNonQuery()
+                    End Using
+                    ' TRUNCATE starts the IDENTITY again
+                    Using cmd As New SqliteCommand("DELETE FROM sqlite_sequence WHERE name = @n COLLATE NOCASE", cnn)
+                        cmd.Parameters.AddWithValue("@n", NombreObjeto(resto, 0))
+                        Try
+                            cmd.ExecuteNonQuery()
+                        Catch ex As SqliteException
+                        End Try
                     End Using
                 Case "CREATE"
                     Crear(t, ctx)
@@ -601,13 +723,18 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                 Case "DECLARE"
                     Declarar(t, ctx)
                 Case "SET"
-                    If p1 = "" Then Return
+                    If t.Count < 2 Then Return
                     If t(1).Clase = ClaseTok.Variable AndAlso t.Count > 2 Then
                         Dim expr As List(Of Tok) = t.Skip(3).ToList()
-                        Dim v As Object = Escalar("SELECT " & Traductor.Unir(Traductor.Reescribir(expr)), ctx)
+                        Dim v As Object = Escalar("SELECT " & Traductor.Unir(RW(ctx, expr)), ctx)
                         ctx.Vars(t(1).Texto) = v
                     End If
-                    ' SET NOCOUNT / FMTONLY / TEXTSIZE / ANSI_* / DATEFORMAT ...: accepted, no effect
+                    If t(1).Pal = "NOCOUNT" AndAlso t.Count > 2 Then
+                        ctx.SinCuenta = (t(2).Pal = "ON")
+                        ' kept for the session's next batches, but not past the end of a procedure
+                        If ctx.Profundidad = 0 Then bolSinCuenta = ctx.SinCuenta
+                    End If
+                    ' FMTONLY / TEXTSIZE / ANSI_* / DATEFORMAT ...: accepted, no effect
                 Case "RETURN"
                     If t.Count > 1 AndAlso ctx.EnProc Then
                         Dim v As Object = Escalar("SELECT " & Traductor.Unir(Traductor.Reescribir(t.Skip(1).ToList())), ctx)
@@ -617,7 +744,7 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                 Case "RAISERROR"
                     Dim msg As String = If(t.Count > 2 AndAlso t(2).Clase = ClaseTok.Cadena, t(2).Texto.Substring(1, t(2).Texto.Length - 2).Replace("''", "'"), "error")
                     Throw New ErrorSql(50000, msg)
-                Case "PRINT", "BEGIN", "COMMIT", "ROLLBACK", "USE", "GRANT", "SAVE"
+                Case "PRINT", "BEGIN", "COMMIT", "ROLLBACK", "USE", "GRANT", "SAVE", "DBCC"
                     ' transactions are not kept; these have no effect here
                 Case Else
                     Throw New ErrorSql(102, "Incorrect syntax near '" & t(0).Texto & "'.")
@@ -648,6 +775,60 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
             rt.Insert(j, New Tok("(" & String.Join(", ", cols) & ")", ClaseTok.Palabra))
         End Sub
 
+        Private Shared ReadOnly FuncionesCadena As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "SUBSTRING", "LEFT", "RIGHT", "LTRIM", "RTRIM", "UPPER", "LOWER", "REPLACE", "STR", "SPACE", "REPLICATE", "DATENAME", "CHAR", "NCHAR"}
+
+        ''' <summary>Rewrites a statement; "+" between strings becomes "||" first.</summary>
+        Private Function RW(ctx As Contexto, t As List(Of Tok)) As List(Of Tok)
+            If t.Any(Function(x) x.Texto = "+") Then t = Concatenar(t, ctx)
+            Return Traductor.Reescribir(t)
+        End Function
+
+        Private Function Concatenar(t As List(Of Tok), ctx As Contexto) As List(Of Tok)
+            Dim cols As Dictionary(Of String, String) = ColumnasDe(Tipado.Fuentes(t))
+            Dim EsCadenaCol = Function(nombre As String) As Boolean
+                                  Dim d As String = Nothing
+                                  If Not cols.TryGetValue(nombre, d) Then Return False
+                                  Dim c As Columna = Tipos.DesdeDeclarado(d)
+                                  Return c IsNot Nothing AndAlso c.Tipo = TipoCol.Cadena
+                              End Function
+            Dim r As New List(Of Tok)(t)
+            For i As Integer = 1 To r.Count - 2
+                If r(i).Texto <> "+" OrElse r(i).Clase <> ClaseTok.Simbolo Then Continue For
+                Dim cadena As Boolean = False
+                Dim izq As Tok = r(i - 1)
+                Dim der As Tok = r(i + 1)
+                For Each x In {izq, der}
+                    If x.Clase = ClaseTok.Cadena Then cadena = True
+                    If x.Clase = ClaseTok.Palabra AndAlso EsCadenaCol(x.Nombre) Then cadena = True
+                    If x.Clase = ClaseTok.Variable Then
+                        Dim v As Object = Nothing
+                        If ctx.Vars.TryGetValue(x.Texto, v) AndAlso TypeOf v Is String Then cadena = True
+                    End If
+                Next
+                If der.Clase = ClaseTok.Palabra AndAlso i + 2 < r.Count AndAlso r(i + 2).Texto = "(" AndAlso FuncionesCadena.Contains(der.Nombre) Then cadena = True
+                If izq.Texto = ")" Then
+                    ' function whose call ends here
+                    Dim prof As Integer = 0
+                    For k As Integer = i - 1 To 0 Step -1
+                        If r(k).Texto = ")" Then prof += 1
+                        If r(k).Texto = "(" Then
+                            prof -= 1
+                            If prof = 0 Then
+                                If k > 0 AndAlso FuncionesCadena.Contains(r(k - 1).Nombre) Then cadena = True
+                                If k > 0 AndAlso r(k - 1).Pal = "CONVERT" AndAlso k + 1 < r.Count AndAlso r(k + 1).Pal.Contains("CHAR") Then cadena = True
+                                If k > 0 AndAlso r(k - 1).Pal = "CAST" AndAlso r(i - 2).Pal.Contains("CHAR") Then cadena = True
+                                If k > 0 AndAlso r(k - 1).Pal = "CAST" AndAlso i >= 5 AndAlso r(i - 2).Texto = ")" AndAlso r(i - 5).Pal.Contains("CHAR") Then cadena = True
+                                Exit For
+                            End If
+                        End If
+                    Next
+                End If
+                If cadena Then r(i) = New Tok("||", ClaseTok.Simbolo)
+            Next
+            Return r
+        End Function
+
         Private Sub Ejecutar(sql As String, ctx As Contexto)
             Using cmd As SqliteCommand = NuevoComando(sql, ctx)
                 cmd.ExecuteNonQuery()
@@ -675,7 +856,7 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                 nt.Add(k)
                 i += 1
             End While
-            Using cmd As SqliteCommand = NuevoComando(Traductor.Unir(Traductor.Reescribir(nt)), ctx)
+            Using cmd As SqliteCommand = NuevoComando(Traductor.Unir(RW(ctx, nt)), ctx)
                 Using rd As SqliteDataReader = cmd.ExecuteReader()
                     While rd.Read()
                         For k As Integer = 0 To nombres.Count - 1
@@ -715,7 +896,32 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
         End Sub
 
         ''' <summary>Runs a query and writes its rows with column types from the declared types.</summary>
-        Private Sub Consulta(sql As String, ctx As Contexto)
+        ''' <summary>Declared types of the columns of the tables and views named (computed view columns from __tipos).</summary>
+        Private Function ColumnasDe(fuentes As List(Of String)) As Dictionary(Of String, String)
+            Dim r As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            For Each f In fuentes
+                Using cmd As New SqliteCommand("SELECT name, type FROM pragma_table_info(@n)", cnn)
+                    cmd.Parameters.AddWithValue("@n", f)
+                    Using rd As SqliteDataReader = cmd.ExecuteReader()
+                        While rd.Read()
+                            Dim d As String = If(rd.IsDBNull(1), "", rd.GetString(1))
+                            If d <> "" AndAlso Not r.ContainsKey(rd.GetString(0)) Then r(rd.GetString(0)) = d
+                        End While
+                    End Using
+                End Using
+                Using cmd As New SqliteCommand("SELECT columna, decl FROM __tipos WHERE vista = @n", cnn)
+                    cmd.Parameters.AddWithValue("@n", f)
+                    Using rd As SqliteDataReader = cmd.ExecuteReader()
+                        While rd.Read()
+                            If Not r.ContainsKey(rd.GetString(0)) Then r(rd.GetString(0)) = rd.GetString(1)
+                        End While
+                    End Using
+                End Using
+            Next
+            Return r
+        End Function
+
+        Private Sub Consulta(sql As String, ctx As Contexto, Optional original As List(Of Tok) = Nothing)
             Using cmd As SqliteCommand = NuevoComando(sql, ctx)
                 Using rd As SqliteDataReader = cmd.ExecuteReader()
                     If rd.FieldCount = 0 Then
@@ -747,18 +953,53 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         Next
                     End If
                     Dim cols As New List(Of Columna)
+                    Dim lista As List(Of KeyValuePair(Of String, List(Of Tok))) = Nothing
+                    Dim conocidas As Dictionary(Of String, String) = Nothing
                     For k As Integer = 0 To n - 1
-                        Dim c As Columna = Tipos.DesdeDeclarado(decl(k))
+                        ' INTEGER, REAL, TEXT, BLOB: SQLite's name for the value's type when a column has no
+                        ' declared type (an IDENTITY column is declared INTEGER and is found below)
+                        Dim sinDeclarar As Boolean = decl(k) = "" OrElse decl(k) = "INTEGER" OrElse decl(k) = "REAL" OrElse decl(k) = "TEXT" OrElse decl(k) = "BLOB"
+                        Dim c As Columna = If(sinDeclarar, Nothing, Tipos.DesdeDeclarado(decl(k)))
+                        If c Is Nothing AndAlso original IsNot Nothing Then
+                            ' computed column: type from the select list and the sources
+                            If conocidas Is Nothing Then
+                                Dim desde As Integer
+                                conocidas = ColumnasDe(Tipado.Fuentes(original))
+                                lista = Tipado.ListaSelect(original, desde)
+                            End If
+                            Dim d As String = ""
+                            If lista IsNot Nothing AndAlso lista.Count = n Then d = Tipado.Tipar(lista(k).Value, conocidas)
+                            If d = "" Then conocidas.TryGetValue(rd.GetName(k), d)
+                            c = Tipos.DesdeDeclarado(d)
+                        End If
+                        If c Is Nothing AndAlso decl(k) = "INTEGER" AndAlso filas.Count = 0 Then c = New Columna With {.Tipo = TipoCol.Entero}
                         If c Is Nothing Then c = Inferir(filas, k)
                         c.Nombre = rd.GetName(k)
                         ' an expression without alias has no name in SQL Server
                         If c.Nombre.IndexOfAny(" ()*+-/',|".ToCharArray()) >= 0 OrElse (c.Nombre <> "" AndAlso Char.IsDigit(c.Nombre(0))) Then c.Nombre = ""
                         cols.Add(c)
                     Next
-                    ctx.R.Columnas(cols)
-                    For Each f In filas
-                        ctx.R.Fila(cols, f)
+                    ' a value longer than the worked-out length: send the column as (max)
+                    For k As Integer = 0 To n - 1
+                        If cols(k).Tipo = TipoCol.Cadena AndAlso cols(k).Largo > 0 Then
+                            For Each f In filas
+                                If Not (TypeOf f(k) Is DBNull) AndAlso Tipos.ATexto(f(k)).Length > cols(k).Largo Then
+                                    cols(k).Largo = 0
+                                    Exit For
+                                End If
+                            Next
+                        End If
                     Next
+                    Dim marca As Long = ctx.R.Marca()
+                    Try
+                        ctx.R.Columnas(cols)
+                        For Each f In filas
+                            ctx.R.Fila(cols, f)
+                        Next
+                    Catch
+                        ctx.R.Volver(marca)
+                        Throw
+                    End Try
                     Hecho(ctx, &HC1, filas.Count)
                 End Using
             End Using
@@ -860,7 +1101,7 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         j += 1
                     End While
                     If Existe(nombre) Then Throw New ErrorSql(2714, "There is already an object named '" & nombre & "' in the database.")
-                    Dim cuerpo As List(Of Tok) = Traductor.Reescribir(t.Skip(j + 1).ToList())
+                    Dim cuerpo As List(Of Tok) = RW(ctx, t.Skip(j + 1).ToList())
                     Ejecutar("CREATE VIEW [" & nombre & "]" & cols & " AS " & Traductor.Unir(cuerpo), ctx)
                     ' check now that it can run, as SQL Server checks the names at CREATE
                     Try
@@ -869,6 +1110,27 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         Ejecutar("DROP VIEW [" & nombre & "]", ctx)
                         Throw
                     End Try
+                    ' types of its computed columns
+                    Dim original As List(Of Tok) = t.Skip(j + 1).ToList()
+                    Dim desde As Integer
+                    Dim lista = Tipado.ListaSelect(original, desde)
+                    Using cmd As New SqliteCommand("DELETE FROM __tipos WHERE vista = @v", cnn)
+                        cmd.Parameters.AddWithValue("@v", nombre)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                    If lista IsNot Nothing Then
+                        Dim conocidas As Dictionary(Of String, String) = ColumnasDe(Tipado.Fuentes(original))
+                        For Each it In lista
+                            Dim d As String = Tipado.Tipar(it.Value, conocidas)
+                            If d = "" OrElse it.Key = "" Then Continue For
+                            Using cmd As New SqliteCommand("INSERT OR REPLACE INTO __tipos VALUES (@v, @c, @d)", cnn)
+                                cmd.Parameters.AddWithValue("@v", nombre)
+                                cmd.Parameters.AddWithValue("@c", it.Key)
+                                cmd.Parameters.AddWithValue("@d", d)
+                                cmd.ExecuteNonQuery()
+                            End Using
+                        Next
+                    End If
                 Case "PROC", "PROCEDURE"
                     Dim nombre As String = NombreObjeto(t, i + 1)
                     Dim j As Integer = SaltarNombre(t, i + 1)
@@ -891,6 +1153,8 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                         cmd.Parameters.AddWithValue("@c", cuerpo)
                         cmd.ExecuteNonQuery()
                     End Using
+                Case "DATABASE", "SCHEMA", "USER", "LOGIN", "ROLE", "TYPE", "STATISTICS", "SYNONYM", "DEFAULT", "RULE", "FUNCTION", "TRIGGER"
+                    ' not kept by this stand-in
                 Case Else
                     Throw New ErrorSql(102, "Incorrect syntax near '" & t(i).Texto & "'.")
             End Select
@@ -1013,7 +1277,19 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
             If hayIdentidad Then
                 sresto = System.Text.RegularExpressions.Regex.Replace(sresto, "\bPRIMARY\s+KEY\b", "UNIQUE", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             End If
-            Return nombre.Texto & " " & tipo & If(coll <> "" AndAlso Not tieneColl, " COLLATE " & coll, "") & If(sresto = "", "", " " & sresto)
+            ' char(n)/varchar(n): a longer value is refused as SQL Server does (trailing blanks aside)
+            Dim largo As String = ""
+            Dim pt As String() = tipo.Split("_"c)
+            Dim n As Integer
+            If pt.Length = 2 AndAlso pt(0).EndsWith("CHAR") AndAlso Integer.TryParse(pt(1), n) Then
+                largo = " CONSTRAINT [largo_" & nombre.Nombre & "] CHECK (length(rtrim(" & nombre.Texto & ")) <= " & n & ")"
+            ElseIf tipo.StartsWith("REAL_DEC_") OrElse tipo = "FLOAT" Then
+                ' text that is no number is refused, as SQL Server refuses to convert it
+                largo = " CONSTRAINT [numero_" & nombre.Nombre & "] CHECK (typeof(" & nombre.Texto & ") <> 'text')"
+            ElseIf tipo = "DATETIME_TEXT" Then
+                largo = " CONSTRAINT [fecha_" & nombre.Nombre & "] CHECK (es_fecha(" & nombre.Texto & "))"
+            End If
+            Return nombre.Texto & " " & tipo & If(coll <> "" AndAlso Not tieneColl, " COLLATE " & coll, "") & If(sresto = "", "", " " & sresto) & largo
         End Function
 
         Private Sub CrearTabla(t As List(Of Tok), i As Integer, ctx As Contexto)
@@ -1228,7 +1504,6 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                 End If
                 args.Add(New KeyValuePair(Of String, Object)(nomArg, v))
             Next
-            Dim enProc As Boolean = ctx.EnProc
             Dim ret As Object = LlamarProcedimiento(nombre, args, ctx)
             If varRet IsNot Nothing Then ctx.Vars(varRet) = ret
         End Sub
@@ -1245,6 +1520,18 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                 End Using
             End Using
             If cuerpo Is Nothing Then
+                If nombre.ToLowerInvariant() = "sp_executesql" AndAlso args.Count > 0 Then
+                    ' EXEC sp_executesql N'sql' [, N'@p type', @p = value ...]
+                    Dim sub2 As New Contexto With {.R = ctx.R, .EnProc = ctx.EnProc, .Profundidad = ctx.Profundidad + 1, .SinCuenta = ctx.SinCuenta}
+                    For k As Integer = 2 To args.Count - 1
+                        If args(k).Key <> "" Then sub2.Vars(args(k).Key) = args(k).Value
+                    Next
+                    For Each nd In Traductor.Analizar(Traductor.Tokenizar(Tipos.ATexto(args(0).Value)))
+                        EjecutarNodo(nd, sub2)
+                        If sub2.Retornar Then Exit For
+                    Next
+                    Return 0L
+                End If
                 Select Case nombre.ToLowerInvariant()
                     Case "sp_password", "sp_addlogin", "sp_adduser", "sp_grantdbaccess", "sp_addrolemember", "sp_executesql", "sp_reset_connection"
                         Return 0L
@@ -1252,7 +1539,7 @@ CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, column_id AS colid 
                 Throw New ErrorSql(2812, "Could not find stored procedure '" & nombre & "'.")
             End If
             ' declared parameters: @a type [= default] [OUTPUT], ...
-            Dim sub_ As New Contexto With {.R = ctx.R, .EnProc = True, .Profundidad = ctx.Profundidad + 1}
+            Dim sub_ As New Contexto With {.R = ctx.R, .EnProc = True, .Profundidad = ctx.Profundidad + 1, .SinCuenta = ctx.SinCuenta}
             If sub_.Profundidad > 32 Then Throw New ErrorSql(217, "Maximum stored procedure nesting level exceeded (limit 32).")
             Dim ptoks As List(Of Tok) = Traductor.Tokenizar(pars)
             If ptoks.Count > 0 AndAlso ptoks(0).Texto = "(" Then ptoks = ptoks.GetRange(1, Traductor.Cierre(ptoks, 0) - 1)

@@ -1,5 +1,18 @@
 ' Part of the SQL Server stand-in (see Programa.vb): splits T-SQL into statements and rewrites the
-' T-SQL forms that this program's SQL and schema scripts use into SQLite.
+' T-SQL forms that this program's SQL and schema scripts use into SQLite. Handled here and in
+' Catalogo.vb: statements with or without ";", GO between batches (scripts), IF [NOT] EXISTS /
+' IF ... ELSE, BEGIN ... END, DECLARE / SET / SELECT @v =, CREATE/ALTER/DROP PROCEDURE (kept as text
+' and run as their statement list, parameters bound), EXEC [dbo.]proc args, EXEC sp_executesql,
+' CREATE TABLE (IDENTITY, CLUSTERED, ON [PRIMARY], WITH (...), table constraints), ALTER TABLE
+' ADD column / ADD DEFAULT ... FOR / ADD CONSTRAINT PRIMARY KEY|UNIQUE / DROP COLUMN, CREATE VIEW,
+' CREATE INDEX, DROP TABLE|VIEW|INDEX, TRUNCATE, INSERT without INTO and without a column list
+' (IDENTITY skipped), DELETE without FROM, TOP n / TOP (100) PERCENT, nested joins
+' (A JOIN B JOIN C ON .. ON ..), dbo. and catalog prefixes, [brackets], N'..', string + string,
+' GETDATE, ISNULL, SUBSTRING, LEN, LEFT, RIGHT, CHARINDEX, CONVERT, CAST, YEAR/MONTH/DAY, DATEADD,
+' DATEDIFF, DATEPART, @@IDENTITY, SCOPE_IDENTITY, @@ROWCOUNT, OBJECT_ID, sysobjects, sys.objects,
+' sys.tables, sys.columns, INFORMATION_SCHEMA.TABLES/COLUMNS/VIEWS/ROUTINES; SET options are accepted
+' with no effect. Strings compare without case and trailing blanks; datetime columns compare as dates
+' whatever the text ('yyyyMMdd', 'yyyy-MM-dd hh:mm:ss'); char(n) comes back padded to n.
 Imports System.Text
 
 Namespace SqlServer
@@ -156,7 +169,7 @@ Namespace SqlServer
         Private ReadOnly Inicios As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
             "SELECT", "INSERT", "UPDATE", "DELETE", "CREATE", "ALTER", "DROP", "EXEC", "EXECUTE", "IF", "ELSE",
             "BEGIN", "END", "DECLARE", "SET", "RETURN", "PRINT", "TRUNCATE", "USE", "COMMIT", "ROLLBACK",
-            "RAISERROR", "GRANT", "WHILE"}
+            "RAISERROR", "GRANT", "WHILE", "DBCC"}
 
         ''' <summary>Parses a batch into statements.</summary>
         Public Function Analizar(toks As List(Of Tok)) As List(Of Nodo)
@@ -183,7 +196,7 @@ Namespace SqlServer
                     Dim t As Tok = toks(pos)
                     If t.Texto = "(" Then prof += 1
                     If t.Texto = ")" Then prof -= 1
-                    If prof = 0 AndAlso nd.Toks.Count > 0 AndAlso Inicios.Contains(t.Pal) AndAlso t.Pal <> "SELECT" Then Exit While
+                    If prof = 0 AndAlso nd.Toks.Count > 0 AndAlso Inicios.Contains(t.Pal) Then Exit While
                     nd.Toks.Add(t)
                     pos += 1
                 End While

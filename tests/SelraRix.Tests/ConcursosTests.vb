@@ -12,7 +12,7 @@ Public Class ConcursosTests
         Entorno.Preparar("000007")
         strAno = modAno
         modStaRep = 0
-        For Each strTabla In {"OpePco", "OpeMco", "OpeCon", "OpeMct", "OpeCot", "OpeMpr", "OpePre", "OpeIns", "OpePrv", "OpeCli", "OpeCiu"}
+        For Each strTabla In {"OpeMoc", "OpeOco", "OpePco", "OpeMco", "OpeCon", "OpeMct", "OpeCot", "OpeMpr", "OpePre", "OpeIns", "OpePrv", "OpeCli", "OpeCiu"}
             Ejecuta("DELETE FROM " & strTabla)
         Next
         Ejecuta("INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0001', 'MONTERREY')")
@@ -52,16 +52,14 @@ Public Class ConcursosTests
         Next
     End Sub
 
-    ''' <summary>Imprime con el botón dado y cierra frmOrd_ImpReportes desde un timer; regresa su título.</summary>
-    Private Function Imprimir(ByVal btn As ToolStripButton) As String
-        Dim strTitulo As String = Nothing
+    ''' <summary>Pulsa el botón y, en el diálogo de tipo T que abre, hace accion (que lo cierra).</summary>
+    Private Sub EnDialogo(Of T As Form)(ByVal btn As ToolStripItem, ByVal accion As Action(Of T))
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In Application.OpenForms
-                                     If TypeOf frm Is frmOrd_ImpReportes Then
+                                     If TypeOf frm Is T Then
                                          tmr.Stop()
-                                         strTitulo = frm.Text
-                                         frm.Close()
+                                         accion(CType(frm, T))
                                          Exit For
                                      End If
                                  Next
@@ -69,6 +67,15 @@ Public Class ConcursosTests
         tmr.Start()
         btn.PerformClick()
         tmr.Dispose()
+    End Sub
+
+    ''' <summary>Imprime con el botón dado y cierra frmOrd_ImpReportes; regresa su título.</summary>
+    Private Function Imprimir(ByVal btn As ToolStripItem) As String
+        Dim strTitulo As String = Nothing
+        EnDialogo(Of frmOrd_ImpReportes)(btn, Sub(f)
+                                                  strTitulo = f.Text
+                                                  f.Close()
+                                              End Sub)
         Return strTitulo
     End Function
 
@@ -216,5 +223,79 @@ Public Class ConcursosTests
         frm.InsertarToolStripButton.PerformClick()
         modAut = 0
         Assert.Equal(strAno & "000001", modClave)
+    End Sub
+
+    <Fact>
+    Public Sub Comparativo_con_los_proveedores_grabados_genera_una_orden_por_proveedor()
+        Concurso("000001", Today, 0, "100001", "100002")
+        Dim frmPrv As New frmOrd_AltaConcursoPrv
+        frmPrv.Show()
+        frmPrv.txtConc.Text = "1"
+        frmPrv.txtPrv(1).Text = "10"
+        frmPrv.txtPrv(2).Text = "20"
+        frmPrv.GrabarToolStripButton.PerformClick()
+        frmPrv.Close()
+        ' 00010 cotiza 8 y 12, 00020 cotiza 9 y 11.
+        For Each strCot In {"00010,8,12", "00020,9,11"}
+            Dim v = strCot.Split(","c)
+            Ejecuta("INSERT INTO OpeCot (OpeCot_CveCot, OpeCot_Prv, OpeCot_Conc, OpeCot_Cot, OpeCot_FecCot, OpeCot_Mon, OpeCot_Tiv) VALUES (@p0, @p1, '000001', 'C1', @p2, '0', '1')", v(0) & strAno & "000001", v(0), Today)
+            Ejecuta("INSERT INTO OpeMct (OpeMct_Cve, OpeMct_Ins, OpeMct_Can, OpeMct_Uni, OpeMct_Iva) VALUES (@p0, '100001', 10, @p1, 16)", v(0) & strAno & "000001", CDec(v(1)))
+            Ejecuta("INSERT INTO OpeMct (OpeMct_Cve, OpeMct_Ins, OpeMct_Can, OpeMct_Uni, OpeMct_Iva) VALUES (@p0, '100002', 10, @p1, 16)", v(0) & strAno & "000001", CDec(v(2)))
+        Next
+        ' Como lo abre el menú: el primer concurso se carga solo.
+        modStaRep = 1 : ModBan = 0
+        modVecCom = "001" & StrDup(247, "0") ' banderas de OpePrm que deja el arranque: iva por insumo, pesos
+        Dim frm As New frmOrd_ConsultarComparativo
+        frm.Show()
+        Assert.Equal("000001", frm.txtConc.Text)
+        Assert.Equal("00010 ACEROS SA", modPrv(1).Trim)
+        Assert.Equal("00020 FIERROS SA", modPrv(2).Trim)
+        Assert.Equal(80D, modTot(1))
+        Assert.Equal(110D, modTot(2))
+
+        ' Generar, sin imprimir, confirmando el aviso: una orden por proveedor con sus renglones.
+        frm.txtAge.Text = "0001"
+        frm.chkImp.Checked = False
+        Using avi As New Avisos
+            frm.GenerarToolStripButton.PerformClick()
+            Assert.StartsWith("Confirmar!", avi.Todos())
+            Assert.Single(avi.Textos)
+        End Using
+        frm.Close()
+        Dim tab = Tabla("SELECT OpeOco_Num, OpeMoc_Ins, OpeMoc_Uni FROM OpeOco INNER JOIN OpeMoc ON OpeMoc_Cve = OpeOco_Cve WHERE OpeOco_Conc = @p0 ORDER BY OpeOco_Num", strAno & "000001")
+        Assert.Equal({"00010 100001 8", "00020 100002 11"}, tab.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim & " " & r(1).ToString.Trim & " " & CDec(r(2)).ToString("0.##")).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub Concurso_elegido_en_la_consulta_se_carga_en_la_captura_de_insumos()
+        Concurso("000001", Today, 0, "100001")
+        Concurso("000002", Today, 0, "100001", "100002")
+        modMesOpe = CStr(Today.Month) : modVecCom = "001" & StrDup(247, "0")
+        Dim frm As New frmOrd_AltaConcursoIns
+        frm.Show()
+        EnDialogo(Of frmOrd_ConsultarConcursos)(frm.ConsultarToolStripButton, Sub(f)
+                                                                                   f.txtFactura.Text = "000002"
+                                                                                   f.InsertarToolStripButton.PerformClick()
+                                                                               End Sub)
+        Assert.Equal(strAno & "000002", modClave)
+        Assert.Equal("000002", frm.txtFac.Text)
+        Assert.Equal(2, CType(frm.grdCdx.DataSource, DataView).Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto_elegido_se_carga_en_la_orden_de_compra()
+        Ejecuta("INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom, OpeCli_Ciu) VALUES ('00001', 'CLIENTE SA', '0001')")
+        Ejecuta("INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Mon, OpePre_Tiv, OpePre_Sfa, OpePre_Sta) VALUES (@p0, '00001', @p1, '0', '1', '1', '0')", strAno & "000001", Today)
+        Ejecuta("INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Iva, OpeMpr_Txt) VALUES (@p0, '100001', 5, 10, 0, 16, 'TORNILLO')", strAno & "000001")
+        modMesOpe = CStr(Today.Month) : modVecCom = StrDup(250, "0") : modVecFac = StrDup(250, "0")
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        EnDialogo(Of frmOrd_ConsultarPresupuestos)(frm.ConsultarPreupuestosToolStripMenuItem, Sub(f) f.InsertarToolStripButton.PerformClick())
+        Assert.Equal(strAno & "000001", modClave)
+        Assert.Equal(0, modAut)
+        Assert.Equal("000001", frm.lblOc.Text)
+        Assert.Equal({"100001"}, Columna(CType(frm.grdCdx.DataSource, DataView), "aIns"))
+        frm.Close()
     End Sub
 End Class

@@ -1,0 +1,350 @@
+Imports System.Collections.Generic
+Imports System.IO
+Imports System.Linq
+Imports SelraRix
+
+''' <summary>
+''' frmOrd_OrdenesDeCompra abierta como la abre el menú (mStaReq 0, mMet 0) con Show, sobre el
+''' catálogo de la licencia 000015, y frmOrd_ManEmailWA como la abre su botón de reenvío.
+''' </summary>
+Public Class OrdenCompraTests
+    Implements IDisposable
+
+    Private ReadOnly avi As New Avisos
+    Private ReadOnly strAno As String
+    Private ReadOnly strDir As String = Path.Combine(Path.GetTempPath(), "oc" & Guid.NewGuid.ToString("N").Substring(0, 8)) & "/"
+
+    Public Sub New()
+        Entorno.Preparar("000015")
+        strAno = modAno
+        modSistema = "13" : modVecFac = StrDup(250, "0") : modVecCom = StrDup(250, "0")
+        Mid(modVecCom, 2, 1) = "1" : Mid(modVecCom, 8, 1) = "1" : Mid(modVecCom, 21, 1) = "1" ' tabla de iva 1, pide unitario, "Exhibir"
+        modMesOpe = Format(Today, "MM") : modNomMes = "MES" : modTca = 1 : modAge = "0001" : modComent = "000000"
+        mMet = 0 : mStaReq = 0 : modTip = 0 : mCveIdeCli = "" : mVecAutPdv = ""
+        mPathOrdCom = strDir : mPathDocTrf = strDir
+        Directory.CreateDirectory(strDir & "Emisor")
+        mSvrSmtp = "127.0.0.1" : mPtoSmtp = If(Environment.GetEnvironmentVariable("SELRARIX_SMTP_PORT"), "2525") : mSegSmtp = "1"
+        mDeEmi = "compras@selrarix.test" : mPswEmi = "clave" : mDeEmiAlt = "" : mPswEmiAlt = "" : mAsuEmi = " Orden de compra" : mMsgEmi = "Se adjunta orden de compra" : mCopia = "" : modNombreEmpresa = "EMPRESA DE PRUEBA"
+        For Each strSql As String In {"DELETE FROM OpeOco", "DELETE FROM OpeMoc", "DELETE FROM OpeEnv", "UPDATE OpeFol SET OpeFol_Oco = 0, OpeFol_Imp = 0",
+                "DELETE FROM OpeCiu", "INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0001', 'MONTERREY')",
+                "DELETE FROM OpePrv",
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Ciu, OpePrv_Ema) VALUES ('00010', 'BBB020202BB1', 'ACEROS SA', '0001', 'ventas@aceros.test')",
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Rfc, OpePrv_Nom, OpePrv_Ciu) VALUES ('00020', 'AAA010101AAA', 'FACTURERA SA', '0001')",
+                "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu) VALUES ('99001', 'MANTENIMIENTO', '0001')",
+                "DELETE FROM OpeIns", "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100001', 'TORNILLO', 'PZA', '1')",
+                "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100002', 'TUERCA', 'PZA', '1')",
+                "DELETE FROM OpeAlm", "INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'CENTRAL')",
+                "DELETE FROM OpeAge", "INSERT INTO OpeAge VALUES ('0001', 'JUAN COMPRAS')",
+                "DELETE FROM OpeIva", "INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por) VALUES ('1', 16)"}
+            Entorno.Consulta(modstrcnnBDOpe, strSql)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        avi.Dispose()
+    End Sub
+
+    Private Shared Sub Tecla(ByVal ctl As Control, ByVal key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(key)})
+    End Sub
+
+    ''' <summary>Hace clic y, en el diálogo de tipo T que abre, hace accion (que lo cierra).</summary>
+    Private Shared Sub EnDialogo(Of T As Form)(ByVal clic As Action, ByVal accion As Action(Of T))
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As Form In Application.OpenForms
+                                     If TypeOf frm Is T Then
+                                         tmr.Stop()
+                                         accion(CType(frm, T))
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        clic()
+        tmr.Dispose()
+    End Sub
+
+    ''' <summary>La orden abierta como la abre el menú, con proveedor, almacén y dos renglones capturados.</summary>
+    Private Function Orden(ByVal strPrv As String) As frmOrd_OrdenesDeCompra
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = strPrv
+        frm.txtAlm.Text = "001"
+        Linea(frm, "00001", "10", "2.50")
+        Linea(frm, "00002", "4", "1.25")
+        Return frm
+    End Function
+
+    Private Shared Sub Linea(ByVal frm As frmOrd_OrdenesDeCompra, ByVal strIns As String, ByVal strCan As String, ByVal strUni As String)
+        frm.txtTipIns.Text = "1" : frm.txtIns.Text = strIns
+        frm.txtCan.Text = strCan : Tecla(frm.txtCan, Keys.Enter)
+        frm.txtUni.Text = strUni : Tecla(frm.txtUni, Keys.Enter)
+    End Sub
+
+    Private Function Imprime(ByVal btn As ToolStripItem) As String
+        Dim strTitulo As String = Nothing
+        EnDialogo(Of frmOrd_ImpReportes)(AddressOf btn.PerformClick, Sub(f)
+                                                  strTitulo = f.Text & " " & modRep
+                                                  f.Close()
+                                              End Sub)
+        Return strTitulo
+    End Function
+
+    Private Function Lineas(ByVal strClave As String) As String()
+        Using cnn As New SqlClient.SqlConnection(modstrcnnBDOpe)
+            Dim tab As New DataTable
+            Call New SqlClient.SqlDataAdapter("SELECT aIns, aCan, aUni, aNum FROM vwMoc WHERE aCve = '" & strClave & "' ORDER BY aIns", cnn).Fill(tab)
+            Return tab.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim & " " & CDec(r(1)).ToString("0.##") & " " & CDec(r(2)).ToString("0.##") & " " & r(3).ToString).ToArray
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub Orden_grabada_con_folio_e_impresa_en_pdf()
+        Dim frm = Orden("00010")
+        Assert.Equal("", avi.Todos())
+        Assert.Equal({"30.00", "4.80", "34.80"}, {frm.lblSub.Text, frm.txtIva.Text, frm.lblTot.Text})
+        Assert.Equal("ORDEN DE COMPRA 37", Imprime(frm.ImprimirToolStripButton))
+        Dim strClave = strAno & "000001"
+        Assert.Equal(1, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeFol_Oco FROM OpeFol")))
+        Assert.Equal({"100001 10 2.5 00010", "100002 4 1.25 00010"}, Lineas(strClave))
+        Assert.Equal("001", CStr(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeOco_Alm FROM OpeOco WHERE OpeOco_Cve = '" & strClave & "'")))
+        Assert.True(File.Exists(strDir & Today.Year & "/000001 " & Format(Today, "dd-MM-yyyy") & " ACEROS SA.pdf"))
+        ' Guardar toma el siguiente folio de sp_FolioOco.
+        frm.Close()
+        frm = Orden("00010")
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal(2, Lineas(strAno & "000002").Length)
+        frm.Close()
+    End Sub
+    Private Shared Function Correos(ByVal strPara As String) As String()
+        Dim strDirCorreo As String = Path.Combine(If(Environment.GetEnvironmentVariable("SELRARIX_CORREO_DIR"), "/tmp/selrarix-correo"), "new")
+        Return Directory.GetFiles(strDirCorreo).Select(Function(f) File.ReadAllText(f)).Where(Function(t) t.Contains("To: " & strPara)).ToArray
+    End Function
+
+    <Fact>
+    Public Sub Orden_con_correo_llega_con_su_pdf_y_queda_en_OpeEnv()
+        Mid(modVecCom, 103, 1) = "1" : Mid(modVecFac, 91, 1) = "1" ' correo al imprimir (PDF) y al grabar (CSV)
+        Mid(modVecCom, 171, 1) = "1" : mVecAutPdv = StrDup(39, "0") & "1" ' y WhatsApp del PDF
+        Dim strBuzon As String = Path.Combine(Path.GetTempPath(), "buzon" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("MENSAJERIA_BUZON", strBuzon)
+        Dim strPara = "prv" & Guid.NewGuid.ToString("N").Substring(0, 8) & "@example.test"
+        Entorno.Consulta(modstrcnnBDOpe, "UPDATE OpePrv SET OpePrv_Ema = '" & strPara & "', OpePrv_Tel = '5215550001111' WHERE OpePrv_Cve = '00010'")
+        Dim frm = Orden("00010")
+        Imprime(frm.ImprimirToolStripButton)
+        Assert.Equal("", avi.Todos())
+        Dim strMsgs = Correos(strPara)
+        Assert.Equal(2, strMsgs.Length)
+        Assert.Contains(strMsgs, Function(m) m.Contains(".csv") AndAlso m.Contains("Subject: Orden de Compra OC F000001"))
+        Assert.Equal({"000001," & Format(Today, "dd-MM-yyyy") & ",00010,", "100001,10.00", "100002,4.00"}, File.ReadAllLines(Directory.GetFiles(strDir & "Emisor").Single()))
+        Dim strPdf = strMsgs.Single(Function(m) m.Contains(".pdf"))
+        Assert.Contains(Convert.ToBase64String(File.ReadAllBytes(strDir & Today.Year & "/000001 " & Format(Today, "dd-MM-yyyy") & " ACEROS SA.pdf")).Substring(0, 60), strPdf.Replace(vbCrLf, ""))
+        Assert.Equal(2, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeEnv WHERE OpeEnv_Ema = '" & strPara & "' AND OpeEnv_Msg = 'Documento PDF enviado - Ord.'")))
+        Assert.Contains("Para: +5215550001111", File.ReadAllText(Directory.GetFiles(strBuzon).Single()))
+        ' La bitácora de correos de la barra los lista.
+        Dim intEnv As Integer
+        EnDialogo(Of frmOrd_ConEnv)(AddressOf frm.CorreosToolStripButton.PerformClick, Sub(f)
+                                                                                          intEnv = f.davEnv.Cast(Of DataRowView).Count(Function(r) r("aEma").ToString.Trim = strPara)
+                                                                                          f.Close()
+                                                                                      End Sub)
+        Assert.Equal(2, intEnv)
+        frm.Close()
+    End Sub
+    Private Shared Function Oco(ByVal strCol As String, ByVal strClave As String) As String
+        Return CStr(Entorno.Consulta(modstrcnnBDOpe, "SELECT " & strCol & " FROM OpeOco WHERE OpeOco_Cve = '" & strClave & "'"))
+    End Function
+
+    <Fact>
+    Public Sub Requisicion_autorizada_se_carga_en_una_orden()
+        Dim frm = Orden("99001")
+        Assert.Equal({"Requisición", "Depto"}, {frm.Label2.Text, frm.Label4.Text})
+        frm.chkFac.Checked = True
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal("1", Oco("OpeOco_Sfa", strAno & "000001"))
+        Assert.Equal("1", frm.lblOcPen.Text)
+        ' La requisición pendiente se elige en la consulta de órdenes y sus renglones pasan a la orden.
+        frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001"
+        EnDialogo(Of frmOrd_ConsultarOrdCom)(AddressOf frm.ConsultarRequisicionesToolStripMenuItem.PerformClick, Sub(f) f.InsertarToolStripButton.PerformClick())
+        Assert.Equal("000001", frm.lblOc.Text)
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal({"100001 10 2.5 00010", "100002 4 1.25 00010"}, Lineas(strAno & "000002"))
+        Assert.Equal("0", Oco("OpeOco_Sfa", strAno & "000001"))
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Exhibir_imprime_no_registrado_y_no_deja_la_orden()
+        Dim frm = Orden("00010")
+        Assert.Equal("ORDEN DE COMPRA 20", Imprime(frm.Imprimir2ToolStripButton))
+        Assert.Equal("NO REGISTRADO", modMsgTra)
+        Assert.Equal({"100001", "100002"}, modDataView.Cast(Of DataRowView).Select(Function(r) r("aIns").ToString.Trim).ToArray)
+        Assert.Equal(strAno & "100001", modDataView(0)("aCve").ToString)
+        Assert.Equal(0, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeOco")) + CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeMoc")))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Proveedor_de_la_consulta_y_de_la_alta_llegan_al_campo()
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        EnDialogo(Of frmOrd_ConsultaProveedores)(AddressOf frm.mncPrv.PerformClick, Sub(f)
+                                                                 f.grdCat.CurrentRowIndex = 1
+                                                                 f.InsertarToolStripButton.PerformClick()
+                                                             End Sub)
+        Assert.Equal({"00020", "FACTURERA SA"}, {frm.txtPrv.Text, frm.lblPrv.Text})
+        EnDialogo(Of frmOrd_AltaProv)(AddressOf frm.mnuAltPrv.PerformClick, Sub(f)
+                                                         f.txtPrv.Text = "00305" : f.txtNom.Text = "DISTRIBUIDORA DEL MAR" : f.txtCiu.Text = "0001"
+                                                         f.GuardarToolStripButton.PerformClick()
+                                                         f.Close()
+                                                     End Sub)
+        frm.txtPrv.Text = "00305"
+        Assert.Equal("DISTRIBUIDORA DEL MAR", frm.lblPrv.Text)
+        Assert.True(frm.txtIns.Enabled)
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+    <Fact>
+    Public Sub Proveedor_sin_nombre_deja_su_clave_y_limpia_el_nombre_anterior()
+        ' GAPS 9 #4: el Catch del nombre limpiaba la clave (txtPrv) y dejaba el nombre del proveedor anterior.
+        Entorno.Consulta(modstrcnnBDOpe, "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Ciu) VALUES ('00030', '0001')")
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00010"
+        frm.txtPrv.Text = "00030"
+        Assert.Equal({"00030", ""}, {frm.txtPrv.Text, frm.lblPrv.Text})
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Proveedor_bloqueado_con_nombre_de_cuenta_se_rechaza()
+        ' GAPS 9 #6: la prueba del "*" leía strNomPrv, que Leer_Prv sobrescribe con el nombre de la cuenta (ordinal 17).
+        Entorno.Consulta(modstrcnnBDOpe, "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu, OpePrv_NomCta) VALUES ('00040', '*BLOQUEADO', '0001', 'BANCO DEL NORTE')")
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00040"
+        Assert.Equal({"", ""}, {frm.txtPrv.Text, frm.lblPrv.Text})
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Exhibir_rechazado_no_cambia_el_folio_de_la_siguiente_orden()
+        ' GAPS 9 #7: las salidas de "Exhibir" dejaban bolImp en True y Guardar tomaba el folio de sp_FolioImp.
+        Mid(modVecCom, 15, 1) = "0" ' no se permiten órdenes en cero
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001"
+        Linea(frm, "00001", "10", "0")
+        frm.Imprimir2ToolStripButton.PerformClick()
+        Assert.Equal("No se permite registrar órdenes de compra en cero.", frm.ErrorProv.GetError(frm.lblTot))
+        Linea(frm, "00002", "4", "1.25")
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal(2, Lineas(strAno & "000001").Length)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Baja_de_ordenes_abre_despues_de_la_consulta_de_insumos()
+        ' GAPS 9 #24: la consulta de insumos deja modTip en 4 y frmOrd_ManBorOrdCom lo usa como índice de cmbTipo.
+        Dim frm = Orden("00010")
+        frm.GuardarToolStripButton.PerformClick()
+        EnDialogo(Of frmOrd_ConsultaInsumos)(AddressOf frm.mnuConIns.PerformClick, Sub(f) f.Close())
+        Dim bolAbrio As Boolean
+        EnDialogo(Of frmOrd_ManBorOrdCom)(AddressOf frm.mnuBorrar.PerformClick, Sub(f)
+                                                                                      bolAbrio = True
+                                                                                      f.Close()
+                                                                                  End Sub)
+        Assert.True(bolAbrio)
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Reenvio_por_WhatsApp_va_al_numero_escrito()
+        ' GAPS 9 #26: el WhatsApp iba a strTel (último proveedor leído), no al número de txtPara.
+        Dim strBuzon As String = Path.Combine(Path.GetTempPath(), "buzon" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("MENSAJERIA_BUZON", strBuzon)
+        mVecAutPdv = StrDup(39, "0") & "1"
+        File.WriteAllText(strDir & "000001.pdf", "%PDF-1.4 prueba")
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        EnDialogo(Of frmOrd_ManEmailWA)(AddressOf frm.ReenviarWhatsAppToolStripButton1.PerformClick, Sub(f)
+                                                                                                          f.txtPara.Text = "5215550002222"
+                                                                                                          f.lblPdf.Text = strDir & "000001.pdf"
+                                                                                                          f.btnEnviar.PerformClick()
+                                                                                                          f.Close()
+                                                                                                      End Sub)
+        Assert.Contains("WhatsApp enviado a 5215550002222", avi.Todos())
+        Assert.Contains("Para: +5215550002222", File.ReadAllText(Directory.GetFiles(strBuzon).Single()))
+        frm.Close()
+    End Sub
+    ''' <summary>Servidor SMTP mínimo que pide AUTH LOGIN, anota usuario/clave y sólo acepta la clave "claveAlt".</summary>
+    Private Shared Function ServidorConClave(ByVal lstLogin As List(Of String)) As String
+        Dim lsn As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        lsn.Start()
+        Dim th As New Threading.Thread(
+            Sub()
+                Do
+                    Using cli = lsn.AcceptTcpClient(), st = cli.GetStream(), rd As New StreamReader(st), wr As New StreamWriter(st) With {.AutoFlush = True, .NewLine = vbCrLf}
+                        wr.WriteLine("220 prueba")
+                        Dim strLin As String = rd.ReadLine()
+                        Do While strLin IsNot Nothing AndAlso Not strLin.StartsWith("QUIT")
+                            Dim strPartes = strLin.Split(" "c)
+                            If strPartes(0) = "EHLO" Then
+                                wr.WriteLine("250-prueba") : wr.WriteLine("250 AUTH LOGIN")
+                            ElseIf strPartes(0) = "AUTH" Then
+                                If strPartes.Length < 3 Then wr.WriteLine("334 VXNlcm5hbWU6")
+                                Dim strUsr = Text.Encoding.UTF8.GetString(Convert.FromBase64String(If(strPartes.Length > 2, strPartes(2), rd.ReadLine())))
+                                wr.WriteLine("334 UGFzc3dvcmQ6")
+                                Dim strPsw = Text.Encoding.UTF8.GetString(Convert.FromBase64String(rd.ReadLine()))
+                                lstLogin.Add(strUsr & "/" & strPsw)
+                                wr.WriteLine(If(strPsw = "claveAlt", "235 ok", "535 clave incorrecta"))
+                            ElseIf strPartes(0) = "DATA" Then
+                                wr.WriteLine("354 ok")
+                                Do Until rd.ReadLine() = "." : Loop
+                                wr.WriteLine("250 ok")
+                            Else
+                                wr.WriteLine("250 ok")
+                            End If
+                            strLin = rd.ReadLine()
+                        Loop
+                        If strLin IsNot Nothing Then wr.WriteLine("221 adios")
+                    End Using
+                Loop
+            End Sub) With {.IsBackground = True}
+        th.Start()
+        Return CType(lsn.LocalEndpoint, Net.IPEndPoint).Port.ToString
+    End Function
+
+    <Fact>
+    Public Sub Correo_con_cuenta_alterna_entra_con_su_propia_clave()
+        ' GAPS 9 #8: con la cuenta alterna (Correo_ord.txt) el correo al grabar y el reenvío entraban con la clave de OpePrm.
+        Dim lstLogin As New List(Of String)
+        mPtoSmtp = ServidorConClave(lstLogin)
+        mDeEmiAlt = "alterno@selrarix.test" : mPswEmiAlt = "claveAlt"
+        Mid(modVecFac, 91, 1) = "1"
+        Dim frm = Orden("00010")
+        frm.GuardarToolStripButton.PerformClick()
+        EnDialogo(Of frmOrd_ManEmail2)(AddressOf frm.ReenviarToolStripButton.PerformClick, Sub(f)
+                                                                                              f.txtPara.Text = "ventas@aceros.test"
+                                                                                              f.lblPdf.Text = Directory.GetFiles(strDir & "Emisor").Single()
+                                                                                              f.btnEnviar.PerformClick()
+                                                                                              f.Close()
+                                                                                          End Sub)
+        Assert.Equal({"alterno@selrarix.test/claveAlt", "alterno@selrarix.test/claveAlt"}, lstLogin)
+        Assert.Equal("Correo Enviado...: Correo enviado a ventas@aceros.test", avi.Todos())
+        frm.Close()
+    End Sub
+    <Fact>
+    Public Sub Proveedor_en_la_lista_de_Norretix_se_rechaza()
+        ' modVecCom 163: el RFC se consulta en Norretix (su reemplazo lista AAA010101AAA).
+        Mid(modVecCom, 163, 1) = "1"
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00010"
+        Assert.Equal({"00010", "ACEROS SA"}, {frm.txtPrv.Text, frm.lblPrv.Text})
+        frm.txtPrv.Text = "00020"
+        Assert.Equal({"", ""}, {frm.txtPrv.Text, frm.lblPrv.Text})
+        frm.Close()
+    End Sub
+End Class
