@@ -18,18 +18,22 @@ Public Class NorretixTests
 
     <Fact>
     Public Sub Proveedor_en_lista_69B_se_rechaza()
+        Dim strDonde As String = "OpeNorretixValidaPrv_Request_Rfc = 'AAA010101AAA' AND OpeNorretixValidaPrv_Response_Status = 1 AND OpeNorretixValidaPrv_Status = 1"
+        Dim intAntes As Integer = Renglones("OpeNorretixValidaPrv", strDonde)
         Dim res As ConsultarProveedorResponse = SierraNorretixValidarProveedor("AAA010101AAA")
         Assert.True(res.Estado)
-        Assert.Equal(1, Renglones("OpeNorretixValidaPrv", "OpeNorretixValidaPrv_Request_Rfc = 'AAA010101AAA' AND OpeNorretixValidaPrv_Response_Status = 1 AND OpeNorretixValidaPrv_Status = 1"))
+        Assert.Equal(intAntes + 1, Renglones("OpeNorretixValidaPrv", strDonde))
         Assert.True(IO.File.Exists(mRootPath & "\Data\" & mCfgFile))
     End Sub
 
     <Fact>
     Public Sub Proveedor_no_listado_se_acepta()
+        Dim strDonde As String = "OpeNorretixValidaPrv_Request_Rfc = 'BBB020202BB1' AND OpeNorretixValidaPrv_Response_Status = 0 AND OpeNorretixValidaPrv_Status = 1"
+        Dim intAntes As Integer = Renglones("OpeNorretixValidaPrv", strDonde)
         Dim res As ConsultarProveedorResponse = SierraNorretixValidarProveedor("BBB020202BB1")
         Assert.False(res.Estado)
         Assert.NotEqual("Error", res.Respuesta)
-        Assert.Equal(1, Renglones("OpeNorretixValidaPrv", "OpeNorretixValidaPrv_Request_Rfc = 'BBB020202BB1' AND OpeNorretixValidaPrv_Response_Status = 0 AND OpeNorretixValidaPrv_Status = 1"))
+        Assert.Equal(intAntes + 1, Renglones("OpeNorretixValidaPrv", strDonde))
     End Sub
 
     <Fact>
@@ -48,10 +52,12 @@ Public Class NorretixTests
         Dim uriServicio As Uri = cli.Endpoints(0).Address
         Try
             cli.Endpoints(0).Address = New Uri("http://127.0.0.1:9/ContadosService.asmx")
+            Dim strDonde As String = "OpeNorretixValidaPrv_Request_Rfc = 'CCC030303CC3' AND OpeNorretixValidaPrv_Response_Respuesta = 'Error'"
+            Dim intAntes As Integer = Renglones("OpeNorretixValidaPrv", strDonde)
             Dim res As ConsultarProveedorResponse = SierraNorretixValidarProveedor("CCC030303CC3")
             Assert.False(res.Estado)
             Assert.Equal("Error", res.Respuesta)
-            Assert.Equal(1, Renglones("OpeNorretixValidaPrv", "OpeNorretixValidaPrv_Request_Rfc = 'CCC030303CC3' AND OpeNorretixValidaPrv_Response_Respuesta = 'Error'"))
+            Assert.Equal(intAntes + 1, Renglones("OpeNorretixValidaPrv", strDonde))
         Finally
             cli.Endpoints(0).Address = uriServicio
         End Try
