@@ -10,10 +10,18 @@ Public Class NorretixTests
         Entorno.Preparar("000010")
         modVecCom = StrDup(250, "0")
         Mid(modVecCom, 163, 1) = "1"
+        ' RevisarBdOpe recuerda por todo el proceso que ya creó las tablas de auditoría; este catálogo
+        ' propio es como un arranque nuevo del programa.
+        GetType(sierra_norretix).GetField("bolBDCheck", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, False)
     End Sub
 
     Private Function Renglones(ByVal strTabla As String, ByVal strDonde As String) As Integer
-        Return CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM " & strTabla & " WHERE " & strDonde))
+        ' Antes de la primera llamada la tabla de auditoría aún no existe: cero renglones.
+        Try
+            Return CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM " & strTabla & " WHERE " & strDonde))
+        Catch ex As System.Data.SqlClient.SqlException
+            Return 0
+        End Try
     End Function
 
     <Fact>
