@@ -3,6 +3,8 @@
 # tests under Xvfb and stops the stand-ins again.
 set -uo pipefail
 cd "$(dirname "$0")/.."
+# One Xvfb display for the whole run (a machine with a display uses its own).
+[ -n "${DISPLAY:-}" ] || exec xvfb-run -a bash "$0" "$@"
 export MONO_IOMAP=all
 dotnet build -nologo -v q tests/SelraRix.Tests/SelraRix.Tests.vbproj || exit 1
 pids=()
@@ -25,9 +27,18 @@ dotnet build -nologo -v q stubs/Norretix/Norretix.vbproj || exit 1
 dotnet stubs/Norretix/bin/Debug/net10.0/Norretix.dll --port 14380 & pids+=($!)
 # --- end of stand-ins ---
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
-xvfb-run -a mono "$runner/xunit.console.exe" tests/SelraRix.Tests/bin/Debug/net48/SelraRix.Tests.dll -noshadow | tee /tmp/selrarix-tests.log
-rc=${PIPESTATUS[0]}
-sum=$(grep -oP 'Total: \K[0-9]+, Errors: [0-9]+, Failed: [0-9]+' /tmp/selrarix-tests.log | tail -1)
-total=${sum%%,*}; failed=$(grep -oP 'Failed: \K[0-9]+' <<<"$sum"); errors=$(grep -oP 'Errors: \K[0-9]+' <<<"$sum")
-echo "$(( ${total:-0} - ${failed:-0} )) passed, $(( ${failed:-0} + ${errors:-0} )) failed"
+# Each test class runs in a Mono process of its own: the screens share Module1's globals and
+# Mono's WinForms state within a process. Arguments (e.g. -method X) go to the runner.
+log=$(mktemp /tmp/selrarix-tests.XXXXXX)
+classes=$(grep -ho '^Public Class \w*Tests' tests/SelraRix.Tests/*.vb | awk '{print $3}')
+[ $# -gt 0 ] && classes=todas
+rc=0
+for class in $classes; do
+  filter=(-class "$class"); [ "$class" = todas ] && filter=("$@")
+  mono "$runner/xunit.console.exe" tests/SelraRix.Tests/bin/Debug/net48/SelraRix.Tests.dll -noshadow "${filter[@]}" | tee -a "$log"
+  [ "${PIPESTATUS[0]}" = 0 ] || rc=1
+done
+passed=0; failed=0
+while read -r t e f; do passed=$((passed + t - f - e)); failed=$((failed + f + e)); done < <(grep -oP 'Total: \K[0-9]+, Errors: [0-9]+, Failed: [0-9]+' "$log" | tr -d ',' | awk '{print $1, $3, $5}')
+echo "$passed passed, $failed failed"
 exit $rc

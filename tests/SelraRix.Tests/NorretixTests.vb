@@ -53,7 +53,7 @@ Public Class NorretixTests
         Assert.Equal(1, Renglones("OpeNorretixCxpEnvio", "OpeNorretixCxpEnvio_Compra = '" & strCompra & "' AND OpeNorretixCxpEnvio_Response_IdOrdenCompra = '" & res.IdOrdenCompra & "'"))
     End Sub
 
-    <Fact(Skip:="En Mono una llamada WCF fallida deja el proceso de pruebas sin poder terminar al final de toda la corrida; sola pasa (-method NorretixTests.Servicio_caido_da_el_error_del_programa)")>
+    <Fact>
     Public Sub Servicio_caido_da_el_error_del_programa()
         ' El endpoint de App.config apunta, sólo en esta prueba, a un puerto donde nada escucha.
         Dim cli = CType(ConfigurationManager.GetSection("system.serviceModel/client"), ServiceModel.Configuration.ClientSection)
