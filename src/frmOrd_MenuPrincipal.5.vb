@@ -439,12 +439,10 @@ Partial Public Class frmOrd_MenuPrincipal
             Me.ComparativoDePreciosToolStripMenuItem.Enabled = False
         End If
 
-        ' Position 1 also drives this item, but this check runs later, so position 25 decides
-        ' whether purchase orders end up enabled.
         If Mid(strVectorOpciones, 25, 1) = "1" Then
-            Me.OrdenesDeCompraToolStripMenuItem.Enabled = True
+            Me.OrdenesDeCompraRepToolStripMenuItem.Enabled = True
         Else
-            Me.OrdenesDeCompraToolStripMenuItem.Enabled = False
+            Me.OrdenesDeCompraRepToolStripMenuItem.Enabled = False
         End If
 
         If Mid(strVectorOpciones, 26, 1) = "1" Then

@@ -97,7 +97,7 @@ Public Class ArranqueTests
             frm.AgrupacionesToolStripMenuItem, frm.InsumosToolStripMenuItem1, frm.ProveedoresToolStripMenuItem1, frm.AlmacenesToolStripMenuItem1,
             frm.CiudadesToolStripMenuItem1, frm.TablasDeIvaToolStripMenuItem1, frm.GruposToolStripMenuItem1, frm.SeleccionesToolStripMenuItem1,
             frm.AgrupacionesToolStripMenuItem1, frm.InsumosEnConcursoRepToolStripMenuItem, frm.ProveedoresEnConcursoRepToolStripMenuItem,
-            frm.CotizacionesDeProveedoresRepToolStripMenuItem, frm.ComparativoDePreciosToolStripMenuItem, frm.OrdenesDeCompraToolStripMenuItem,
+            frm.CotizacionesDeProveedoresRepToolStripMenuItem, frm.ComparativoDePreciosToolStripMenuItem, frm.OrdenesDeCompraRepToolStripMenuItem,
             frm.AnalisisDeConcursosToolStripMenuItem, frm.ParámetrosToolStripMenuItem, frm.DefinirToolStripMenuItem, frm.ModificarOCToolStripMenuItem1,
             frm.BorrarOcToolStripMenuItem1, frm.BorrarConcursosToolStripMenuItem, frm.ConsultarSeguridadToolStripMenuItem, frm.BorrarSeguridadToolStripMenuItem}
     End Function
@@ -112,8 +112,8 @@ Public Class ArranqueTests
 
     <Fact>
     Public Sub Autoriza_Opciones_habilita_solo_lo_que_permite_el_vector()
-        ' Posiciones 1 y 25 (las dos dan Ordenes de compra) iguales; las demás alternadas.
-        Dim strVector As String = "1010010011000100101100001101001010000"
+        ' Posición 1: captura de órdenes; 25: su reporte (GAPS 9 #3), distintas; las demás alternadas.
+        Dim strVector As String = "1010010011000100101100000101001010000"
         Dim frm As New frmOrd_MenuPrincipal
         Arrancar(frm, strVector, "Autoriza_Opciones")
         Dim itms As ToolStripMenuItem() = Opciones(frm)
