@@ -641,7 +641,7 @@ Partial Public Class frmOrd_MenuPrincipal
         strSiNo = "No"
         If mCerSes = 1 Then
             Try
-                Kill(Mid(CurDir(), 1, 2) & "\CumbreDocs\User.dat")
+                Kill(Mid(CurDir(), 1, 2) & "\SierraDocs\User.dat")
             Catch ex As Exception
             End Try
             strSiNo = "Si"

@@ -50,6 +50,29 @@ Public Class ArranqueTests
     End Sub
 
     <Fact>
+    Public Sub Cerrar_sesion_borra_el_acceso_guardado()
+        ' GAPS 9 #1: el acceso del día se guarda en SierraDocs\User.dat; "Sí" en Cerrar sesión lo borra.
+        Dim strUsuario As String = Mid(CurDir(), 1, 2) & "\SierraDocs\User.dat"
+        IO.Directory.CreateDirectory(Mid(CurDir(), 1, 2) & "\SierraDocs")
+        IO.File.WriteAllText(strUsuario, "0T11" & Today.ToShortDateString & "COMPRAS PRUEBA")
+        Dim frm As New frmOrd_MenuPrincipal
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                     If TypeOf f Is frmOrd_CerrarSesion Then
+                                         CType(f, frmOrd_CerrarSesion).btnSi.PerformClick()
+                                     ElseIf Not TypeOf f Is frmOrd_MenuPrincipal AndAlso f.Visible Then
+                                         f.Close()
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        frm.Show()
+        tmr.Stop()
+        Assert.False(IO.File.Exists(strUsuario))
+    End Sub
+
+    <Fact>
     Public Sub Acceso_acepta_usuario_de_BDSeg_y_rechaza_contrasena_equivocada()
         Entorno.Consulta(modstrCnnBDSEG, "DELETE FROM SegUsuarios WHERE SegUsuarios_Clave = '0T11'")
         Entorno.Consulta(modstrCnnBDSEG, "INSERT INTO SegUsuarios (SegUsuarios_Clave, SegUsuarios_Nom, SegUsuarios_Psw) VALUES ('0T11', 'COMPRAS PRUEBA', 'abc123')")
