@@ -100,7 +100,6 @@ Partial Public Class frmOrd_OrdenesDeCompra
 
         Cursor.Current = Cursors.WaitCursor
 
-        modTip = 0
         Dim frmOrd_ManBorOrdCom As New frmOrd_ManBorOrdCom()
         frmOrd_ManBorOrdCom.ShowDialog()
 

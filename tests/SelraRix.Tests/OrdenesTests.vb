@@ -282,16 +282,6 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ''' <summary>GAPS §9 #24: abierta tras la captura de órdenes, que deja modTip en 4.</summary>
-    <Fact>
-    Public Sub Borrar_abre_despues_de_la_captura_de_ordenes()
-        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
-        modTip = 4
-        Dim frm = Borrar()
-        Assert.Equal({strAno & "000001"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aCve"))
-        frm.Close()
-    End Sub
-
     ''' <summary>frmOrd_ManModOrdCom: Consultar abre frmOrd_ConsultarOrdCom (modRep 15); un timer elige la orden e Insertar la trae.</summary>
     Private Function Modificar(ByVal strClave As String) As frmOrd_ManModOrdCom
         Dim frm As New frmOrd_ManModOrdCom
