@@ -6,67 +6,31 @@ Namespace SelraRix
 ''' folio 6) en modClave; "" = no se eligió ninguno. Abierta desde el menú de reportes
 ''' (modStaRep = 1) imprime con modRep: 10 los insumos del concurso elegido, 18 el análisis de los
 ''' concursos del rango de fechas.
-''' </summary>
 Public Class frmOrd_ConsultarConcursos
-    Inherits System.Windows.Forms.Form
+    Inherits frmOrd_ConsultaDocumentos
 
 #Region " Controles "
-    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
-    Friend WithEvents InsertarToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ImprimirToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents txtFactura As System.Windows.Forms.TextBox
     Friend WithEvents dtpFechaIni As System.Windows.Forms.DateTimePicker
     Friend WithEvents dtpFechaFin As System.Windows.Forms.DateTimePicker
     Friend WithEvents chkZro As System.Windows.Forms.CheckBox
-    Friend WithEvents grdDoc As System.Windows.Forms.DataGrid
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
-    Friend WithEvents lblReg As System.Windows.Forms.Label
-    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Private components As System.ComponentModel.IContainer
 
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        strDoc = "SELECT * FROM vwCon ORDER BY aCve"
+        strCdx = "SELECT * FROM vwMco WHERE aCve = @aCve ORDER BY aCon"
     End Sub
-
-    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing Then
-            If Not (components Is Nothing) Then
-                components.Dispose()
-            End If
-        End If
-        MyBase.Dispose(disposing)
-    End Sub
-
-    Private Function Columna(ByVal strMapeo As String, ByVal strTitulo As String, ByVal intAncho As Integer, Optional ByVal strFormato As String = "") As DataGridTextBoxColumn
-        Dim col As New DataGridTextBoxColumn
-        col.MappingName = strMapeo
-        col.HeaderText = strTitulo
-        col.Width = intAncho
-        col.Format = strFormato
-        Return col
-    End Function
 
     Private Sub InitializeComponent()
-        Me.components = New System.ComponentModel.Container
-        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
-        Me.InsertarToolStripButton = New System.Windows.Forms.ToolStripButton("Insertar")
         Me.ImprimirToolStripButton = New System.Windows.Forms.ToolStripButton("Imprimir")
-        Me.Label1 = New System.Windows.Forms.Label
         Me.txtFactura = New System.Windows.Forms.TextBox
         Me.dtpFechaIni = New System.Windows.Forms.DateTimePicker
         Me.dtpFechaFin = New System.Windows.Forms.DateTimePicker
         Me.chkZro = New System.Windows.Forms.CheckBox
-        Me.grdDoc = New System.Windows.Forms.DataGrid
-        Me.grdCdx = New System.Windows.Forms.DataGrid
-        Me.lblReg = New System.Windows.Forms.Label
-        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
 
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.InsertarToolStripButton, Me.ImprimirToolStripButton})
-        Me.Label1.Text = "Concurso"
-        Me.Label1.Location = New System.Drawing.Point(8, 36)
-        Me.Label1.Size = New System.Drawing.Size(56, 20)
+        Me.ToolStrip1.Items.Add(Me.ImprimirToolStripButton)
         Me.txtFactura.Location = New System.Drawing.Point(64, 34)
         Me.txtFactura.Size = New System.Drawing.Size(64, 20)
         Me.txtFactura.MaxLength = 6
@@ -83,66 +47,27 @@ Public Class frmOrd_ConsultarConcursos
         Me.chkZro.Location = New System.Drawing.Point(360, 34)
         Me.chkZro.Size = New System.Drawing.Size(160, 20)
 
-        Dim tsDoc As New DataGridTableStyle
-        tsDoc.MappingName = "tabDoc"
-        tsDoc.ReadOnly = True
-        tsDoc.RowHeadersVisible = False
-        tsDoc.GridColumnStyles.AddRange(New DataGridColumnStyle() {Columna("aFol", "Concurso", 70), Columna("aFec", "Fecha", 80, "d"), Columna("aIva", "Iva", 90, "#,##0.00"), Columna("aOpt", "Cotizado", 100, "#,##0.00"), Columna("aAct", "Actual", 100, "#,##0.00"), Columna("aPor", "Porc.", 60, "##0.00")})
-        Me.grdDoc.TableStyles.Add(tsDoc)
-        Me.grdDoc.ReadOnly = True
+        Me.grdDoc.TableStyles(0).GridColumnStyles.AddRange(New DataGridColumnStyle() {Columna("aFol", "Concurso", 70), Columna("aFec", "Fecha", 80, "d"), Columna("aIva", "Iva", 90, "#,##0.00"), Columna("aOpt", "Cotizado", 100, "#,##0.00"), Columna("aAct", "Actual", 100, "#,##0.00"), Columna("aPor", "Porc.", 60, "##0.00")})
         Me.grdDoc.CaptionText = "Concursos"
-        Me.grdDoc.Location = New System.Drawing.Point(8, 60)
-        Me.grdDoc.Size = New System.Drawing.Size(608, 180)
-
-        Dim tsCdx As New DataGridTableStyle
-        tsCdx.MappingName = "tblCdx"
-        tsCdx.ReadOnly = True
-        tsCdx.RowHeadersVisible = False
-        tsCdx.GridColumnStyles.AddRange(New DataGridColumnStyle() {Columna("aIns", "Insumo", 60), Columna("aDes", "Descripción", 230), Columna("aCan", "Cantidad", 80, "#,##0.00"), Columna("aUco", "Unidad", 50), Columna("aUni", "Unitario", 80, "#,##0.0000"), Columna("aExt", "Importe", 90, "#,##0.00")})
-        Me.grdCdx.TableStyles.Add(tsCdx)
-        Me.grdCdx.ReadOnly = True
+        Me.grdCdx.TableStyles(0).GridColumnStyles.AddRange(New DataGridColumnStyle() {Columna("aIns", "Insumo", 60), Columna("aDes", "Descripción", 230), Columna("aCan", "Cantidad", 80, "#,##0.00"), Columna("aUco", "Unidad", 50), Columna("aUni", "Unitario", 80, "#,##0.0000"), Columna("aExt", "Importe", 90, "#,##0.00")})
         Me.grdCdx.CaptionText = "Insumos del concurso"
-        Me.grdCdx.Location = New System.Drawing.Point(8, 248)
-        Me.grdCdx.Size = New System.Drawing.Size(608, 180)
-        Me.lblReg.Location = New System.Drawing.Point(8, 434)
-        Me.lblReg.Size = New System.Drawing.Size(48, 16)
-        Me.ToolTip1.SetToolTip(Me.lblReg, "Número de registros")
 
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.ToolStrip1, Me.Label1, Me.txtFactura, Me.dtpFechaIni, Me.dtpFechaFin, Me.chkZro, Me.grdDoc, Me.grdCdx, Me.lblReg})
-        Me.ClientSize = New System.Drawing.Size(624, 456)
         Me.Name = "frmOrd_ConsultarConcursos"
         Me.Text = "Sistema Ordenes de Compra - Consultar Concursos"
     End Sub
 #End Region
 
 #Region " Declaración de variables "
-    Dim cnnBDOpe As New SqlClient.SqlConnection
-    Dim dapDoc As New SqlClient.SqlDataAdapter
-    Dim dasDoc As New DataSet
-    Dim davDoc As New DataView
-    Dim strDoc As String
-    Dim dapCdx As New SqlClient.SqlDataAdapter
-    Dim dasCdx As New DataSet
-    Friend davCdx As New DataView
-    Dim strCdx As String
-    Dim dapCoc As New SqlClient.SqlDataAdapter
-    Dim dasCoc As New DataSet
     Dim davCoc As New DataView
     Dim cmdDoc As New SqlClient.SqlCommand
     Dim darDoc As SqlClient.SqlDataReader
-    Dim strClave As String
     Dim strMon As String
     Dim decTotIva As Decimal
-    Dim strFiltro As String
     Dim bolCargando As Boolean
 #End Region
 
-    ''' <summary>
-    ''' Los que llaman no limpian modClave antes de abrir: se limpia aquí para que cerrar sin elegir
-    ''' regrese "".
-    ''' </summary>
-    Private Sub frmOrd_ConsultarConcursos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        modClave = ""
+    Protected Overrides Sub Carga_Inicial()
         bolCargando = True
         Limite_Fechas()
         Exhibe_Docs()
@@ -156,20 +81,6 @@ Public Class frmOrd_ConsultarConcursos
             Case 10
                 If modStaRep = 1 Then Me.Text = "Sistema Ordenes de Compra - Insumos en Concurso"
         End Select
-
-        Dim clase As New claseResizeForm
-        clase.ResizeForm(Me, mWidht, mHeight)
-        mGrd = grdDoc
-        clase.ResizeGrid()
-        mGrd = grdCdx
-        clase.ResizeGrid()
-        Me.CenterToScreen()
-        Dim clase21 As New claseLogoSierra
-        clase21.clase_ExhibeLogo()
-        Try
-            Me.Icon = clase21.clase_icon
-        Catch ex As Exception
-        End Try
     End Sub
 
 #Region " Procedimientos "
@@ -204,26 +115,6 @@ Public Class frmOrd_ConsultarConcursos
         End Try
     End Sub
 
-    Private Sub Exhibe_Docs()
-        Try
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
-            strDoc = "SELECT * FROM vwCon ORDER BY aCve"
-            dapDoc.SelectCommand = New SqlCommand(strDoc, cnnBDOpe)
-            dasDoc = New DataSet
-            dapDoc.Fill(dasDoc, "tabDoc")
-            davDoc = dasDoc.Tables("tabDoc").DefaultView
-            davDoc.AllowNew = False
-            grdDoc.DataSource = davDoc
-        Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            dapDoc.Dispose()
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
-        End Try
-    End Sub
-
     ''' <summary>
     ''' Filtro por rango de fechas (días completos); con modRep 18 y chkZro marcado deja fuera los
     ''' concursos sin cotización óptima (aOpt = 0).
@@ -232,35 +123,19 @@ Public Class frmOrd_ConsultarConcursos
         Filtro_Fechas = "(aFec >= #" & Format(dtpFechaIni.Value.Date, "MM/dd/yyyy") & "# AND aFec < #" & Format(dtpFechaFin.Value.Date.AddDays(1), "MM/dd/yyyy") & "#)"
     End Function
 
-    Private Sub Procesa_grid()
-        If bolCargando Then Exit Sub
+    Protected Overrides Function Filtro_Docs() As String
         strFiltro = Filtro_Fechas()
         If txtFactura.Text.Trim <> "" Then
             strFiltro = strFiltro & " AND (aFol LIKE '" & Replace(txtFactura.Text.Trim, "'", "''") & "*')"
         End If
-        Try
-            davDoc.RowFilter = strFiltro
-        Catch ex As Exception
-        End Try
         modStrFiltro = strFiltro
-        Exhibe_Concurso()
-    End Sub
+        Return strFiltro
+    End Function
 
     ''' <summary>
-    ''' Carga el encabezado (moneda, iva) y los insumos del concurso del renglón actual.
+    ''' El encabezado (moneda, iva) del concurso del renglón actual, antes de sus insumos.
     ''' </summary>
-    Private Sub Exhibe_Concurso()
-        strClave = ""
-        If davDoc.Count > 0 And grdDoc.CurrentRowIndex >= 0 And grdDoc.CurrentRowIndex < davDoc.Count Then
-            strClave = davDoc.Item(grdDoc.CurrentRowIndex).Item("aCve").ToString.Trim
-        ElseIf davDoc.Count > 0 Then
-            strClave = davDoc.Item(0).Item("aCve").ToString.Trim
-        End If
-        Leer_Concurso()
-        Leer_Cdx()
-    End Sub
-
-    Private Sub Leer_Concurso()
+    Protected Overrides Sub Leer_Encabezado()
         strMon = "0"
         decTotIva = 0
         If strClave = "" Then Exit Sub
@@ -292,80 +167,25 @@ Public Class frmOrd_ConsultarConcursos
         End Try
     End Sub
 
-    Private Sub Leer_Cdx()
-        Try
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
-            strCdx = "SELECT * FROM vwMco WHERE aCve = @aCve ORDER BY aCon"
-            dapCdx.SelectCommand = New SqlCommand(strCdx, cnnBDOpe)
-            dapCdx.SelectCommand.Parameters.AddWithValue("@aCve", strClave)
-            dasCdx = New DataSet
-            dapCdx.Fill(dasCdx, "tblCdx")
-            davCdx = dasCdx.Tables("tblCdx").DefaultView
-            davCdx.AllowNew = False
-            grdCdx.DataSource = davCdx
-        Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
-        Finally
-            dapCdx.Dispose()
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
-        End Try
-        lblReg.Text = davCdx.Count.ToString
-    End Sub
-
     ''' <summary>
     ''' Todos los concursos ordenados por aCon, con el filtro de fechas de la pantalla.
     ''' </summary>
     Private Sub Leer_Concursos_Reporte()
-        Try
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
-            dapCoc.SelectCommand = New SqlCommand("SELECT * FROM vwCon ORDER BY aCon", cnnBDOpe)
-            dasCoc = New DataSet
-            dapCoc.Fill(dasCoc, "tabCoc")
-            davCoc = dasCoc.Tables("tabCoc").DefaultView
-            davCoc.AllowNew = False
-        Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            dapCoc.Dispose()
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
-        End Try
+        Leer_Reporte("SELECT * FROM vwCon ORDER BY aCon", "tabCoc", davCoc)
         strFiltro = Filtro_Fechas()
         If chkZro.Checked Then strFiltro = strFiltro & " AND (aOpt <> 0)"
         davCoc.RowFilter = strFiltro
         modStrFiltro = strFiltro
     End Sub
-
-    Private Sub Asigna_campos()
-        If grdDoc.CurrentRowIndex >= 0 And grdDoc.CurrentRowIndex < davDoc.Count Then
-            modClave = davDoc.Item(grdDoc.CurrentRowIndex).Item("aCve").ToString.Trim
-            Me.Close()
-        End If
-    End Sub
 #End Region
 
 #Region " Eventos "
-    Private Sub txtFactura_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFactura.TextChanged
+    ''' <summary>
+    ''' Mientras se abre (Limite_Fechas mueve las fechas antes de leer la lista) no se filtra.
+    ''' </summary>
+    Private Sub Filtros_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFactura.TextChanged, dtpFechaIni.ValueChanged, dtpFechaFin.ValueChanged
+        If bolCargando Then Exit Sub
         Procesa_grid()
-    End Sub
-
-    Private Sub dtpFecha_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpFechaIni.ValueChanged, dtpFechaFin.ValueChanged
-        Procesa_grid()
-    End Sub
-
-    Private Sub grdDoc_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.CurrentCellChanged
-        Exhibe_Concurso()
-    End Sub
-
-    Private Sub grdDoc_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.DoubleClick
-        Asigna_campos()
-    End Sub
-
-    Private Sub InsertarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertarToolStripButton.Click
-        Asigna_campos()
     End Sub
 
     ''' <summary>
