@@ -3,8 +3,9 @@
 # tests under Xvfb and stops the stand-ins again.
 set -uo pipefail
 cd "$(dirname "$0")/.."
-# One Xvfb display for the whole run (a machine with a display uses its own).
-[ -n "${DISPLAY:-}" ] || exec xvfb-run -a bash "$0" "$@"
+# One Xvfb display for the whole run (a machine with a display uses its own); -noreset keeps it
+# from resetting between test processes, when a process that connects could not open it.
+[ -n "${DISPLAY:-}" ] || exec xvfb-run -a -s "-screen 0 1280x1024x24 -noreset" bash "$0" "$@"
 export MONO_IOMAP=all
 dotnet build -nologo -v q tests/SelraRix.Tests/SelraRix.Tests.vbproj || exit 1
 pids=()
