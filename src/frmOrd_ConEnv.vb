@@ -34,24 +34,14 @@ Public Class frmOrd_ConEnv
         Me.Text = "Sistema Ordenes de Compra - Correos Enviados"
         Dim tbs As New System.Windows.Forms.DataGridTableStyle
         tbs.MappingName = "tabEnv"
-        Columna(tbs, "aFec", "Fecha", 75)
-        Columna(tbs, "aPrv", "Proveedor", 60)
-        Columna(tbs, "aNom", "Nombre", 150)
-        Columna(tbs, "aEma", "Correo", 150)
-        Columna(tbs, "aAsu", "Asunto", 150)
-        Columna(tbs, "aMsg", "Mensaje", 200)
+        tbs.GridColumnStyles.Add(New DataGridTextBoxColumnNoActiveCell("aFec", "Fecha", 75))
+        tbs.GridColumnStyles.Add(New DataGridTextBoxColumnNoActiveCell("aPrv", "Proveedor", 60))
+        tbs.GridColumnStyles.Add(New DataGridTextBoxColumnNoActiveCell("aNom", "Nombre", 150))
+        tbs.GridColumnStyles.Add(New DataGridTextBoxColumnNoActiveCell("aEma", "Correo", 150))
+        tbs.GridColumnStyles.Add(New DataGridTextBoxColumnNoActiveCell("aAsu", "Asunto", 150))
+        tbs.GridColumnStyles.Add(New DataGridTextBoxColumnNoActiveCell("aMsg", "Mensaje", 200))
         Me.grdEnv.TableStyles.Add(tbs)
         Me.ResumeLayout(False)
-    End Sub
-
-    Private Sub Columna(ByVal tbs As System.Windows.Forms.DataGridTableStyle, ByVal strMap As String, ByVal strTit As String, ByVal intAncho As Integer)
-        Dim col As New DataGridTextBoxColumnNoActiveCell
-        col.MappingName = strMap
-        col.HeaderText = strTit
-        col.Width = intAncho
-        col.NullText = ""
-        col.ReadOnly = True
-        tbs.GridColumnStyles.Add(col)
     End Sub
 
     Private Sub frmOrd_ConEnv_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -153,17 +153,7 @@ Public MustInherit Class frmOrd_ConsultaCatalogo
     End Sub
 
     Protected Function Columna(ByVal strMapeo As String, ByVal strTitulo As String, ByVal intAncho As Integer, Optional ByVal strFormato As String = "") As DataGridTextBoxColumnNoActiveCell
-        Dim col As New DataGridTextBoxColumnNoActiveCell
-        col.MappingName = strMapeo
-        col.HeaderText = strTitulo
-        col.Width = intAncho
-        col.NullText = ""
-        col.ReadOnly = True
-        If strFormato <> "" Then
-            col.Format = strFormato
-            col.Alignment = HorizontalAlignment.Right
-        End If
-        Return col
+        Return New DataGridTextBoxColumnNoActiveCell(strMapeo, strTitulo, intAncho, strFormato)
     End Function
 
 #Region " Lo que cambia en cada consulta "

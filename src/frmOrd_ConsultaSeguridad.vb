@@ -56,23 +56,13 @@ Public Class frmOrd_ConsultaSeguridad
         Me.Text = "Sistema Ordenes de Compra - Consultar Seguridad"
         Dim tbs As New System.Windows.Forms.DataGridTableStyle
         tbs.MappingName = "tabSeg"
-        Columna(tbs, "aFec", "Fecha", 130)
-        Columna(tbs, "aUsr", "Usuario", 55)
-        Columna(tbs, "aNom", "Nombre", 150)
-        Columna(tbs, "aTip", "Tipo", 40)
-        Columna(tbs, "aAct", "Actividad", 350)
+        tbs.GridColumnStyles.Add(New DataGridTextBoxColumnNoActiveCell("aFec", "Fecha", 130))
+        tbs.GridColumnStyles.Add(New DataGridTextBoxColumnNoActiveCell("aUsr", "Usuario", 55))
+        tbs.GridColumnStyles.Add(New DataGridTextBoxColumnNoActiveCell("aNom", "Nombre", 150))
+        tbs.GridColumnStyles.Add(New DataGridTextBoxColumnNoActiveCell("aTip", "Tipo", 40))
+        tbs.GridColumnStyles.Add(New DataGridTextBoxColumnNoActiveCell("aAct", "Actividad", 350))
         Me.grdSeg.TableStyles.Add(tbs)
         Me.ResumeLayout(False)
-    End Sub
-
-    Private Sub Columna(ByVal tbs As System.Windows.Forms.DataGridTableStyle, ByVal strMap As String, ByVal strTit As String, ByVal intAncho As Integer)
-        Dim col As New DataGridTextBoxColumnNoActiveCell
-        col.MappingName = strMap
-        col.HeaderText = strTit
-        col.Width = intAncho
-        col.NullText = ""
-        col.ReadOnly = True
-        tbs.GridColumnStyles.Add(col)
     End Sub
 
     Private Sub frmOrd_ConsultaSeguridad_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
