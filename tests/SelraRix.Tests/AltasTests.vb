@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Reflection
 Imports SelraRix
 
 ''' <summary>
@@ -19,7 +18,7 @@ Public Class AltasTests
     Private Sub Salir(ByVal ctl As Control)
         ctl.Focus()
         ctl.FindForm().SelectNextControl(ctl, True, True, True, True)
-        If ctl.Focused Then GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {EventArgs.Empty})
+        If ctl.Focused Then Evento(ctl, "OnLostFocus")
     End Sub
 
     ''' <summary>SELECT * por clave, como los lectores del programa; Nothing si no hay renglón.</summary>

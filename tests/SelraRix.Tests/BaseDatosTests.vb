@@ -32,14 +32,6 @@ Public Class BaseDatosTests
         End Using
     End Function
 
-    Private Sub Ejecuta(ByVal strSql As String)
-        Using cnn As New SqlConnection(modstrcnnBDOpe)
-            cnn.Open()
-            Dim cmd As New SqlCommand(strSql, cnn)
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     <Fact>
     Public Sub Registra_seguridad_deja_su_renglon_en_la_bitacora()
         strTipo = "E"

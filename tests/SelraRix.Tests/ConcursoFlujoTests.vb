@@ -29,17 +29,6 @@ Public Class ConcursoFlujoTests
         Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva) VALUES ('100002', 'TUERCA', 'PZA', 11, '1')")
     End Sub
 
-    Private Sub Ejecuta(ByVal strSql As String, ParamArray objValores() As Object)
-        Using cnn As New SqlConnection(modstrcnnBDOpe)
-            cnn.Open()
-            Dim cmd As New SqlCommand(strSql, cnn)
-            For intI = 0 To objValores.Length - 1
-                cmd.Parameters.AddWithValue("@p" & intI, objValores(intI))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>Renglones del SQL como textos "col1 col2 ..." (decimales sin ceros de sobra).</summary>
     Private Function Filas(ByVal strSql As String, ParamArray objValores() As Object) As String()
         Using cnn As New SqlConnection(modstrcnnBDOpe)
@@ -53,10 +42,6 @@ Public Class ConcursoFlujoTests
         End Using
     End Function
 
-    Private Shared Sub Tecla(ByVal ctl As Control, ByVal tecla As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(tecla)})
-    End Sub
-
     ''' <summary>Escribe en el campo y oprime Enter.</summary>
     Private Shared Sub Captura(ByVal ctl As Control, ByVal strTexto As String)
         ctl.Text = strTexto
@@ -69,7 +54,7 @@ Public Class ConcursoFlujoTests
         ' deja la rejilla "atorada" y ya no sigue a su CurrencyManager; se libera como lo haría al volver.
         GetType(DataGrid).GetField("setting_current_cell", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(grd, False)
         grd.BindingContext(grd.DataSource, grd.DataMember).Position = intRen
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grd, {EventArgs.Empty})
+        Evento(grd, "OnClick")
     End Sub
 
     ''' <summary>Pulsa el botón y, en el diálogo de tipo T que abre, hace accion (que lo cierra).</summary>

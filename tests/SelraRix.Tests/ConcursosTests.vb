@@ -22,17 +22,6 @@ Public Class ConcursosTests
         Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100002', 'TUERCA', 'PZA', '1')")
     End Sub
 
-    Private Sub Ejecuta(ByVal strSql As String, ParamArray objValores() As Object)
-        Using cnn As New SqlConnection(modstrcnnBDOpe)
-            cnn.Open()
-            Dim cmd As New SqlCommand(strSql, cnn)
-            For intI = 0 To objValores.Length - 1
-                cmd.Parameters.AddWithValue("@p" & intI, objValores(intI))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     Private Function Tabla(ByVal strSql As String, ParamArray objValores() As Object) As DataTable
         Using cnn As New SqlConnection(modstrcnnBDOpe)
             Dim dap As New SqlDataAdapter(strSql, cnn)

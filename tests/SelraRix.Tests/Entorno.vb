@@ -35,4 +35,25 @@ Public Module Entorno
             Return New System.Data.SqlClient.SqlCommand(strSql, cnn).ExecuteScalar()
         End Using
     End Function
+
+    ''' <summary>Corre un SQL en BDOpe con sus valores en @p0, @p1...</summary>
+    Public Sub Ejecuta(ByVal strSql As String, ParamArray objValores() As Object)
+        Using cnn As New System.Data.SqlClient.SqlConnection(modstrcnnBDOpe)
+            cnn.Open()
+            Dim cmd As New System.Data.SqlClient.SqlCommand(strSql, cnn)
+            For intI = 0 To objValores.Length - 1
+                cmd.Parameters.AddWithValue("@p" & intI, objValores(intI))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>Dispara en el control el evento que Windows dispararía (OnKeyDown, OnClick, OnLostFocus...).</summary>
+    Public Sub Evento(ByVal ctl As Control, ByVal strMetodo As String, Optional ByVal e As EventArgs = Nothing)
+        GetType(Control).GetMethod(strMetodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {If(e, EventArgs.Empty)})
+    End Sub
+
+    Public Sub Tecla(ByVal ctl As Control, ByVal tecla As Keys)
+        Evento(ctl, "OnKeyDown", New KeyEventArgs(tecla))
+    End Sub
 End Module

@@ -44,10 +44,6 @@ Public Class OrdenCompraTests
         avi.Dispose()
     End Sub
 
-    Private Shared Sub Tecla(ByVal ctl As Control, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(key)})
-    End Sub
-
     ''' <summary>Hace clic y, en el diálogo de tipo T que abre, hace accion (que lo cierra).</summary>
     Private Shared Sub EnDialogo(Of T As Form)(ByVal clic As Action, ByVal accion As Action(Of T))
         Dim tmr As New Timer With {.Interval = 200}

@@ -34,10 +34,6 @@ Public Class OrdenesTests
         avi.Dispose()
     End Sub
 
-    Private Sub Ejecuta(ByVal strSql As String)
-        Entorno.Consulta(modstrcnnBDOpe, strSql)
-    End Sub
-
     ''' <summary>Una orden como Grabar_Doc y Grabar_Cdx de frmOrd_OrdenesDeCompra; renglones (Ins, Can, Uni, Sur).</summary>
     Private Sub Orden(ByVal strClave As String, ByVal strPrv As String, ByVal datFec As Date, ByVal strMon As String, ByVal decTca As Decimal, ByVal strSfa As String, ParamArray renglones()() As Object)
         Using cnn As New SqlConnection(modstrcnnBDOpe)
@@ -65,10 +61,6 @@ Public Class OrdenesTests
     Private Function Campo(ByVal strClave As String, ByVal strCol As String) As String
         Return CStr(Entorno.Consulta(modstrcnnBDOpe, "SELECT " & strCol & " FROM OpeOco WHERE OpeOco_Cve = '" & strClave & "'"))
     End Function
-
-    Private Shared Sub Evento(ByVal ctl As Control, ByVal strMetodo As String, Optional ByVal e As EventArgs = Nothing)
-        GetType(Control).GetMethod(strMetodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {If(e, EventArgs.Empty)})
-    End Sub
 
     ''' <summary>Pone la rejilla de órdenes en el renglón de la clave y hace clic (o doble clic).</summary>
     Private Shared Sub Elige(ByVal grd As DataGrid, ByVal strClave As String, Optional ByVal bolDoble As Boolean = False)
@@ -385,7 +377,7 @@ Public Class OrdenesTests
         frm.btnBorrar.PerformClick()
         frm.txtTipIns.Text = "1" : frm.txtIns.Text = "00002"
         frm.txtCan.Text = "3" : frm.txtUni.Text = "7"
-        Evento(frm.txtCan, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Tecla(frm.txtCan, Keys.Enter)
         frm.GuardarToolStripButton.PerformClick()
         Dim dav As New DataView(New DataTable)
         Using dap As New SqlDataAdapter("SELECT * FROM vwMoc ORDER BY aCon", modstrcnnBDOpe)
