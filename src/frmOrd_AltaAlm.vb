@@ -48,10 +48,6 @@ Public Class frmOrd_AltaAlm
         Me.Text = "Alta de almacenes"
     End Sub
 
-    Private Sub txtTexto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDes.KeyPress, txtCta.KeyPress, txtNomCta.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
-    End Sub
-
     Private Sub txtDes_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDes.LostFocus
         If Len(txtDes.Text.Trim) > 0 Then ErrorProv.SetError(txtDes, "")
     End Sub

@@ -87,6 +87,7 @@ Public MustInherit Class frmOrd_AltaCatalogo
     Private Sub frmOrd_AltaCatalogo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         For Each txt As System.Windows.Forms.TextBox In txtDatos
             AddHandler txt.KeyDown, AddressOf Campo_KeyDown
+            AddHandler txt.KeyPress, AddressOf Campo_KeyPress
         Next
         Msg_Error()
         Inicializar_camposTxt()
@@ -116,6 +117,11 @@ Public MustInherit Class frmOrd_AltaCatalogo
         If (e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down) And intI < txtDatos.Length - 1 Then txtDatos(intI + 1).Focus()
         If e.KeyCode = Keys.Up And intI = 0 Then txtClave.Focus()
         If e.KeyCode = Keys.Up And intI > 0 Then txtDatos(intI - 1).Focus()
+    End Sub
+
+    ''' <summary>Enter, Tab y Esc no se escriben en los campos.</summary>
+    Private Sub Campo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
     End Sub
 
     Private Sub txtClave_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtClave.LostFocus

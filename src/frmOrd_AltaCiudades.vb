@@ -42,10 +42,6 @@ Public Class frmOrd_AltaCiudades
         Me.Text = "Alta de ciudades"
     End Sub
 
-    Private Sub txtTexto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNom.KeyPress, txtEdo.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
-    End Sub
-
     Protected Overrides Function Consultar_Clave() As String
         modClaveCiudad = ""
         Dim frmB As New frmOrd_ConsultaCiudades

@@ -37,10 +37,6 @@ Public Class frmOrd_AltaGrupos
         Me.Text = "Alta de grupos"
     End Sub
 
-    Private Sub txtTexto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDes.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
-    End Sub
-
     Protected Overrides Function Consultar_Clave() As String
         modClaveGpo = ""
         Dim frmB As New frmOrd_ConsultaGrupos

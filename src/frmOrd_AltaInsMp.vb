@@ -124,10 +124,6 @@ Public Class frmOrd_AltaInsMp
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then txtIns.Focus()
     End Sub
 
-    Private Sub txtTexto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDes.KeyPress, txtUco.KeyPress, txtUem.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
-    End Sub
-
     Private Sub txtTabIva_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTabIva.LostFocus
         ' Sin tabla se toma la "1", como las pantallas de captura cuando el insumo no la tiene.
         If Len(txtTabIva.Text) = 0 Then txtTabIva.Text = "1"

@@ -46,10 +46,6 @@ Public Class frmOrd_AltaIva
         Me.Text = "Alta de tablas de iva"
     End Sub
 
-    Private Sub txtTexto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDes.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
-    End Sub
-
     Private Sub txtImporte_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPor.KeyPress
         Tecla_importe(e)
     End Sub

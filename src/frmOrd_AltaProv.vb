@@ -117,10 +117,6 @@ Public Class frmOrd_AltaProv
         Me.Text = "Alta de proveedores"
     End Sub
 
-    Private Sub txtTexto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNom.KeyPress, txtRfc.KeyPress, txtDom.KeyPress, txtCol.KeyPress, txtCp.KeyPress, txtTel.KeyPress, txtEma.KeyPress, txtEma2.KeyPress, txtCta.KeyPress, txtNomCta.KeyPress, txtCta2.KeyPress, txtNomCta2.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then e.Handled = True
-    End Sub
-
     Private Sub txtCiu_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCiu.KeyPress
         Tecla_numero(e)
     End Sub
