@@ -86,8 +86,6 @@ Public MustInherit Class frmOrd_ConsultaDocumentos
 
 #Region " Declaración de variables "
     Protected cnnBDOpe As New SqlClient.SqlConnection
-    Dim dapDoc As New SqlClient.SqlDataAdapter
-    Dim dasDoc As New DataSet
     Protected davDoc As New DataView
     Protected strDoc As String
     Dim dapCdx As New SqlClient.SqlDataAdapter
@@ -143,22 +141,7 @@ Public MustInherit Class frmOrd_ConsultaDocumentos
 
 #Region " Procedimientos "
     Protected Sub Exhibe_Docs()
-        Try
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
-            dapDoc.SelectCommand = New SqlCommand(strDoc, cnnBDOpe)
-            dasDoc = New DataSet
-            dapDoc.Fill(dasDoc, "tabDoc")
-            davDoc = dasDoc.Tables("tabDoc").DefaultView
-            davDoc.AllowNew = False
-            grdDoc.DataSource = davDoc
-        Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            dapDoc.Dispose()
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
-        End Try
+        If Leer_Reporte(strDoc, "tabDoc", davDoc) Then grdDoc.DataSource = davDoc
     End Sub
 
     Protected Sub Procesa_grid()
@@ -201,9 +184,10 @@ Public MustInherit Class frmOrd_ConsultaDocumentos
     End Sub
 
     ''' <summary>
-    ''' Llena dav con lo que da strSql, para un reporte; con error dav queda como estaba.
+    ''' Llena dav con lo que da strSql, para la lista o un reporte; con error dav queda como estaba
+    ''' y regresa False.
     ''' </summary>
-    Protected Sub Leer_Reporte(ByVal strSql As String, ByVal strTabla As String, ByRef dav As DataView)
+    Protected Function Leer_Reporte(ByVal strSql As String, ByVal strTabla As String, ByRef dav As DataView) As Boolean
         Dim dap As New SqlClient.SqlDataAdapter
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
@@ -213,14 +197,16 @@ Public MustInherit Class frmOrd_ConsultaDocumentos
             dap.Fill(das, strTabla)
             dav = das.Tables(strTabla).DefaultView
             dav.AllowNew = False
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         Finally
             dap.Dispose()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
-    End Sub
+    End Function
 
     Private Sub Asigna_campos()
         If grdDoc.CurrentRowIndex >= 0 And grdDoc.CurrentRowIndex < davDoc.Count Then
