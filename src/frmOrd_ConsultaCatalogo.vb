@@ -247,16 +247,21 @@ Public MustInherit Class frmOrd_ConsultaCatalogo
     End Sub
 
     ''' <summary>
-    ''' La clave se busca por el principio ("10" da aAlm LIKE '10*') y la descripción, cuando se
-    ''' escribe, en cualquier parte; modStrFiltro lleva la misma expresión al reporte.
+    ''' La clave se busca por el principio ("10" da aAlm LIKE '10*') y la descripción (en la columna
+    ''' strColNom), cuando se escribe, en cualquier parte.
     ''' </summary>
-    Private Sub Procesa_grid()
+    Protected Function Filtro_Lista(ByVal strColNom As String) As String
         strFilClave = "(" & strColClave & " LIKE " & PreparaStr(txtClave.Text & "*") & ")"
-        strFilNombre = "(" & strColNombre & " LIKE " & PreparaStr("*" & txtNombre.Text & "*") & ")"
-        strFiltro = strFilClave
+        strFilNombre = "(" & strColNom & " LIKE " & PreparaStr("*" & txtNombre.Text & "*") & ")"
+        Filtro_Lista = strFilClave
         If txtNombre.Text.Trim() <> "" Then
-            strFiltro = strFiltro & " AND " & strFilNombre
+            Filtro_Lista = Filtro_Lista & " AND " & strFilNombre
         End If
+    End Function
+
+    ''' <summary>Filtra la lista; modStrFiltro lleva la misma expresión al reporte.</summary>
+    Private Sub Procesa_grid()
+        strFiltro = Filtro_Lista(strColNombre)
         davCat.RowFilter = strFiltro
         If intRep <> 0 Then
             modStrFiltro = strFiltro

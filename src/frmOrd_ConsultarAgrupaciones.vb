@@ -1,14 +1,14 @@
 Imports System.Data.SqlClient
 Namespace SelraRix
 ''' <summary>
-''' Consulta de agrupaciones (grupos de OpeGpo con sus insumos en OpeStk). Insertar, Enter o
+''' Consulta de agrupaciones (la de grupos, con sus insumos en OpeStk). Insertar, Enter o
 ''' doble clic dejan en modClaveGpo la clave del grupo elegido y cierran; el renglón "999" pide el
 ''' catálogo completo de insumos. Al cerrar sin elegir queda "". Abierta desde el menú
 ''' (modStaRep = 1) es el catálogo: Imprimir manda los insumos de los grupos filtrados (vwStk) a
 ''' frmOrd_ImpReportes como reporte 8.
 ''' </summary>
 Public Class frmOrd_ConsultarAgrupaciones
-    Inherits frmOrd_ConsultaCatalogo
+    Inherits frmOrd_ConsultaGrupos
 
 #Region " Declaración de variables"
     Dim dapStk As New SqlClient.SqlDataAdapter
@@ -23,18 +23,8 @@ Public Class frmOrd_ConsultarAgrupaciones
         Me.Text = "Sistema Ordenes de Compra - Consultar Agrupaciones"
         Me.InsertarToolStripButton.ToolTipText = "Insertar la agrupación seleccionada"
         Me.ImprimirToolStripButton.ToolTipText = "Imprimir el catálogo de agrupaciones"
-        Me.txtClave.MaxLength = 3
-        Me.DataGridTableStyle1.GridColumnStyles.AddRange(New System.Windows.Forms.DataGridColumnStyle() { _
-            Columna("aGpo", "Clave", 60), Columna("aDes", "Descripción", 530)})
-        strCat = "SELECT OpeGpo_Clave AS aGpo, OpeGpo_Desc AS aDes FROM OpeGpo ORDER BY OpeGpo_Clave"
-        strColClave = "aGpo"
-        strColNombre = "aDes"
         intRep = 8
         strReporte = "Catálogo de agrupaciones"
-    End Sub
-
-    Protected Overrides Sub Deja_Clave(ByVal strClave As String)
-        modClaveGpo = strClave
     End Sub
 
     Protected Overrides Sub Completa_Catalogo(ByVal tabCat As DataTable)
@@ -63,10 +53,7 @@ Public Class frmOrd_ConsultarAgrupaciones
             dasStk = New DataSet
             dapStk.Fill(dasStk, "tabStk")
             davStk = dasStk.Tables("tabStk").DefaultView
-            strFiltro = "(aGpo LIKE " & PreparaStr(txtClave.Text & "*") & ")"
-            If txtNombre.Text.Trim() <> "" Then
-                strFiltro = strFiltro & " AND (aDgp LIKE " & PreparaStr("*" & txtNombre.Text & "*") & ")"
-            End If
+            strFiltro = Filtro_Lista("aDgp")
             davStk.RowFilter = strFiltro
             modStrFiltro = strFiltro
         Catch ex As Exception
