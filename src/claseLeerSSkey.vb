@@ -1,5 +1,3 @@
-Imports System.IO
-
 Namespace SelraRix
 ''' <summary>
 ''' Autorizaciones de la licencia en SsKey.dat (carpeta de licencias). Su contenido está cifrado y
@@ -8,7 +6,6 @@ Namespace SelraRix
 Public Class claseLeerSSkey
     Public Sub LeerSSkey()
         modAutorizaciones = StrDup(100, "0")
-        If Not File.Exists(modPathLics & "\SsKey.dat") Then Exit Sub
     End Sub
 End Class
 End Namespace

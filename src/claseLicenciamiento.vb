@@ -1,5 +1,3 @@
-Imports System.IO
-
 Namespace SelraRix
 ''' <summary>
 ''' Datos del servidor y autorización de la licencia. El registro del servidor (SierraLics\Servidor.dat)
@@ -20,8 +18,6 @@ Public Class claseLicenciamiento
         modNomSvrSql = ""
         modPswSql = ""
         modAccBD = ""
-        If Not File.Exists(modPathLics & "\Servidor.dat") Then Exit Sub
-        ' El registro existe pero su contenido está cifrado: sin lector, queda sin servidor.
     End Sub
 
     ''' <summary>Licencia, nombre fiscal, código y sistema deben corresponder a la licencia de SsKey.dat.</summary>

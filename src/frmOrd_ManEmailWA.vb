@@ -32,7 +32,7 @@ Public Class frmOrd_ManEmailWA
     Private imgLogo As Image
     Private ofd As New OpenFileDialog
     Private strClave As String = "0001"
-    Friend strTel As String
+    Private strTel As String
     Private strPath1 As String
 
     Friend bolInter As Boolean

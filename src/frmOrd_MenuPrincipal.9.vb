@@ -13,8 +13,6 @@ Partial Public Class frmOrd_MenuPrincipal
     Private Sub Leer_SsDat()
         mPswUsr = ""
         mFecVal = ""
-        strPathSsDat = strPF & strDirUti & "ss.dat"
-        If Not File.Exists(strPathSsDat) Then Exit Sub
     End Sub
 
     ''' <summary>Licencia temporal (de prueba) de SsKey.dat; cifrada, aquí queda vacía.</summary>

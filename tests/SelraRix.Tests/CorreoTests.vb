@@ -62,7 +62,6 @@ Public Class CorreoTests
         Using avisos As New Avisos
             Dim frm As New frmOrd_ManEmailWA
             frm.Show()
-            frm.strTel = "5215550001111"
             frm.txtPara.Text = "5215550001111"
             frm.lblPdf.Text = strPdf
             frm.btnEnviar.PerformClick()
@@ -79,7 +78,6 @@ Public Class CorreoTests
         Using avisos As New Avisos
             Dim frm As New frmOrd_ManEmailWA
             frm.Show()
-            frm.strTel = "5215550001111"
             frm.txtPara.Text = "5215550001111"
             frm.lblPdf.Text = strPdf
             frm.btnEnviar.PerformClick()
