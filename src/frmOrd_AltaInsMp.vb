@@ -152,12 +152,9 @@ Public Class frmOrd_AltaInsMp
         Tecla_importe(e)
     End Sub
 
-    Private Sub txtCms1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCms1.LostFocus
-        Try : txtCms1.Text = Format(CDec(txtCms1.Text), "##0.0000") : Catch ex As Exception : txtCms1.Text = Format(0, "##0.0000") : End Try
-    End Sub
-
-    Private Sub txtEmp_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEmp.LostFocus
-        Try : txtEmp.Text = Format(CDec(txtEmp.Text), "##0.0000") : Catch ex As Exception : txtEmp.Text = Format(0, "##0.0000") : End Try
+    Private Sub txtImporte_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCms1.LostFocus, txtEmp.LostFocus
+        Dim txtCampo As TextBox = CType(sender, TextBox)
+        Try : txtCampo.Text = Format(CDec(txtCampo.Text), "##0.0000") : Catch ex As Exception : txtCampo.Text = Format(0, "##0.0000") : End Try
     End Sub
 
     Protected Overrides Function Campo_inicial() As TextBox
