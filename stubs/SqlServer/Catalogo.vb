@@ -236,14 +236,12 @@ Namespace SqlServer
                     Next
                 End If
                 c.Cerrar()
-                SqliteConnection.ClearAllPools()
                 File.Move(tmp, archivo)
                 Console.WriteLine("catalog " & nombre & " created" & If(File.Exists(script), " from " & script, " empty"))
                 Return New Catalogo(nombre, archivo)
             End SyncLock
         End Function
 
-        Public UltimoError As String = ""
         Private bolSinCuenta As Boolean
 
         Private Sub Preparar()
@@ -534,7 +532,6 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
             Else
                 e = New ErrorSql(50000, ex.Message)
             End If
-            UltimoError = e.Message
             r.Error(e.Numero, 16, e.Message)
             Dim texto As String = sql.Replace(vbCr, " ").Replace(vbLf, " ")
             If texto.Length > 400 Then texto = texto.Substring(0, 400) & "..."
@@ -545,12 +542,8 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
         Public Sub EjecutarProcedimientoRpc(nombre As String, parametros As List(Of KeyValuePair(Of String, Object)), r As Respuesta)
             Dim ctx As New Contexto With {.R = r, .EnProc = True, .SinCuenta = bolSinCuenta}
             Try
-                Dim args As New List(Of KeyValuePair(Of String, Object))
-                For Each p In parametros
-                    args.Add(New KeyValuePair(Of String, Object)(p.Key, p.Value))
-                Next
                 Dim partes As String() = nombre.Split("."c)
-                LlamarProcedimiento(partes(partes.Length - 1).Trim("["c, "]"c), args, ctx)
+                LlamarProcedimiento(partes(partes.Length - 1).Trim("["c, "]"c), parametros, ctx)
             Catch ex As Exception
                 Informar(ex, r, "EXEC " & nombre)
             End Try
@@ -1043,7 +1036,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
             Return New Columna With {.Tipo = If(grande, TipoCol.EnteroLargo, TipoCol.Entero)}
         End Function
 
-        Private Shared Function NombreObjeto(t As List(Of Tok), i As Integer) As String
+        Friend Shared Function NombreObjeto(t As List(Of Tok), i As Integer) As String
             ' [db.][dbo.]name
             Dim nombre As String = t(i).Nombre
             While i + 2 < t.Count AndAlso t(i + 1).Texto = "."
@@ -1175,7 +1168,7 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
         End Sub
 
         ''' <summary>Splits "(a, b(1,2), c)" contents at top-level commas.</summary>
-        Private Shared Function PartirComas(t As List(Of Tok)) As List(Of List(Of Tok))
+        Friend Shared Function PartirComas(t As List(Of Tok)) As List(Of List(Of Tok))
             Dim r As New List(Of List(Of Tok))
             Dim cur As New List(Of Tok)
             Dim prof As Integer = 0
@@ -1434,18 +1427,15 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
             For Each d In PartirComas(t.Skip(i).ToList())
                 Dim nombre As String = NombreObjeto(d, 0)
                 Select Case que
-                    Case "TABLE"
-                        If Not Existe(nombre, "table") Then
+                    Case "TABLE", "VIEW", "INDEX"
+                        ' DROP INDEX name ON table | table.name
+                        Dim obj As String = If(que <> "INDEX", nombre, If(d.Count > 2 AndAlso d(1).Texto = ".", d(2).Nombre, d(0).Nombre))
+                        Dim tipo As String = que.ToLowerInvariant()
+                        If Not Existe(obj, tipo) Then
                             If siExiste Then Continue For
-                            Throw New ErrorSql(3701, "Cannot drop the table '" & nombre & "', because it does not exist or you do not have permission.")
+                            Throw New ErrorSql(3701, "Cannot drop the " & tipo & " '" & obj & "', because it does not exist or you do not have permission.")
                         End If
-                        Ejecutar("DROP TABLE [" & nombre & "]", ctx)
-                    Case "VIEW"
-                        If Not Existe(nombre, "view") Then
-                            If siExiste Then Continue For
-                            Throw New ErrorSql(3701, "Cannot drop the view '" & nombre & "', because it does not exist or you do not have permission.")
-                        End If
-                        Ejecutar("DROP VIEW [" & nombre & "]", ctx)
+                        Ejecutar("DROP " & que & " [" & obj & "]", ctx)
                     Case "PROC", "PROCEDURE"
                         Using cmd As New SqliteCommand("DELETE FROM __proc WHERE nombre = @n", cnn)
                             cmd.Parameters.AddWithValue("@n", nombre)
@@ -1453,14 +1443,6 @@ CREATE TEMP VIEW IF NOT EXISTS syscolumns AS SELECT object_id AS id, name, colum
                                 Throw New ErrorSql(3701, "Cannot drop the procedure '" & nombre & "', because it does not exist or you do not have permission.")
                             End If
                         End Using
-                    Case "INDEX"
-                        ' DROP INDEX name ON table | table.name
-                        Dim idx As String = If(d.Count > 2 AndAlso d(1).Texto = ".", d(2).Nombre, d(0).Nombre)
-                        If Not Existe(idx, "index") Then
-                            If siExiste Then Continue For
-                            Throw New ErrorSql(3701, "Cannot drop the index '" & idx & "', because it does not exist or you do not have permission.")
-                        End If
-                        Ejecutar("DROP INDEX [" & idx & "]", ctx)
                     Case Else
                         ' other objects are not kept
                 End Select

@@ -50,7 +50,6 @@ Namespace SqlServer
         Private ReadOnly flujo As NetworkStream
         Private intTamPaquete As Integer = 4096
         Private cat As Catalogo
-        Private strCatalogo As String = "master"
 
         Public Sub New(c As TcpClient)
             cli = c
@@ -183,7 +182,6 @@ Namespace SqlServer
             Dim r As New Respuesta()
             Try
                 cat = Catalogo.Abrir(strBase)
-                strCatalogo = strBase
             Catch ex As Exception
                 r.Error(4060, 11, "Cannot open database """ & strBase & """ requested by the login. The login failed. " & ex.Message)
                 r.Done(&HFD, 2, 0, 0)
@@ -332,6 +330,16 @@ Namespace SqlServer
             Return ms.ToArray()
         End Function
 
+        ''' <summary>A little-endian integer of 1, 2, 4 or 8 bytes.</summary>
+        Private Shared Function Entero(b As Byte()) As Long
+            Select Case b.Length
+                Case 1 : Return CLng(b(0))
+                Case 2 : Return CLng(BitConverter.ToInt16(b, 0))
+                Case 4 : Return CLng(BitConverter.ToInt32(b, 0))
+                Case Else : Return BitConverter.ToInt64(b, 0)
+            End Select
+        End Function
+
         ''' <summary>Reads TYPE_INFO and the value; returns a .NET value or DBNull.</summary>
         Public Function LeerValor() As Object
             Dim t As Integer = LeerByte()
@@ -342,13 +350,7 @@ Namespace SqlServer
                     If n = 0 Then Return DBNull.Value
                     Dim b As Byte() = LeerBytes(n)
                     Select Case t
-                        Case &H26
-                            Select Case n
-                                Case 1 : Return CLng(b(0))
-                                Case 2 : Return CLng(BitConverter.ToInt16(b, 0))
-                                Case 4 : Return CLng(BitConverter.ToInt32(b, 0))
-                                Case Else : Return BitConverter.ToInt64(b, 0)
-                            End Select
+                        Case &H26 : Return Entero(b)
                         Case &H68 : Return If(b(0) <> 0, 1L, 0L)
                         Case &H6D
                             If n = 4 Then Return CDbl(BitConverter.ToSingle(b, 0))
@@ -369,11 +371,7 @@ Namespace SqlServer
                     End Select
                 Case &H30, &H32, &H34, &H38, &H7F ' fixed INT1 BIT INT2 INT4 INT8
                     Dim n As Integer = If(t = &H30 OrElse t = &H32, 1, If(t = &H34, 2, If(t = &H38, 4, 8)))
-                    Dim b As Byte() = LeerBytes(n)
-                    If n = 1 Then Return CLng(b(0))
-                    If n = 2 Then Return CLng(BitConverter.ToInt16(b, 0))
-                    If n = 4 Then Return CLng(BitConverter.ToInt32(b, 0))
-                    Return BitConverter.ToInt64(b, 0)
+                    Return Entero(LeerBytes(n))
                 Case &H6A, &H6C ' DECIMALN NUMERICN
                     LeerByte()
                     LeerByte()
@@ -407,24 +405,24 @@ Namespace SqlServer
                     Return Tipos.TextoFecha(New DateTime(1, 1, 1).AddDays(dias).AddTicks(tics))
                 Case &HE7, &HEF, &HA7, &HAF, &H63, &H23 ' NVARCHAR NCHAR VARCHAR CHAR NTEXT TEXT
                     Dim unicode As Boolean = (t = &HE7 OrElse t = &HEF OrElse t = &H63)
+                    Dim b As Byte()
                     If t = &H63 OrElse t = &H23 Then
                         LeerInt32()
                         LeerBytes(5)
                         Dim nt As Integer = LeerInt32()
                         If nt = -1 Then Return DBNull.Value
-                        Dim bt As Byte() = LeerBytes(nt)
-                        Return If(unicode, Encoding.Unicode.GetString(bt), Encoding.GetEncoding(1252).GetString(bt))
-                    End If
-                    Dim maximo As Integer = LeerUInt16()
-                    LeerBytes(5)
-                    Dim b As Byte()
-                    If maximo = &HFFFF Then
-                        b = LeerPlp()
-                        If b Is Nothing Then Return DBNull.Value
+                        b = LeerBytes(nt)
                     Else
-                        Dim n As Integer = LeerUInt16()
-                        If n = &HFFFF Then Return DBNull.Value
-                        b = LeerBytes(n)
+                        Dim maximo As Integer = LeerUInt16()
+                        LeerBytes(5)
+                        If maximo = &HFFFF Then
+                            b = LeerPlp()
+                            If b Is Nothing Then Return DBNull.Value
+                        Else
+                            Dim n As Integer = LeerUInt16()
+                            If n = &HFFFF Then Return DBNull.Value
+                            b = LeerBytes(n)
+                        End If
                     End If
                     Return If(unicode, Encoding.Unicode.GetString(b), Encoding.GetEncoding(1252).GetString(b))
                 Case &HA5, &HAD ' BIGVARBINARY BIGBINARY
@@ -596,34 +594,23 @@ Namespace SqlServer
                 Dim c As Columna = cols(i)
                 Dim v As Object = valores(i)
                 Dim nulo As Boolean = v Is Nothing OrElse TypeOf v Is DBNull
+                ' a NULL of a fixed-length type is a zero length
+                If nulo AndAlso c.Tipo <> TipoCol.Binario AndAlso c.Tipo <> TipoCol.Cadena Then
+                    bw.Write(CByte(0))
+                    Continue For
+                End If
                 Select Case c.Tipo
                     Case TipoCol.Entero
-                        If nulo Then
-                            bw.Write(CByte(0))
-                        Else
-                            bw.Write(CByte(4)) : bw.Write(CInt(Tipos.NumeroGuardado(v)))
-                        End If
+                        bw.Write(CByte(4)) : bw.Write(CInt(Tipos.NumeroGuardado(v)))
                     Case TipoCol.EnteroLargo
-                        If nulo Then
-                            bw.Write(CByte(0))
-                        Else
-                            bw.Write(CByte(8)) : bw.Write(CLng(Tipos.NumeroGuardado(v)))
-                        End If
+                        bw.Write(CByte(8)) : bw.Write(CLng(Tipos.NumeroGuardado(v)))
                     Case TipoCol.Bit
-                        If nulo Then
-                            bw.Write(CByte(0))
-                        Else
-                            bw.Write(CByte(1)) : bw.Write(CByte(If(Tipos.NumeroGuardado(v) <> 0, 1, 0)))
-                        End If
+                        bw.Write(CByte(1)) : bw.Write(CByte(If(Tipos.NumeroGuardado(v) <> 0, 1, 0)))
                     Case TipoCol.Flotante
-                        If nulo Then
-                            bw.Write(CByte(0))
-                        Else
-                            bw.Write(CByte(8)) : bw.Write(CDbl(Tipos.NumeroGuardado(v)))
-                        End If
+                        bw.Write(CByte(8)) : bw.Write(CDbl(Tipos.NumeroGuardado(v)))
                     Case TipoCol.Fecha
                         Dim f As DateTime
-                        If nulo OrElse Not Tipos.LeerFecha(v, f) Then
+                        If Not Tipos.LeerFecha(v, f) Then
                             bw.Write(CByte(0))
                         Else
                             Dim dias As Integer = CInt((f.Date - New DateTime(1900, 1, 1)).TotalDays)
@@ -631,24 +618,20 @@ Namespace SqlServer
                             bw.Write(CByte(8)) : bw.Write(dias) : bw.Write(tics)
                         End If
                     Case TipoCol.Decimal
-                        If nulo Then
-                            bw.Write(CByte(0))
-                        Else
-                            Dim dv As Decimal = Math.Round(Tipos.NumeroGuardado(v), c.Escala, MidpointRounding.AwayFromZero)
-                            ' unscaled integer = 96-bit mantissa * 10^(column scale - value scale)
-                            Dim bits As Integer() = Decimal.GetBits(dv)
-                            Dim mant As New System.Numerics.BigInteger(CUInt(CLng(bits(2)) And &HFFFFFFFFL))
-                            mant = (mant << 32) Or New System.Numerics.BigInteger(CUInt(CLng(bits(1)) And &HFFFFFFFFL))
-                            mant = (mant << 32) Or New System.Numerics.BigInteger(CUInt(CLng(bits(0)) And &HFFFFFFFFL))
-                            Dim escVal As Integer = (bits(3) >> 16) And &HFF
-                            Dim ent As System.Numerics.BigInteger = mant * System.Numerics.BigInteger.Pow(10, Math.Max(0, c.Escala - escVal))
-                            Dim b As Byte() = ent.ToByteArray()
-                            Dim b16(15) As Byte
-                            Array.Copy(b, b16, Math.Min(16, b.Length))
-                            bw.Write(CByte(17))
-                            bw.Write(CByte(If(dv < 0, 0, 1)))
-                            bw.Write(b16)
-                        End If
+                        Dim dv As Decimal = Math.Round(Tipos.NumeroGuardado(v), c.Escala, MidpointRounding.AwayFromZero)
+                        ' unscaled integer = 96-bit mantissa * 10^(column scale - value scale)
+                        Dim bits As Integer() = Decimal.GetBits(dv)
+                        Dim mant As New System.Numerics.BigInteger(CUInt(CLng(bits(2)) And &HFFFFFFFFL))
+                        mant = (mant << 32) Or New System.Numerics.BigInteger(CUInt(CLng(bits(1)) And &HFFFFFFFFL))
+                        mant = (mant << 32) Or New System.Numerics.BigInteger(CUInt(CLng(bits(0)) And &HFFFFFFFFL))
+                        Dim escVal As Integer = (bits(3) >> 16) And &HFF
+                        Dim ent As System.Numerics.BigInteger = mant * System.Numerics.BigInteger.Pow(10, Math.Max(0, c.Escala - escVal))
+                        Dim b As Byte() = ent.ToByteArray()
+                        Dim b16(15) As Byte
+                        Array.Copy(b, b16, Math.Min(16, b.Length))
+                        bw.Write(CByte(17))
+                        bw.Write(CByte(If(dv < 0, 0, 1)))
+                        bw.Write(b16)
                     Case TipoCol.Binario
                         If nulo Then
                             bw.Write(ULong.MaxValue)
@@ -663,7 +646,6 @@ Namespace SqlServer
                         Else
                             Dim s As String = Tipos.ATexto(v)
                             If c.Rellenar AndAlso c.Largo > 0 AndAlso s.Length < c.Largo Then s = s.PadRight(c.Largo)
-                            If Not plp AndAlso s.Length > c.Largo Then s = s.Substring(0, c.Largo)
                             Dim b As Byte() = Encoding.Unicode.GetBytes(s)
                             If plp Then
                                 EscribirPlp(b)

@@ -185,7 +185,7 @@ Namespace SqlServer
             End If
             If e.Count >= 3 AndAlso e(1).Texto = "(" AndAlso Traductor.Cierre(e, 1) = e.Count - 1 Then
                 Dim args As List(Of Tok) = e.GetRange(2, e.Count - 3)
-                Dim primero As List(Of Tok) = PrimerArgumento(args)
+                Dim primero As List(Of Tok) = If(Catalogo.PartirComas(args).FirstOrDefault(), New List(Of Tok))
                 Select Case p
                     Case "COUNT", "LEN", "YEAR", "MONTH", "DAY", "DATEPART", "DATEDIFF", "CHARINDEX", "DATALENGTH", "ISNUMERIC", "ASCII"
                         Return "INT"
@@ -226,18 +226,6 @@ Namespace SqlServer
             Return t
         End Function
 
-        Private Function PrimerArgumento(args As List(Of Tok)) As List(Of Tok)
-            Dim prof As Integer = 0
-            Dim r As New List(Of Tok)
-            For Each x In args
-                If x.Texto = "(" Then prof += 1
-                If x.Texto = ")" Then prof -= 1
-                If prof = 0 AndAlso x.Texto = "," Then Exit For
-                r.Add(x)
-            Next
-            Return r
-        End Function
-
         ''' <summary>Names of the tables and views a statement reads (words after FROM / JOIN).</summary>
         Public Function Fuentes(t As List(Of Tok)) As List(Of String)
             Dim r As New List(Of String)
@@ -249,11 +237,7 @@ Namespace SqlServer
                         q += 1
                     End While
                     If q < t.Count AndAlso t(q).Clase = ClaseTok.Palabra Then
-                        Dim n As String = t(q).Nombre
-                        While q + 2 < t.Count AndAlso t(q + 1).Texto = "."
-                            q += 2
-                            n = t(q).Nombre
-                        End While
+                        Dim n As String = Catalogo.NombreObjeto(t, q)
                         If Not r.Contains(n, StringComparer.OrdinalIgnoreCase) Then r.Add(n)
                     End If
                 End If
