@@ -60,6 +60,7 @@ Partial Public Class frmOrd_ManModOrdCom
                 viwNva("aTiv") = strTiv
                 ' Line tax is extended amount times the percentage over 100: 240 at 16 gives 38.4.
                 viwNva("aIva") = (decExt * decIvaIns) / 100
+                viwNva("aSur") = 0
                 viwNva("aUem") = strUem
                 viwNva("aFem") = decFem
                 viwNva.EndEdit()
