@@ -155,7 +155,6 @@ Public Class frmOrd_ManEmailWA
         Cursor.Current = Cursors.WaitCursor
 
         Dim mailMessage As System.Net.Mail.MailMessage
-        Dim mailAttachement As New System.Net.Mail.Attachment(lblPdf.Text.Trim)
         Dim smtpClient As New System.Net.Mail.SmtpClient
 
         mailMessage = New System.Net.Mail.MailMessage()
@@ -196,7 +195,7 @@ Public Class frmOrd_ManEmailWA
                 .Body = txtMensaje.Text.Trim
 
                 If Len(lblPdf.Text.Trim) > 0 Then
-                    .Attachments.Add(mailAttachement)
+                    .Attachments.Add(New System.Net.Mail.Attachment(lblPdf.Text.Trim))
                 End If
             End With
             smtpClient.Send(mailMessage)

@@ -84,4 +84,19 @@ Public Class CorreoTests
             Assert.Contains("WhatsApp no enviado", avisos.Todos())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Reenvio_por_correo_sin_pdf_llega_y_queda_en_OpeEnv()
+        Dim strPara As String = "prv" & Guid.NewGuid.ToString("N").Substring(0, 8) & "@example.test"
+        Using avisos As New Avisos
+            Dim frm As New frmOrd_ManEmail2
+            frm.Show()
+            frm.txtPara.Text = strPara
+            frm.btnEnviar.PerformClick()
+            Assert.Contains("Correo enviado a " & strPara, avisos.Todos())
+        End Using
+        Assert.False(Application.OpenForms.OfType(Of frmOrd_ManEnviando).Any(Function(f) f.Visible))
+        Assert.Contains(Directory.GetFiles(Path.Combine(strCorreos, "new")), Function(f) File.ReadAllText(f).Contains(strPara))
+        Assert.Equal(1, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeEnv WHERE OpeEnv_Ema = '" & strPara & "' AND OpeEnv_Msg = 'Documento PDF reenviado - Ord.'")))
+    End Sub
 End Class
