@@ -79,9 +79,9 @@ Public MustInherit Class frmOrd_AltaCatalogo
         Return txtClave
     End Function
 
-    ''' <summary>La clave con la que se lee y se graba.</summary>
+    ''' <summary>La clave en pantalla, con ceros a la izquierda hasta su largo: con ella se lee y se graba.</summary>
     Protected Overridable Function Clave() As String
-        Return txtClave.Text
+        Return txtClave.Text.PadLeft(txtClave.MaxLength, "0"c)
     End Function
 
     Private Sub frmOrd_AltaCatalogo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -227,6 +227,10 @@ Public MustInherit Class frmOrd_AltaCatalogo
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
+            ' La clave pudo teclearse sin salir de su campo: se ve si existe la que está en pantalla.
+            cmdCat = New SqlCommand(strCat, cnnBDOpe)
+            cmdCat.Parameters.AddWithValue("@Clave", Clave())
+            bolExiste = cmdCat.ExecuteScalar() IsNot Nothing
             If bolExiste = True Then
                 strDatos = strModif
             Else

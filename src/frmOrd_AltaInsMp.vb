@@ -41,7 +41,6 @@ Public Class frmOrd_AltaInsMp
     Private darIva As SqlDataReader
     Private strIva As String
     Private bolExisteIva As Boolean
-    Private strClaveIns As String
 
     Public Sub New()
         InitializeComponent()
@@ -162,18 +161,13 @@ Public Class frmOrd_AltaInsMp
     End Function
 
     Protected Overrides Function Clave() As String
-        Return strClaveIns
+        ' La clave del insumo es el tipo seguido del número, sin separador.
+        Return txtTipIns.Text & MyBase.Clave()
     End Function
 
     Protected Overrides Sub Salir_Clave()
         If Len(txtTipIns.Text) = 0 Then Exit Sub
         MyBase.Salir_Clave()
-    End Sub
-
-    Protected Overrides Sub Leer_Clave()
-        ' La clave del insumo es el tipo seguido del número, sin separador.
-        strClaveIns = txtTipIns.Text & txtIns.Text
-        MyBase.Leer_Clave()
     End Sub
 
     Protected Overrides Function Consultar_Clave() As String

@@ -288,4 +288,29 @@ Public Class AltasTests
         Assert.Equal("031", CStr(Renglon("SELECT OpeIns_Gpo FROM OpeIns WHERE OpeIns_Cve = @Cve", "300031")(0)).Trim)
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub Guardar_graba_la_clave_tecleada_sin_salir_del_campo()
+        ' Grupo 010 cargado y cambiado; se teclea 30 sin salir del campo: Guardar da de alta el 030.
+        Dim frmG As New frmOrd_AltaGrupos : frmG.Show()
+        frmG.txtGpo.Text = "10" : Salir(frmG.txtGpo)
+        frmG.txtDes.Text = "Bebidas" : frmG.GuardarToolStripButton.PerformClick()
+        frmG.txtGpo.Text = "10" : Salir(frmG.txtGpo)
+        frmG.txtDes.Text = "Refrescos" : frmG.txtGpo.Text = "30" : frmG.GuardarToolStripButton.PerformClick()
+        Assert.Equal("Refrescos", CStr(Renglon("SELECT * FROM OpeGpo WHERE OpeGpo_Clave = @Cve", "030")(1)).Trim)
+        Assert.Equal("Bebidas", CStr(Renglon("SELECT * FROM OpeGpo WHERE OpeGpo_Clave = @Cve", "010")(1)).Trim)
+        Assert.NotNull(Renglon("SELECT * FROM SegBitacora WHERE SegBitacora_Act = @Cve", "Alta: Grupo 030 Refrescos", modstrCnnBDSEG))
+        frmG.Close()
+
+        ' Insumo 300007 cargado y cambiado; se teclea 8: los datos van al 300008.
+        Tabla_Iva("1", "16")
+        Dim frm As New frmOrd_AltaInsMp : frm.Show()
+        frm.txtTipIns.Text = "3" : frm.txtIns.Text = "7" : Salir(frm.txtIns)
+        frm.txtDes.Text = "Cloro" : frm.txtTabIva.Text = "1" : frm.GuardarToolStripButton.PerformClick()
+        frm.txtTipIns.Text = "3" : frm.txtIns.Text = "7" : Salir(frm.txtIns)
+        frm.txtDes.Text = "Cloro en gel" : frm.txtIns.Text = "8" : frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal("Cloro en gel", CStr(Renglon("SELECT * FROM OpeIns WHERE OpeIns_Cve = @Cve", "300008")(1)).Trim)
+        Assert.Equal("Cloro", CStr(Renglon("SELECT * FROM OpeIns WHERE OpeIns_Cve = @Cve", "300007")(1)).Trim)
+        frm.Close()
+    End Sub
 End Class
