@@ -315,6 +315,9 @@ Partial Public Class frmOrd_MenuPrincipal
         Cursor.Current = Cursors.WaitCursor
         Dim frmNvo As New frmOrd_ManPeriodo
         frmNvo.ShowDialog()
+        Call Nombre_Mes()
+        Call Calcular_UltDia()
+        lblNomMes.Text = modNomMes
         Cursor.Current = Cursors.Default
     End Sub
 

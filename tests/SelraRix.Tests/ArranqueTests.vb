@@ -182,4 +182,25 @@ Public Class ArranqueTests
         frm.Dispose()
         Assert.True(lstFaltan.Count = 0, String.Join(vbLf, lstFaltan))
     End Sub
+
+    <Fact>
+    Public Sub Definir_periodo_deja_el_mes_como_Periodo()
+        ' Mantenimiento › Definir periodo de 03 a 02: el menú nombra febrero y su último día es el de febrero.
+        modMesOpe = "03"
+        Dim frm As New frmOrd_MenuPrincipal
+        Arrancar(frm, StrDup(100, "1"), "Autoriza_Opciones", "Nombre_Mes", "Calcular_UltDia")
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As frmOrd_ManPeriodo In Application.OpenForms.OfType(Of frmOrd_ManPeriodo)().ToList()
+                                     f.cboMes.SelectedIndex = 1
+                                     f.btnAceptar.PerformClick()
+                                 Next
+                             End Sub
+        tmr.Start()
+        frm.DefinirToolStripMenuItem.PerformClick()
+        tmr.Stop()
+        Assert.Equal("Febrero", frm.lblNomMes.Text)
+        Assert.Equal(CStr(Date.DaysInMonth(CInt(modAno), 2)), modDia)
+        frm.Dispose()
+    End Sub
 End Class
