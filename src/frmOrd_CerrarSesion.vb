@@ -21,17 +21,19 @@ Public Class frmOrd_CerrarSesion
         Me.btnNo = New System.Windows.Forms.Button
         Me.SuspendLayout()
         Me.lblPregunta.Location = New System.Drawing.Point(16, 16)
-        Me.lblPregunta.Size = New System.Drawing.Size(240, 36)
+        Me.lblPregunta.Size = New System.Drawing.Size(300, 36)
         Me.lblPregunta.Text = "¿Desea cerrar su sesión?" & vbCrLf & "(el próximo acceso pedirá usuario y contraseña)"
-        Me.btnSi.Location = New System.Drawing.Point(90, 60)
+        Me.btnSi.Location = New System.Drawing.Point(150, 60)
         Me.btnSi.Size = New System.Drawing.Size(80, 26)
         Me.btnSi.Text = "&Sí"
-        Me.btnNo.Location = New System.Drawing.Point(176, 60)
+        Me.btnSi.TabIndex = 1
+        Me.btnNo.Location = New System.Drawing.Point(236, 60)
         Me.btnNo.Size = New System.Drawing.Size(80, 26)
         Me.btnNo.Text = "&No"
+        Me.btnNo.TabIndex = 0
         Me.AcceptButton = Me.btnNo
         Me.CancelButton = Me.btnNo
-        Me.ClientSize = New System.Drawing.Size(272, 100)
+        Me.ClientSize = New System.Drawing.Size(332, 100)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblPregunta, Me.btnSi, Me.btnNo})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False

@@ -203,4 +203,18 @@ Public Class ArranqueTests
         Assert.Equal(CStr(Date.DaysInMonth(CInt(modAno), 2)), modDia)
         frm.Dispose()
     End Sub
+
+    <Fact>
+    Public Sub Cerrar_sesion_muestra_la_pregunta_entera_y_Enter_responde_No()
+        ' La pregunta cabe en su etiqueta; Enter, con el foco donde lo deja la pantalla al abrir, responde "No".
+        Dim frm As New frmOrd_CerrarSesion
+        frm.Show()
+        Application.DoEvents()
+        Dim lbl As Label = frm.lblPregunta
+        Assert.True(lbl.GetPreferredSize(New Drawing.Size(lbl.Width, 0)).Height <= lbl.Height, "pregunta cortada")
+        Dim msg As Message = Message.Create(frm.ActiveControl.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)
+        frm.ActiveControl.PreProcessMessage(msg)
+        Assert.Equal(0, mCerSes)
+        Assert.False(frm.Visible)
+    End Sub
 End Class
