@@ -697,8 +697,8 @@ CREATE VIEW vwComparativo AS SELECT OpeMco.OpeMco_Cve AS aCve, SUBSTRING(OpeMco.
 GO
 
 -- Vistas que ningún código define: las columnas que leen sus lectores.
--- Concursos con sus totales (aSub y aTot se llenan en memoria).
-CREATE VIEW vwCon AS SELECT OpeCon_Con AS aCon, OpeCon_Cve AS aCve, SUBSTRING(OpeCon_Cve, 5, 6) AS aFol, OpeCon_Fec AS aFec, OpeCon_CotOpt AS aOpt, OpeCon_CotAct AS aAct, OpeCon_CotOpt - OpeCon_CotAct AS aDif, OpeCon_Porc AS aPor, OpeCon_NumPrv AS aNpv, OpeCon_NumOc AS aNoc, OpeCon_Iva AS aIva, 0.00 AS aSub, 0.00 AS aTot, OpeCon_Tca AS aTca, OpeCon_Mon AS aMon, OpeCon_Tiv AS aTiv FROM OpeCon
+-- Concursos con sus totales: aSub suma los renglones del concurso (OpeMco), aTot le agrega su iva.
+CREATE VIEW vwCon AS SELECT OpeCon_Con AS aCon, OpeCon_Cve AS aCve, SUBSTRING(OpeCon_Cve, 5, 6) AS aFol, OpeCon_Fec AS aFec, OpeCon_CotOpt AS aOpt, OpeCon_CotAct AS aAct, OpeCon_CotOpt - OpeCon_CotAct AS aDif, OpeCon_Porc AS aPor, OpeCon_NumPrv AS aNpv, OpeCon_NumOc AS aNoc, OpeCon_Iva AS aIva, ISNULL((SELECT SUM(OpeMco_Can * OpeMco_Uni) FROM OpeMco WHERE OpeMco_Cve = OpeCon_Cve), 0) AS aSub, ISNULL((SELECT SUM(OpeMco_Can * OpeMco_Uni) FROM OpeMco WHERE OpeMco_Cve = OpeCon_Cve), 0) + OpeCon_Iva AS aTot, OpeCon_Tca AS aTca, OpeCon_Mon AS aMon, OpeCon_Tiv AS aTiv FROM OpeCon
 GO
 
 -- Proveedores de cada concurso.

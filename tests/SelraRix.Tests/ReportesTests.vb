@@ -202,4 +202,42 @@ Public Class ReportesTests
         Assert.Equal({"NORTE"}, Columna(frm, "aDzo"))
         frm.Close()
     End Sub
+
+    ''' <summary>Pulsa el botón de la pantalla; un timer toma las columnas que muestra frmOrd_ImpReportes ("a b" por renglón) y lo cierra.</summary>
+    Private Shared Function Impreso(ByVal boton As ToolStripButton, ByVal ParamArray strColumnas() As String) As String()
+        Dim strVistos() As String = Nothing
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frm = Application.OpenForms.OfType(Of frmOrd_ImpReportes)().FirstOrDefault()
+                                 If frm Is Nothing Then Exit Sub
+                                 tmr.Stop()
+                                 Dim cols = strColumnas.Select(Function(c) Columna(frm, c)).ToList
+                                 strVistos = Enumerable.Range(0, cols(0).Length).Select(Function(i) String.Join(" ", cols.Select(Function(c) c(i)))).ToArray
+                                 frm.Close()
+                             End Sub
+        tmr.Start()
+        Try
+            boton.PerformClick()
+        Finally
+            tmr.Dispose()
+        End Try
+        Return strVistos
+    End Function
+
+    <Fact>
+    Public Sub Analisis_de_concursos_con_su_subtotal_y_total()
+        ' 18 desde Reportes › Análisis de concursos: subtotal de los renglones del concurso y total con su iva
+        Entorno.Preparar("000013")
+        Ejecuta("DELETE FROM OpeCon") : Ejecuta("DELETE FROM OpeMco")
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Iva, OpeCon_Mon, OpeCon_CotOpt, OpeCon_CotAct) VALUES (@p0, @p1, 980, '0', 0, 0)", modAno & "000007", Today)
+        For Each decRen As Decimal() In {New Decimal() {100, 2.5D}, New Decimal() {10, 350}, New Decimal() {20, 118.75D}}
+            Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni) VALUES (@p0, '100001', @p1, @p2)", modAno & "000007", decRen(0), decRen(1))
+        Next
+        modStaRep = 1 : modRep = 18
+        Dim frm As New frmOrd_ConsultarConcursos
+        frm.Show()
+        Dim strVistos() As String = Impreso(frm.ImprimirToolStripButton, "aSub", "aTot")(0).Split(" "c)
+        Assert.Equal({6125D, 7105D}, strVistos.Select(Function(s) Decimal.Parse(s, Globalization.CultureInfo.InvariantCulture)))
+        frm.Close()
+    End Sub
 End Class
