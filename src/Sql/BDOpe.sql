@@ -701,8 +701,9 @@ GO
 CREATE VIEW vwCon AS SELECT OpeCon_Con AS aCon, OpeCon_Cve AS aCve, SUBSTRING(OpeCon_Cve, 5, 6) AS aFol, OpeCon_Fec AS aFec, OpeCon_CotOpt AS aOpt, OpeCon_CotAct AS aAct, OpeCon_CotOpt - OpeCon_CotAct AS aDif, OpeCon_Porc AS aPor, OpeCon_NumPrv AS aNpv, OpeCon_NumOc AS aNoc, OpeCon_Iva AS aIva, ISNULL((SELECT SUM(OpeMco_Can * OpeMco_Uni) FROM OpeMco WHERE OpeMco_Cve = OpeCon_Cve), 0) AS aSub, ISNULL((SELECT SUM(OpeMco_Can * OpeMco_Uni) FROM OpeMco WHERE OpeMco_Cve = OpeCon_Cve), 0) + OpeCon_Iva AS aTot, OpeCon_Tca AS aTca, OpeCon_Mon AS aMon, OpeCon_Tiv AS aTiv FROM OpeCon
 GO
 
--- Proveedores de cada concurso.
-CREATE VIEW vwPco AS SELECT OpePco.OpePco_Con AS aCon, OpePco.OpePco_Cve AS aCve, OpePco.OpePco_Pos AS aPos, OpePco.OpePco_Prv AS aPrv, OpePrv.OpePrv_Nom AS aNom, OpePco.OpePco_Foc AS aFoc, OpePrv.OpePrv_Ema AS aEma, OpeCiu.OpeCiu_Ciu AS aCiu, OpeCon.OpeCon_Fec AS aFec, SUBSTRING(OpePco.OpePco_Cve, 5, 6) AS aFol FROM OpePco INNER JOIN OpePrv ON OpePco.OpePco_Prv = OpePrv.OpePrv_Cve INNER JOIN OpeCon ON OpePco.OpePco_Cve = OpeCon.OpeCon_Cve LEFT OUTER JOIN OpeCiu ON OpePrv.OpePrv_Ciu = OpeCiu.OpeCiu_Cve
+-- Proveedores de cada concurso; aSta "1" (pendiente) mientras su orden del concurso tiene renglones con
+-- menos surtido que pedido, "0" si no.
+CREATE VIEW vwPco AS SELECT OpePco.OpePco_Con AS aCon, OpePco.OpePco_Cve AS aCve, OpePco.OpePco_Pos AS aPos, OpePco.OpePco_Prv AS aPrv, OpePrv.OpePrv_Nom AS aNom, OpePco.OpePco_Foc AS aFoc, OpePrv.OpePrv_Ema AS aEma, OpeCiu.OpeCiu_Ciu AS aCiu, OpeCon.OpeCon_Fec AS aFec, SUBSTRING(OpePco.OpePco_Cve, 5, 6) AS aFol, CASE WHEN EXISTS (SELECT * FROM OpeOco INNER JOIN OpeMoc ON OpeOco.OpeOco_Cve = OpeMoc.OpeMoc_Cve WHERE OpeOco.OpeOco_Conc = OpePco.OpePco_Cve AND OpeOco.OpeOco_Num = OpePco.OpePco_Prv AND OpeMoc.OpeMoc_Sur < OpeMoc.OpeMoc_Can) THEN '1' ELSE '0' END AS aSta FROM OpePco INNER JOIN OpePrv ON OpePco.OpePco_Prv = OpePrv.OpePrv_Cve INNER JOIN OpeCon ON OpePco.OpePco_Cve = OpeCon.OpeCon_Cve LEFT OUTER JOIN OpeCiu ON OpePrv.OpePrv_Ciu = OpeCiu.OpeCiu_Cve
 GO
 
 -- Órdenes de compra por folio (aFac = folio de 6).

@@ -240,4 +240,26 @@ Public Class ReportesTests
         Assert.Equal({6125D, 7105D}, strVistos.Select(Function(s) Decimal.Parse(s, Globalization.CultureInfo.InvariantCulture)))
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub Proveedores_en_concursos_solo_pendientes()
+        ' 13 desde Reportes › Concursos › Proveedores en concurso con "P": los proveedores con renglones por surtir en su orden del concurso
+        Entorno.Preparar("000013")
+        For Each strTabla In {"OpeCon", "OpePco", "OpePrv", "OpeOco", "OpeMoc"}
+            Ejecuta("DELETE FROM " & strTabla)
+        Next
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec) VALUES (@p0, @p1)", modAno & "000007", Today)
+        For Each objPrv As Object() In {New Object() {"00010", "01", "000001", 0D}, New Object() {"00020", "02", "000002", 5D}}
+            Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom) VALUES (@p0, @p0)", objPrv(0))
+            Ejecuta("INSERT INTO OpePco (OpePco_Cve, OpePco_Pos, OpePco_Prv) VALUES (@p0, @p1, @p2)", modAno & "000007", objPrv(1), objPrv(0))
+            Ejecuta("INSERT INTO OpeOco (OpeOco_Cve, OpeOco_Num, OpeOco_Conc) VALUES (@p0, @p1, @p2)", modAno & objPrv(2), objPrv(0), modAno & "000007")
+            Ejecuta("INSERT INTO OpeMoc (OpeMoc_Cve, OpeMoc_Ins, OpeMoc_Can, OpeMoc_Sur) VALUES (@p0, '100001', 5, @p1)", modAno & objPrv(2), objPrv(3))
+        Next
+        modStaRep = 1 : ModBan = 0
+        Dim frm As New frmOrd_ConsultarConcPrv
+        frm.Show()
+        frm.chkR.Checked = True
+        Assert.Equal({"00010"}, Impreso(frm.ImprimirTodosToolStripButton, "aPrv"))
+        frm.Close()
+    End Sub
 End Class
