@@ -69,8 +69,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
         ' be read.
         strAno = datFecha.Year.ToString
 
-        ' The row's own key (its year, then the folio), so Mid(strClave, 5, 6) later recovers the
-        ' folio without the year.
+        ' The row's own key (its year, then the folio), for the UPDATE below.
         strClave = davDoc.Item(grdDoc.CurrentRowIndex).Item("aCve").ToString.Trim
 
         Beep()
@@ -107,8 +106,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
                 If strNum >= "99000" Then
                     strActividad = "Modificación: Requisición, Aut:" & strSfa & "   " & strFol & ", " & datFecha.ToShortDateString & ", " & strNum & "  " & strNom
                 Else
-                    ' Logs the folio taken from the key, without the year prefix.
-                    strActividad = "Modificación: Orden de Compra, Aut:" & strSfa & "   " & Mid(strClave, 5, 6) & ", " & datFecha.ToShortDateString & ", " & strNum & "  " & strNom
+                    strActividad = "Modificación: Orden de Compra, Aut:" & strSfa & "   " & strFol & ", " & datFecha.ToShortDateString & ", " & strNum & "  " & strNom
                 End If
                 Registra_seguridad()
 
@@ -138,7 +136,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
                 If strNum >= "99000" Then
                     strActividad = "Modificación: Requisición, Aut:" & strSta & "   " & strFol & ", " & datFecha.ToShortDateString & ", " & strNum & "  " & strNom
                 Else
-                    strActividad = "Modificación: Orden de Compra, Aut:" & strSta & "   " & Mid(strClave, 5, 6) & ", " & datFecha.ToShortDateString & ", " & strNum & "  " & strNom
+                    strActividad = "Modificación: Orden de Compra, Aut:" & strSta & "   " & strFol & ", " & datFecha.ToShortDateString & ", " & strNum & "  " & strNom
                 End If
                 Registra_seguridad()
         End Select

@@ -262,4 +262,29 @@ Public Class ReportesTests
         Assert.Equal({"00010"}, Impreso(frm.ImprimirTodosToolStripButton, "aPrv"))
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub Autorizar_una_orden_anota_su_folio_en_la_bitacora()
+        ' Reportes › Ordenes de compra: doble clic en la segunda orden y "Sí" la autorizan; la bitácora nombra esa orden
+        Entorno.Preparar("000013")
+        modSistema = "13" : modVecCom = StrDup(250, "0") : modVecFac = StrDup(250, "0") : modRep = 0 : modTip = 0 : modStaRep = 0 : mReq = 0 : modMesOpe = Format(Today, "MM")
+        For Each strTabla In {"OpeCiu", "OpePrv", "OpeIns", "OpeOco", "OpeMoc"}
+            Ejecuta("DELETE FROM " & strTabla)
+        Next
+        Ejecuta("INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0001', 'MONTERREY')")
+        Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu) VALUES ('00010', 'ACEROS SA', '0001')")
+        Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des) VALUES ('100001', 'TORNILLO')")
+        For Each strFol In {"000001", "000002"}
+            Ejecuta("INSERT INTO OpeOco (OpeOco_Cve, OpeOco_Num, OpeOco_Fec, OpeOco_Sta, OpeOco_Sfa) VALUES (@p0, '00010', @p1, '0', '0')", modAno & strFol, Today)
+            Ejecuta("INSERT INTO OpeMoc (OpeMoc_Cve, OpeMoc_Ins, OpeMoc_Can, OpeMoc_Uni, OpeMoc_Sur) VALUES (@p0, '100001', 5, 2, 0)", modAno & strFol)
+        Next
+        Using avi As New Avisos
+            Dim frm As New frmOrd_ConsultarOrdCom
+            frm.Show()
+            frm.grdDoc.CurrentRowIndex = 1
+            Evento(frm.grdDoc, "OnDoubleClick")
+            frm.Close()
+        End Using
+        Assert.StartsWith("Modificación: Orden de Compra, Aut:1   000002,", CStr(Entorno.Consulta(modstrCnnBDSEG, "SELECT TOP 1 SegBitacora_Act FROM SegBitacora ORDER BY SegBitacora_Con DESC")))
+    End Sub
 End Class
