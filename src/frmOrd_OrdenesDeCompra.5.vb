@@ -255,6 +255,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
 
         If bolNuevoCdx Then
 
+            grdCdx.DataSource = Nothing ' en Mono, el primer renglón que aparece en la lista ligada deja la rejilla sin seguir CurrentRowIndex
             Try
 
                 Dim rwvFila As DataRowView = davCdx.AddNew
@@ -275,6 +276,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString)
             End Try
+            grdCdx.DataSource = davCdx
 
         Else
 

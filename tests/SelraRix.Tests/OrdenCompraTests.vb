@@ -356,4 +356,37 @@ Public Class OrdenCompraTests
         Assert.Equal({"", ""}, {frm.txtPrv.Text, frm.lblPrv.Text})
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub Segundo_renglon_elegido_se_cambia()
+        Dim frm = Orden("00010")
+        frm.grdCdx.CurrentRowIndex = 1
+        Dim rec As Drawing.Rectangle = frm.grdCdx.GetCellBounds(1, 0)
+        Cursor.Position = frm.grdCdx.PointToScreen(New Drawing.Point(rec.X + 3, rec.Y + 3))
+        Evento(frm.grdCdx, "OnClick")
+        Assert.Equal({"00002", "4.0000"}, {frm.txtIns.Text, frm.txtCan.Text})
+        frm.txtCan.Text = "6"
+        frm.btnGrabar.PerformClick()
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal({"100001 10 2.5 00010", "100002 6 1.25 00010"}, Lineas(strAno & "000001"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Copia_corporativa_lleva_cada_renglon()
+        Mid(modVecCom, 102, 1) = "1" : mCveIdePrv = "00010"
+        mUrlSvrCorp = modSvrSql : mLicSvrCorp = "000025"
+        Dim strCorp As String = Entorno.Cadena("BDOpe_000025_" & modAno)
+        Entorno.Consulta(strCorp, "DELETE FROM OpeMpr")
+        Dim frm = Orden("00010")
+        frm.GuardarToolStripButton.PerformClick()
+        Using cnn As New SqlClient.SqlConnection(strCorp)
+            Dim tab As New DataTable
+            Call New SqlClient.SqlDataAdapter("SELECT OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni FROM OpeMpr ORDER BY OpeMpr_Con", cnn).Fill(tab)
+            Assert.Equal({"100001 10 2.5", "100002 4 1.25"}, tab.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim & " " & CDec(r(1)).ToString("0.##") & " " & CDec(r(2)).ToString("0.##")).ToArray)
+        End Using
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
 End Class
