@@ -275,7 +275,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
         ' Ejecuta Filtro
         Ejecuta_Filtro()
 
-        grdDoc.DataSource = davDoc
+        grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1 y, al llenarse, la rejilla deja de seguir los clics
 
         If grdDoc.CurrentRowIndex <> -1 Then
             grdDoc.CurrentRowIndex = 0

@@ -348,7 +348,7 @@ Partial Public Class frmOrd_ManBorOrdCom
             If Not dasDoc Is Nothing Then ' si hay datos con ese where
                 davDoc = New DataView
                 davDoc = dasDoc.Tables("tabDoc").DefaultView
-                grdDoc.DataSource = davDoc
+                grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1
                 ' The first row is selected only when the grid has a current row; an empty list
                 ' leaves it at -1.
                 If grdDoc.CurrentRowIndex <> -1 Then
@@ -538,7 +538,7 @@ Partial Public Class frmOrd_ManBorOrdCom
     Private Sub Procesa_grid()
 
         Ejecuta_Filtro()
-        grdDoc.DataSource = davDoc
+        grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1 y, al llenarse, la rejilla deja de seguir los clics
         If grdDoc.CurrentRowIndex <> -1 Then
             grdDoc.CurrentRowIndex = 0
             grdDoc.CurrentRowIndex = 0

@@ -387,4 +387,32 @@ Public Class OrdenesTests
         Assert.Equal("", avi.Todos())
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub Consultar_filtro_que_vacia_la_lista()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 0})
+        Dim frm = Consultar()
+        frm.txtNombre.Text = "NADIE"
+        Assert.Equal("0", frm.lblDoc.Text)
+        frm.txtNombre.Text = ""
+        Assert.Equal("2", frm.lblDoc.Text)
+        Elige(frm.grdDoc, strAno & "000002")
+        Assert.Equal("FIERROS SA", frm.lblPrv.Text)
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Borrar_todo_vacia_la_lista()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 2, 10, 2})
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 2})
+        Dim frm = Borrar()
+        Elige(frm.grdDoc, strAno & "000002")
+        frm.BorrarTodoToolStripButton.PerformClick()
+        Assert.Equal("0", frm.lblDoc.Text)
+        Assert.Equal({"Confirmar...", "Fin de proceso..."}, avi.Textos.Select(Function(s) s.Split(":"c)(0)).ToArray)
+        Assert.EndsWith("Fueron borradas 2 órdenes de compra, que ya estaban surtidas totalmente.", avi.Todos())
+        frm.Close()
+    End Sub
 End Class
