@@ -932,7 +932,7 @@ Public Class frmOrd_ManBorConc
     End Sub
     Private Sub Procesa_grid()
         Ejecuta_Filtro()
-        grdDoc.DataSource = davDoc
+        grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1 y, al llenarse, la rejilla deja de seguir los clics
         lblDoc.Text = davDoc.Count.ToString
 
     End Sub

@@ -112,4 +112,26 @@ Public Class MantenimientoTests
         ' Los 8 del renglón nuevo quedan por surtir (surtido 0, no NULL), como los cuenta Borrar (aSur < aCan).
         Assert.Equal(1, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeMoc WHERE OpeMoc_Cve = '" & strCve & "' AND OpeMoc_Sur < OpeMoc_Can")))
     End Sub
+
+    <Fact>
+    Public Sub Borrar_concursos_sigue_el_clic_tras_un_filtro_sin_concursos()
+        For Each strTabla In {"OpeCon", "OpeMco", "OpeIns"}
+            Ejecuta("DELETE FROM " & strTabla)
+        Next
+        Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100001', 'TORNILLO', 'PZA', '1')")
+        For Each strFol In {"000001", "000002"}
+            Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Tca, OpeCon_Iva, OpeCon_Mon, OpeCon_Tiv, OpeCon_CotOpt) VALUES (@p0, @p1, 1, 0, '0', '1', 0)", modAno & strFol, Today)
+            Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva) VALUES (@p0, '100001', 10, 10, 0)", modAno & strFol)
+        Next
+        modStaRep = 0 : modRep = 10
+        Dim frm As New frmOrd_ManBorConc
+        frm.Show()
+        frm.txtFactura.Text = "9"
+        Evento(frm.grdDoc, "OnClick")
+        frm.txtFactura.Text = ""
+        frm.grdDoc.CurrentRowIndex = 1
+        Evento(frm.grdDoc, "OnClick")
+        Assert.Equal("000002", frm.txtFac.Text)
+        frm.Close()
+    End Sub
 End Class

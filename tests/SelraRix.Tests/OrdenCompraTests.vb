@@ -389,4 +389,26 @@ Public Class OrdenCompraTests
         frm.Close()
     End Sub
 
+    <Fact>
+    Public Sub Presupuesto_elegido_tras_un_filtro_sin_presupuestos_se_carga()
+        For Each strSql As String In {"DELETE FROM OpePre", "DELETE FROM OpeMpr", "DELETE FROM OpeCli", "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom, OpeCli_Ciu) VALUES ('00001', 'CLIENTE SA', '0001')"}
+            Entorno.Consulta(modstrcnnBDOpe, strSql)
+        Next
+        For Each strPre In {"000001,100001", "000002,100002"}
+            Dim v = strPre.Split(","c)
+            Ejecuta("INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Mon, OpePre_Tiv, OpePre_Sfa, OpePre_Sta) VALUES (@p0, '00001', @p1, '0', '1', '1', '0')", strAno & v(0), Today)
+            Ejecuta("INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Iva, OpeMpr_Txt) VALUES (@p0, @p1, 5, 10, 0, 16, 'PIEZA')", strAno & v(0), v(1))
+        Next
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        EnDialogo(Of frmOrd_ConsultarPresupuestos)(AddressOf frm.ConsultarPreupuestosToolStripMenuItem.PerformClick, Sub(f)
+                                                                                                                       f.txtFactura.Text = "9"
+                                                                                                                       f.txtFactura.Text = ""
+                                                                                                                       f.grdDoc.CurrentRowIndex = 1
+                                                                                                                       f.InsertarToolStripButton.PerformClick()
+                                                                                                                   End Sub)
+        Assert.Equal("000002", frm.lblOc.Text)
+        Assert.Equal({"100002"}, CType(frm.grdCdx.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("aIns").ToString.Trim).ToArray)
+        frm.Close()
+    End Sub
 End Class
