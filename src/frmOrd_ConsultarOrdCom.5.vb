@@ -77,7 +77,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
             If dasDoc Is Nothing = False Then
                 davDoc = New DataView
                 davDoc = dasDoc.Tables("tabDoc").DefaultView
-                grdDoc.DataSource = davDoc
+                grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1
                 If grdDoc.CurrentRowIndex <> -1 Then
                     grdDoc.CurrentRowIndex = 0
                     grdDoc.Select(grdDoc.CurrentRowIndex)

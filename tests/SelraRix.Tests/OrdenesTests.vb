@@ -390,6 +390,8 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub Consultar_filtro_que_vacia_la_lista()
+        Consultar().Close() ' sin órdenes, la lista abre vacía sin error
+        Assert.Equal("", avi.Todos())
         Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
         Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 0})
         Dim frm = Consultar()
