@@ -431,6 +431,8 @@ Partial Public Class frmOrd_AltaConcursoIns
         ' the row at grdCdx.CurrentRowIndex. The flag goes back to True at the end, so the next
         ' entry adds a row unless a grid click clears it again.
         If bolNuevoCdx = True Then
+            ' Unbound while the row goes in; bound, Mono's grid would then ignore CurrentRowIndex.
+            grdCdx.DataSource = Nothing
             Try
                 Dim drwNewReg As DataRowView : drwNewReg = davCdx.AddNew : drwNewReg.BeginEdit()
                 drwNewReg.Item("aIns") = strClaveIns.Trim : drwNewReg.Item("aTxt") = lblIns.Text.Trim
@@ -442,6 +444,7 @@ Partial Public Class frmOrd_AltaConcursoIns
                 drwNewReg.EndEdit()
             Catch ex As Exception : MessageBox.Show(ex.Message.ToString)
             End Try
+            grdCdx.DataSource = davCdx
         Else
             Try
                 davCdx(grdCdx.CurrentRowIndex)("aIns") = strClaveIns.Trim

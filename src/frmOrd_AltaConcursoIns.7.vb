@@ -21,6 +21,8 @@ Partial Public Class frmOrd_AltaConcursoIns
         decExt = decCan * decUni 'Calcula importe extendido; no se está calculando el IVA
         If bolNuevoCdx = True Then
 
+            ' Unbound while the row goes in; bound, Mono's grid would then ignore CurrentRowIndex.
+            grdCdx.DataSource = Nothing
             Try
                 'Si el ID del renglon no está en el Grid
                 Dim drw As DataRowView
@@ -42,6 +44,7 @@ Partial Public Class frmOrd_AltaConcursoIns
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString)
             End Try
+            grdCdx.DataSource = davCdx
         Else
 
             Try
@@ -154,7 +157,9 @@ Partial Public Class frmOrd_AltaConcursoIns
 
     Private Sub Leer_Cdx()
         Try
-            ' Clearing first keeps a reload from adding the rows of the previous tender.
+            ' Clearing first keeps a reload from adding the rows of the previous tender. The grid is
+            ' unbound until the rows are in; bound, Mono's grid would then ignore CurrentRowIndex.
+            grdCdx.DataSource = Nothing
             dasCdx.Clear()
             cnnBDOpeCdx.ConnectionString = modstrcnnBDOpe
             cnnBDOpeCdx.Open()

@@ -221,6 +221,8 @@ Partial Public Class frmOrd_AltaCotiza
         Tipo_de_Cambio()
         decExt = CDec(decCan * decUni)
         If bolNuevoCdx = True Then
+            ' Unbound while the row goes in; bound, Mono's grid would then ignore CurrentRowIndex.
+            grdCdx.DataSource = Nothing
             Try
                 Dim drvNuevoCdx As DataRowView
                 drvNuevoCdx = davCdx.AddNew()
@@ -237,6 +239,7 @@ Partial Public Class frmOrd_AltaCotiza
             Catch exc As Exception
                 MessageBox.Show(exc.Message.ToString)
             End Try
+            grdCdx.DataSource = davCdx
         Else
             Try
                 davCdx(grdCdx.CurrentRowIndex).Item("aIns") = strClaveIns.Trim
@@ -408,6 +411,8 @@ Partial Public Class frmOrd_AltaCotiza
     End Sub
     Private Sub Leer_Cdx()
         Try
+            ' Unbound while the rows go in; bound, Mono's grid would then ignore CurrentRowIndex.
+            grdCdx.DataSource = Nothing
             dasCdx.Clear()
             Me.cnnBDOpeCdx.ConnectionString = modstrcnnBDOpe
             cnnBDOpeCdx.Open()

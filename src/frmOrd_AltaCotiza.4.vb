@@ -150,6 +150,8 @@ Partial Public Class frmOrd_AltaCotiza
         ' True adds a new row to davCdx. False overwrites the row at the grid's current index,
         ' which assumes the grid rows line up with davCdx.
         If bolNuevoCdx Then
+            ' Unbound while the row goes in; bound, Mono's grid would then ignore CurrentRowIndex.
+            grdCdx.DataSource = Nothing
             Try
                 Dim drwCdx As DataRowView = davCdx.AddNew
                 drwCdx.BeginEdit()
@@ -165,6 +167,7 @@ Partial Public Class frmOrd_AltaCotiza
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString)
             End Try
+            grdCdx.DataSource = davCdx
         Else
             Try
                 davCdx(grdCdx.CurrentRowIndex).Item("aIns") = strClaveIns.Trim 'Clave

@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Reflection
 Imports SelraRix
 
 ''' <summary>
@@ -50,9 +49,6 @@ Public Class ConcursoFlujoTests
 
     ''' <summary>Lleva la rejilla al renglón (por su CurrencyManager, como el ratón) y le hace clic.</summary>
     Private Shared Sub Clic(ByVal grd As DataGrid, ByVal intRen As Integer)
-        ' En Mono, una excepción dentro del setter de CurrentCell (al agregar renglones desde el código)
-        ' deja la rejilla "atorada" y ya no sigue a su CurrencyManager; se libera como lo haría al volver.
-        GetType(DataGrid).GetField("setting_current_cell", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(grd, False)
         grd.BindingContext(grd.DataSource, grd.DataMember).Position = intRen
         Evento(grd, "OnClick")
     End Sub
@@ -472,5 +468,83 @@ Public Class ConcursoFlujoTests
         frm.GuardarToolStripButton.PerformClick()
         frm.Close()
         Assert.Equal({"100002 5 TUERCA ESPECIAL"}, Filas("SELECT OpeMco_Ins, OpeMco_Can, OpeMco_Txt FROM OpeMco"))
+    End Sub
+
+    ' Issue 15 #1: con dos renglones o más, el total contaba el primero una vez por renglón (y Mono
+    ' dejaba de seguir la rejilla al entrar el primer renglón, también al consultar el concurso).
+    <Fact>
+    Public Sub Concurso_de_dos_renglones_suma_ambos_y_al_consultarlo_se_elige_el_segundo()
+        Dim frm As New frmOrd_AltaConcursoIns
+        frm.Show()
+        Renglon(frm, "100001", "100", "2.50")
+        Renglon(frm, "100002", "10", "350")
+        ' 100 × 2.50 + 10 × 350 = 3,750.00; IVA 16 % = 600.00.
+        Assert.Equal("3,750.00 600.00", frm.lblSub.Text & " " & frm.txtIva.Text)
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal({"600"}, Filas("SELECT OpeCon_Iva FROM OpeCon"))
+        Elige_Concurso(frm, "000001")
+        Assert.Equal("3,750.00", frm.lblSub.Text)
+        Clic(frm.grdCdx, 1)
+        Assert.Equal("100002 350.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
+        frm.Close()
+    End Sub
+
+    ' Issue 15 #1: una orden de dos renglones copiada al concurso sumaba el primero dos veces.
+    <Fact>
+    Public Sub Orden_de_dos_renglones_copiada_al_concurso_suma_ambos()
+        Ejecuta("INSERT INTO OpeOco (OpeOco_Cve, OpeOco_Num, OpeOco_Fec, OpeOco_Tca, OpeOco_Mon, OpeOco_Tiv, OpeOco_Sta, OpeOco_Sfa) VALUES (@p0, '00010', @p1, 1, '0', '1', '0', '0')", strAno & "000001", Today)
+        For Each strIns In {"100001", "100002"}
+            Ejecuta("INSERT INTO OpeMoc (OpeMoc_Cve, OpeMoc_Ins, OpeMoc_Can, OpeMoc_Uni, OpeMoc_Sur, OpeMoc_Iva, OpeMoc_Txt) VALUES (@p0, @p1, 10, 3, 0, 0, @p1)", strAno & "000001", strIns)
+        Next
+        Dim frm As New frmOrd_AltaConcursoIns
+        frm.Show()
+        EnDialogo(Of frmOrd_ConsultarOrdCom)(frm.MenuItem4, Sub(f) f.InsertarToolStripButton.PerformClick())
+        ' A precio de lista: 10 × 9 + 10 × 11 = 200.00; IVA 16 % = 32.00.
+        Assert.Equal("200.00 32.00", frm.lblSub.Text & " " & frm.txtIva.Text)
+        frm.Close()
+    End Sub
+
+    ' Issue 15 #1: la cotización tecleada de dos renglones sumaba y grababa el iva del primero dos veces.
+    <Fact>
+    Public Sub Cotizacion_de_dos_renglones_suma_y_graba_el_iva_de_ambos()
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
+        Dim frm = Cotizacion("1", "10")
+        For Each strRen In {"00001,10,8", "00002,10,12"}
+            Dim v = strRen.Split(","c)
+            frm.txtTipIns.Text = "1" : frm.txtIns.Text = v(0)
+            Captura(frm.txtCan, v(1))
+            Captura(frm.txtUni, v(2))
+        Next
+        ' 10 × 8 + 10 × 12 = 200.00; IVA 16 % = 32.00.
+        Assert.Equal("200.00 32.00", frm.lblSub.Text & " " & frm.txtIva.Text)
+        frm.GuardarToolStripButton.PerformClick()
+        frm.Close()
+        Assert.Equal({"32"}, Filas("SELECT OpeCot_Iva FROM OpeCot"))
+    End Sub
+
+    ' Issue 15 #2: tras "Cargar concurso" cada clic editaba el primer renglón.
+    <Fact>
+    Public Sub Cotizacion_cargada_del_concurso_elige_el_segundo_renglon()
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
+        For Each strIns In {"100001", "100002"}
+            Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva, OpeMco_Txt) VALUES (@p0, @p1, 10, 0, 0, @p1)", strAno & "000001", strIns)
+        Next
+        Dim frm = Cotizacion("1", "10")
+        frm.mnuCarConc.PerformClick()
+        Assert.Equal("200.00", frm.lblSub.Text)
+        Clic(frm.grdCdx, 1)
+        Assert.Equal("100002 11.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
+        frm.Close()
+    End Sub
+
+    ' Issue 15 #2: la cotización grabada, abierta de nuevo, mostraba la rejilla vacía y el primer clic cerraba el programa.
+    <Fact>
+    Public Sub Cotizacion_grabada_abierta_de_nuevo_elige_su_segundo_renglon()
+        Concurso_cotizado(strAno, "00010,8,12")
+        Dim frm = Cotizacion("1", "10")
+        Assert.Equal("200.00", frm.lblSub.Text)
+        Clic(frm.grdCdx, 1)
+        Assert.Equal("100002 12.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
+        frm.Close()
     End Sub
 End Class
