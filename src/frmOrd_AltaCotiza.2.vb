@@ -24,7 +24,7 @@ Partial Public Class frmOrd_AltaCotiza
             strClaveIns = davCdx(grdCdx.CurrentRowIndex).Item("aIns").ToString.Trim
             txtTipIns.Text = Mid(strClaveIns, 1, 1)
             txtIns.Text = Mid(strClaveIns, 2)
-            lblIns.Text = davCdx(grdCdx.CurrentRowIndex).Item("aDes").ToString.Trim
+            lblIns.Text = davCdx(grdCdx.CurrentRowIndex).Item("aTxt").ToString.Trim
             txtCan.Text = Format(CType(davCdx(grdCdx.CurrentRowIndex).Item("aCan"), Decimal), "##0.0000").ToString
             lblUni.Text = davCdx(grdCdx.CurrentRowIndex).Item("aUco").ToString.Trim
             txtUni.Enabled = True

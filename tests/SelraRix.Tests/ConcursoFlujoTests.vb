@@ -547,4 +547,18 @@ Public Class ConcursoFlujoTests
         Assert.Equal("100002 12.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
         frm.Close()
     End Sub
+
+    ' Issue 16 #2: el renglón de "Cargar concurso" lleva su texto en aTxt y el clic leía aDes: al cambiarlo se grababa sin texto.
+    <Fact>
+    Public Sub Renglon_del_concurso_cambiado_en_la_cotizacion_guarda_su_texto()
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
+        Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva, OpeMco_Txt) VALUES (@p0, '100001', 10, 0, 0, 'TORNILLO ESPECIAL')", strAno & "000001")
+        Dim frm = Cotizacion("1", "10")
+        frm.mnuCarConc.PerformClick()
+        Clic(frm.grdCdx, 0)
+        frm.txtUni.Text = "8" : frm.btnGrabar.PerformClick()
+        frm.GuardarToolStripButton.PerformClick()
+        frm.Close()
+        Assert.Equal({"100001 8 TORNILLO ESPECIAL"}, Filas("SELECT OpeMct_Ins, OpeMct_Uni, OpeMct_Txt FROM OpeMct"))
+    End Sub
 End Class
