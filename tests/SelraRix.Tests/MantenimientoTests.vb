@@ -84,36 +84,6 @@ Public Class MantenimientoTests
     End Sub
 
     <Fact>
-    Public Sub Renglon_agregado_al_modificar_la_orden_queda_por_surtir()
-        modSistema = "13" : modVecCom = StrDup(250, "0") : modVecFac = StrDup(250, "0") : modMesOpe = Format(Today, "MM")
-        Dim strCve As String = modAno & "000001"
-        Ejecuta("DELETE FROM OpeIva") : Ejecuta("INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por) VALUES ('1', 16)")
-        Ejecuta("DELETE FROM OpeIns") : Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100002', 'PERNO', 'PZA', '1')")
-        Ejecuta("DELETE FROM OpeCiu") : Ejecuta("INSERT INTO OpeCiu VALUES ('0001', 'MONTERREY', 'NUEVO LEON')")
-        Ejecuta("DELETE FROM OpePrv") : Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu) VALUES ('00010', 'ACEROS DEL NORTE', '0001')")
-        Ejecuta("INSERT INTO OpeOco VALUES (@p0,'00010',@p1,1,16,0,'0','1','0','__________',@p1,'0','001','0001')", strCve, Format(Today, "yyyyMMdd"))
-        Ejecuta("INSERT INTO OpeMoc (OpeMoc_Cve,OpeMoc_Ins,OpeMoc_Can,OpeMoc_Uni,OpeMoc_Sur,OpeMoc_Iva,OpeMoc_Txt) VALUES (@p0,'100002',4,50,4,0,'PERNO')", strCve)
-        Using avisos As New Avisos
-            Dim frm As New frmOrd_ManModOrdCom : frm.Show()
-            ' Consultar abre la lista de órdenes (modal); un timer trae la única con Insertar.
-            Dim tmr As New Timer With {.Interval = 100}
-            AddHandler tmr.Tick, Sub()
-                                     Dim frmCon = Application.OpenForms.OfType(Of frmOrd_ConsultarOrdCom)().FirstOrDefault()
-                                     If frmCon Is Nothing Then Exit Sub
-                                     tmr.Stop() : frmCon.InsertarToolStripButton.PerformClick()
-                                 End Sub
-            tmr.Start() : frm.ConsultarToolStripButton.PerformClick() : tmr.Dispose()
-            frm.txtTipIns.Text = "1" : frm.txtIns.Text = "00002" : frm.txtCan.Text = "8" : frm.txtUni.Text = "7"
-            Tecla(frm.txtCan, Keys.Enter)
-            frm.GuardarToolStripButton.PerformClick()
-            Assert.Equal("", avisos.Todos())
-            frm.Close()
-        End Using
-        ' Los 8 del renglón nuevo quedan por surtir (surtido 0, no NULL), como los cuenta Borrar (aSur < aCan).
-        Assert.Equal(1, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeMoc WHERE OpeMoc_Cve = '" & strCve & "' AND OpeMoc_Sur < OpeMoc_Can")))
-    End Sub
-
-    <Fact>
     Public Sub Borrar_concursos_sigue_el_clic_tras_un_filtro_sin_concursos()
         For Each strTabla In {"OpeCon", "OpeMco", "OpeIns"}
             Ejecuta("DELETE FROM " & strTabla)

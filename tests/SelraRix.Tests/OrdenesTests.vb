@@ -383,7 +383,8 @@ Public Class OrdenesTests
         Using dap As New SqlDataAdapter("SELECT * FROM vwMoc ORDER BY aCon", modstrcnnBDOpe)
             dap.Fill(dav.Table)
         End Using
-        Assert.Equal({"1:5", "3:7"}, dav.Cast(Of DataRowView).Select(Function(r) CDec(r("aCan")).ToString("0") & ":" & CDec(r("aUni")).ToString("0")).ToArray)
+        ' El renglón agregado queda por surtir: surtido 0, no NULL (Borrar cuenta aSur < aCan).
+        Assert.Equal({"1:5:0", "3:7:0"}, dav.Cast(Of DataRowView).Select(Function(r) CDec(r("aCan")).ToString("0") & ":" & CDec(r("aUni")).ToString("0") & ":" & Format(r("aSur"), "0")).ToArray)
         Assert.Equal("", avi.Todos())
         frm.Close()
     End Sub
