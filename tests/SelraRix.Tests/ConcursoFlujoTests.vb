@@ -470,7 +470,7 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"100002 5 TUERCA ESPECIAL"}, Filas("SELECT OpeMco_Ins, OpeMco_Can, OpeMco_Txt FROM OpeMco"))
     End Sub
 
-    ' Issue 15 #1: con dos renglones o más, el total contaba el primero una vez por renglón (y Mono
+    ' Con dos renglones o más, el total contaba el primero una vez por renglón (y Mono
     ' dejaba de seguir la rejilla al entrar el primer renglón, también al consultar el concurso).
     <Fact>
     Public Sub Concurso_de_dos_renglones_suma_ambos_y_al_consultarlo_se_elige_el_segundo()
@@ -489,7 +489,7 @@ Public Class ConcursoFlujoTests
         frm.Close()
     End Sub
 
-    ' Issue 15 #1: una orden de dos renglones copiada al concurso sumaba el primero dos veces.
+    ' Una orden de dos renglones copiada al concurso sumaba el primero dos veces.
     <Fact>
     Public Sub Orden_de_dos_renglones_copiada_al_concurso_suma_ambos()
         Ejecuta("INSERT INTO OpeOco (OpeOco_Cve, OpeOco_Num, OpeOco_Fec, OpeOco_Tca, OpeOco_Mon, OpeOco_Tiv, OpeOco_Sta, OpeOco_Sfa) VALUES (@p0, '00010', @p1, 1, '0', '1', '0', '0')", strAno & "000001", Today)
@@ -504,7 +504,7 @@ Public Class ConcursoFlujoTests
         frm.Close()
     End Sub
 
-    ' Issue 15 #1: la cotización tecleada de dos renglones sumaba y grababa el iva del primero dos veces.
+    ' La cotización tecleada de dos renglones sumaba y grababa el iva del primero dos veces.
     <Fact>
     Public Sub Cotizacion_de_dos_renglones_suma_y_graba_el_iva_de_ambos()
         Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
@@ -522,22 +522,26 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"32"}, Filas("SELECT OpeCot_Iva FROM OpeCot"))
     End Sub
 
-    ' Issue 15 #2: tras "Cargar concurso" cada clic editaba el primer renglón.
+    ' Tras "Cargar concurso" el total cuenta cada renglón, el clic elige el renglón pulsado y, cambiado, se
+    ' graba con su texto (aTxt).
     <Fact>
-    Public Sub Cotizacion_cargada_del_concurso_elige_el_segundo_renglon()
+    Public Sub Cotizacion_cargada_del_concurso_elige_y_graba_el_segundo_renglon()
         Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
         For Each strIns In {"100001", "100002"}
-            Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva, OpeMco_Txt) VALUES (@p0, @p1, 10, 0, 0, @p1)", strAno & "000001", strIns)
+            Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva, OpeMco_Txt) VALUES (@p0, @p1, 10, 0, 0, @p2)", strAno & "000001", strIns, "ESPECIAL " & strIns)
         Next
         Dim frm = Cotizacion("1", "10")
         frm.mnuCarConc.PerformClick()
         Assert.Equal("200.00", frm.lblSub.Text)
         Clic(frm.grdCdx, 1)
         Assert.Equal("100002 11.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
+        frm.txtUni.Text = "8" : frm.btnGrabar.PerformClick()
+        frm.GuardarToolStripButton.PerformClick()
         frm.Close()
+        Assert.Equal({"100002 8 ESPECIAL 100002"}, Filas("SELECT OpeMct_Ins, OpeMct_Uni, OpeMct_Txt FROM OpeMct WHERE OpeMct_Ins = '100002'"))
     End Sub
 
-    ' Issue 15 #2: la cotización grabada, abierta de nuevo, mostraba la rejilla vacía y el primer clic cerraba el programa.
+    ' La cotización grabada, abierta de nuevo, mostraba la rejilla vacía y el primer clic cerraba el programa.
     <Fact>
     Public Sub Cotizacion_grabada_abierta_de_nuevo_elige_su_segundo_renglon()
         Concurso_cotizado(strAno, "00010,8,12")
@@ -546,19 +550,5 @@ Public Class ConcursoFlujoTests
         Clic(frm.grdCdx, 1)
         Assert.Equal("100002 12.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
         frm.Close()
-    End Sub
-
-    ' Issue 16 #2: el renglón de "Cargar concurso" lleva su texto en aTxt y el clic leía aDes: al cambiarlo se grababa sin texto.
-    <Fact>
-    Public Sub Renglon_del_concurso_cambiado_en_la_cotizacion_guarda_su_texto()
-        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
-        Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva, OpeMco_Txt) VALUES (@p0, '100001', 10, 0, 0, 'TORNILLO ESPECIAL')", strAno & "000001")
-        Dim frm = Cotizacion("1", "10")
-        frm.mnuCarConc.PerformClick()
-        Clic(frm.grdCdx, 0)
-        frm.txtUni.Text = "8" : frm.btnGrabar.PerformClick()
-        frm.GuardarToolStripButton.PerformClick()
-        frm.Close()
-        Assert.Equal({"100001 8 TORNILLO ESPECIAL"}, Filas("SELECT OpeMct_Ins, OpeMct_Uni, OpeMct_Txt FROM OpeMct"))
     End Sub
 End Class
