@@ -388,6 +388,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         decExt = decCan * decUni
         If bolNuevoCdx = True Then
 
+            grdCdx.DataSource = Nothing ' en Mono, el primer renglón que aparece en la lista ligada deja la rejilla sin seguir CurrentRowIndex
             Try
                 Dim drv As DataRowView = davCdx.AddNew
                 drv.BeginEdit()
@@ -406,6 +407,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString())
             End Try
+            grdCdx.DataSource = davCdx
 
         Else
             ' Editing overwrites the current grid row but leaves aTiv and aSur unchanged.

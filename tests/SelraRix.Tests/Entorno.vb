@@ -56,4 +56,13 @@ Public Module Entorno
     Public Sub Tecla(ByVal ctl As Control, ByVal tecla As Keys)
         Evento(ctl, "OnKeyDown", New KeyEventArgs(tecla))
     End Sub
+
+    ''' <summary>Hace clic en el renglón de la rejilla de renglones (el manejador toma la posición del ratón).</summary>
+    Public Sub ClicRenglon(ByVal grd As DataGrid, ByVal intRen As Integer)
+        grd.CurrentRowIndex = intRen
+        Dim rec As Drawing.Rectangle = grd.GetCellBounds(intRen, 0)
+        Cursor.Position = grd.PointToScreen(New Drawing.Point(rec.X + 3, rec.Y + 3))
+        Application.DoEvents()
+        Evento(grd, "OnClick")
+    End Sub
 End Module

@@ -360,15 +360,27 @@ Public Class OrdenCompraTests
     <Fact>
     Public Sub Segundo_renglon_elegido_se_cambia()
         Dim frm = Orden("00010")
-        frm.grdCdx.CurrentRowIndex = 1
-        Dim rec As Drawing.Rectangle = frm.grdCdx.GetCellBounds(1, 0)
-        Cursor.Position = frm.grdCdx.PointToScreen(New Drawing.Point(rec.X + 3, rec.Y + 3))
-        Evento(frm.grdCdx, "OnClick")
+        ClicRenglon(frm.grdCdx, 1)
         Assert.Equal({"00002", "4.0000"}, {frm.txtIns.Text, frm.txtCan.Text})
         frm.txtCan.Text = "6"
         frm.btnGrabar.PerformClick()
         frm.GuardarToolStripButton.PerformClick()
         Assert.Equal({"100001 10 2.5 00010", "100002 6 1.25 00010"}, Lineas(strAno & "000001"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Orden_cargada_por_agrupacion_elige_el_segundo_renglon()
+        For Each strSql As String In {"DELETE FROM OpeGpo", "INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Desc) VALUES ('010', 'FERRETERIA')", "DELETE FROM OpeStk",
+                "INSERT INTO OpeStk (OpeStk_Gpo, OpeStk_Ins, OpeStk_Max) VALUES ('010', '100001', 5)", "INSERT INTO OpeStk (OpeStk_Gpo, OpeStk_Ins, OpeStk_Max) VALUES ('010', '100002', 7)"}
+            Entorno.Consulta(modstrcnnBDOpe, strSql)
+        Next
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001" : frm.chkMaxInv.Checked = True
+        EnDialogo(Of frmOrd_ConsultarAgrupaciones)(AddressOf frm.mnuConAgr.PerformClick, Sub(f) f.InsertarToolStripButton.PerformClick())
+        ClicRenglon(frm.grdCdx, 1)
+        Assert.Equal({"00002", "7.0000"}, {frm.txtIns.Text, frm.txtCan.Text})
         frm.Close()
     End Sub
 

@@ -292,15 +292,6 @@ Public Class OrdenesTests
         Return frm
     End Function
 
-    ''' <summary>Hace clic en el renglón de la rejilla de renglones (el manejador toma la posición del ratón).</summary>
-    Private Shared Sub ClicRenglon(ByVal grd As DataGrid, ByVal intRen As Integer)
-        grd.CurrentRowIndex = intRen
-        Dim rec As Drawing.Rectangle = grd.GetCellBounds(intRen, 0)
-        Cursor.Position = grd.PointToScreen(New Drawing.Point(rec.X + 3, rec.Y + 3))
-        Application.DoEvents()
-        Evento(grd, "OnClick")
-    End Sub
-
     <Fact>
     Public Sub Modificar_cambia_encabezado_y_renglon()
         Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100002", 4, 50, 0}, {"100002", 1, 5, 0})
