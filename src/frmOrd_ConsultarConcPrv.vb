@@ -590,7 +590,7 @@ Public Class frmOrd_ConsultarConcPrv
             If Not dasCdxIns Is Nothing Then
                 davCdxIns = New DataView
                 davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
-                grdCdx.DataSource = davCdxIns
+                grdCdx.DataSource = If(davCdxIns.Count > 0, davCdxIns, Nothing) ' vacía, sin ligar: en Mono la rejilla vacía ligada se cae al tomar el foco y al clic no da CurrentRowIndex -1
             End If
             Return
 
@@ -724,7 +724,7 @@ Public Class frmOrd_ConsultarConcPrv
 
     Private Sub Procesa_grid()
         Ejecuta_Filtro()
-        grdDoc.DataSource = davDoc
+        grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1 y, al llenarse, la rejilla deja de seguir los clics
         If grdDoc.CurrentRowIndex <> -1 Then
 
         End If

@@ -788,7 +788,7 @@ Public Class frmOrd_ManBorConc
             If Not dasCdxIns Is Nothing Then
                 davCdxIns = New DataView
                 davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
-                grdCdx.DataSource = davCdxIns
+                grdCdx.DataSource = If(davCdxIns.Count > 0, davCdxIns, Nothing) ' vacía, sin ligar: en Mono la rejilla vacía ligada se cae al tomar el foco y al clic no da CurrentRowIndex -1
             End If
 
         Catch ex As Exception
@@ -1107,7 +1107,7 @@ Public Class frmOrd_ManBorConc
 
         intReg = CInt(davCdxIns.Count.ToString)
 
-        grdCdx.CurrentRowIndex = 0
+        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' sin renglones la rejilla va sin ligar: en Mono moverla la atora y deja de seguir CurrentRowIndex
 
         decTotSub = 0
         For intI = 1 To intReg

@@ -391,6 +391,25 @@ Public Class ConcursoFlujoTests
         frm.Close()
     End Sub
 
+    ' Un concurso sin renglones, primero en la lista: su rejilla vacía cerraba el programa al tomar el foco (al
+    ' abrir) o al clic, él mostraba los totales del anterior y cada concurso sumaba su primer renglón una vez por renglón.
+    <Fact>
+    Public Sub Borrar_concursos_con_un_concurso_sin_renglones_da_los_totales_de_cada_uno()
+        For Each strFol In {"000001", "000002"}
+            Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Tca, OpeCon_Iva, OpeCon_Mon, OpeCon_Tiv, OpeCon_CotOpt) VALUES (@p0, @p1, 1, 0, '0', '1', 0)", strAno & strFol, Today)
+        Next
+        Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva) VALUES (@p0, '100001', 10, 3, 0)", strAno & "000002")
+        Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva) VALUES (@p0, '100002', 5, 20, 0)", strAno & "000002")
+        Dim frm = Borrar_concursos()
+        Evento(frm.grdCdx, "OnClick")
+        frm.grdDoc.CurrentRowIndex = 1 : Evento(frm.grdDoc, "OnClick")
+        ' 10 × 3 + 5 × 20 = 130.00
+        Assert.Equal("2 130.00", frm.lblReg.Text & " " & frm.lblSub.Text)
+        frm.grdDoc.CurrentRowIndex = 0 : Evento(frm.grdDoc, "OnClick")
+        Assert.Equal("0", frm.lblReg.Text)
+        frm.Close()
+    End Sub
+
     ' GAPS §9 #27: el menú abría Borrar concursos sin modRep, e Imprimir repetía el reporte anterior.
     <Fact>
     Public Sub Borrar_concursos_desde_el_menu_imprime_el_concurso()
@@ -442,6 +461,34 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"12:2", "13:2"}, lst)
         Assert.Equal({"00010", "00020"}, modDataView.Cast(Of DataRowView).Select(Function(r) r("aPrv").ToString.Trim).ToArray)
     End Sub
+
+    ' Un concurso sin proveedores aún, primero en la lista: su rejilla vacía cerraba el programa al tomar el foco
+    ' (al abrir) o al clic.
+    <Fact>
+    Public Sub Proveedores_en_concursos_con_el_primero_sin_proveedores_abre_y_sigue_el_clic()
+        Dos_concursos()
+        Ejecuta("DELETE FROM OpePco")
+        Dim frm As New frmOrd_ConsultarConcPrv
+        frm.Show()
+        Evento(frm.grdCdx, "OnClick")
+        Assert.Equal("000001", frm.txtFac.Text)
+        frm.Close()
+    End Sub
+
+    ' Un filtro de folio que vacía la lista, quitado: la lista no mostraba nada y un clic cerraba el programa.
+    <Fact>
+    Public Sub Proveedores_en_concursos_sigue_el_clic_tras_un_filtro_sin_concursos()
+        Dos_concursos()
+        Dim frm As New frmOrd_ConsultarConcPrv
+        frm.Show()
+        frm.txtFactura.Text = "9"
+        frm.txtFactura.Text = ""
+        frm.grdDoc.CurrentRowIndex = 1
+        Evento(frm.grdDoc, "OnClick")
+        Assert.Equal("000002", frm.txtFac.Text)
+        frm.Close()
+    End Sub
+
     <Fact>
     Public Sub Comparativo_imprime_la_tabla_y_la_grafica_del_insumo_elegido()
         Concurso_cotizado(strAno, "00010,8,12", "00020,9,11")
