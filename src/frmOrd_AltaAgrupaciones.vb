@@ -390,6 +390,8 @@ Public Class frmOrd_AltaAgrupaciones
 
     Private Sub Grabar_Stk()
         Try : decMax = CDec(txtMax.Text) : Catch ex As Exception : decMax = 0 : End Try
+        ' El grupo o el insumo pudieron teclearse sin salir del campo: se busca el renglón de los que están en pantalla.
+        Leer_Stk()
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()

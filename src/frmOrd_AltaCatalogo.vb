@@ -39,6 +39,7 @@ Public MustInherit Class frmOrd_AltaCatalogo
     Private darCat As SqlDataReader
     Private strDatos As String
     Private cmdDatos As New SqlCommand
+    Private bolRevisando As Boolean
 
     Protected Sub New()
         Me.components = New System.ComponentModel.Container
@@ -125,7 +126,8 @@ Public MustInherit Class frmOrd_AltaCatalogo
     End Sub
 
     Private Sub txtClave_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtClave.LostFocus
-        Salir_Clave()
+        ' El foco que pone una revisión de Guardar no busca la clave: lo tecleado se queda en pantalla.
+        If bolRevisando = False Then Salir_Clave()
     End Sub
 
     Protected Overridable Sub Salir_Clave()
@@ -162,7 +164,10 @@ Public MustInherit Class frmOrd_AltaCatalogo
     End Sub
 
     Private Sub GuardarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuardarToolStripButton.Click
-        If ValidaCampos() = False Then Exit Sub
+        bolRevisando = True
+        Dim bolValido As Boolean = ValidaCampos()
+        bolRevisando = False
+        If bolValido = False Then Exit Sub
         Grabar_Datos()
         Inicializar_camposTxt()
         Campo_inicial().Focus()

@@ -217,6 +217,8 @@ Public Class frmOrd_AltaInsMp
                 Return False
         End Select
         If MyBase.ValidaCampos() = False Then Return False
+        ' El grupo o la selección pudieron teclearse sin salir del campo: se rellenan como al salir de ellos.
+        txtGpoSel_LostFocus(txtGpo, EventArgs.Empty) : txtGpoSel_LostFocus(txtSel, EventArgs.Empty)
         If Len(txtTabIva.Text) = 0 Then txtTabIva.Text = "1"
         Leer_Iva()
         If bolExisteIva = False Then

@@ -191,6 +191,8 @@ Public Class frmOrd_AltaProv
 
     Protected Overrides Function ValidaCampos() As Boolean
         If MyBase.ValidaCampos() = False Then Return False
+        ' La ciudad pudo teclearse sin salir del campo: se rellena con ceros como al salir de él.
+        If Len(txtCiu.Text.Trim) > 0 Then txtCiu.Text = StrDup(4 - Len(txtCiu.Text.Trim), "0") & txtCiu.Text.Trim
         Leer_Ciudad()
         If bolExisteCiu = False Then
             Beep()

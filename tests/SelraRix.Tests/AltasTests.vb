@@ -313,4 +313,42 @@ Public Class AltasTests
         Assert.Equal("Cloro", CStr(Renglon("SELECT * FROM OpeIns WHERE OpeIns_Cve = @Cve", "300007")(1)).Trim)
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub Guardar_toma_los_campos_tecleados_sin_salir_de_ellos()
+        ' Agrupaciones: con el 100015 cargado se teclean el máximo y el insumo 00016: Guardar da de alta el 100016.
+        Ejecuta("INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Desc) VALUES ('040', 'Ferretería')")
+        Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des) VALUES ('100015', 'Clavo')")
+        Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des) VALUES ('100016', 'Tornillo')")
+        Ejecuta("INSERT INTO OpeStk (OpeStk_Gpo, OpeStk_Ins, OpeStk_Max) VALUES ('040', '100015', 10)")
+        Dim frmA As New frmOrd_AltaAgrupaciones : frmA.Show()
+        frmA.txtGpo.Text = "040" : Salir(frmA.txtGpo)
+        frmA.txtTipIns.Text = "1" : frmA.txtIns.Text = "00015" : Salir(frmA.txtIns)
+        frmA.txtMax.Text = "75" : frmA.txtIns.Text = "00016" : frmA.GuardarToolStripButton.PerformClick()
+        Assert.Equal(10D, CDec(Consulta(modstrcnnBDOpe, "SELECT OpeStk_Max FROM OpeStk WHERE OpeStk_Gpo = '040' AND OpeStk_Ins = '100015'")))
+        Assert.Equal(75D, CDec(Consulta(modstrcnnBDOpe, "SELECT OpeStk_Max FROM OpeStk WHERE OpeStk_Gpo = '040' AND OpeStk_Ins = '100016'")))
+        frmA.Close()
+
+        ' Insumos: Guardar con el foco en la clave, rechazado por la tabla de iva 9, deja en pantalla lo tecleado.
+        Tabla_Iva("1", "16")
+        Dim frmI As New frmOrd_AltaInsMp : frmI.Show()
+        frmI.txtTipIns.Text = "3" : frmI.txtDes.Text = "Pija" : frmI.txtTabIva.Text = "9"
+        frmI.txtIns.Text = "41" : frmI.txtIns.Focus() : frmI.GuardarToolStripButton.PerformClick()
+        Assert.Equal("No existe la tabla de iva", frmI.ErrorProv.GetError(frmI.txtTabIva))
+        Assert.Equal("Pija", frmI.txtDes.Text) : Assert.Equal("9", frmI.txtTabIva.Text)
+        ' El grupo y la selección tecleados al último se graban con sus ceros.
+        frmI.txtTabIva.Text = "1" : frmI.txtGpo.Text = "40" : frmI.txtSel.Text = "5" : frmI.GuardarToolStripButton.PerformClick()
+        Dim v = Renglon("SELECT * FROM OpeIns WHERE OpeIns_Cve = @Cve", "300041")
+        Assert.Equal("040", CStr(v(3)).Trim) : Assert.Equal("005", CStr(v(5)).Trim)
+        frmI.Close()
+
+        ' Proveedores: la ciudad 14 tecleada sin salir del campo es la 0014.
+        Ejecuta("INSERT INTO OpeCiu (OpeCiu_Cve, OpeCiu_Ciu) VALUES ('0014', 'Navojoa')")
+        Dim frmP As New frmOrd_AltaProv : frmP.Show()
+        frmP.txtPrv.Text = "306" : Salir(frmP.txtPrv)
+        frmP.txtNom.Text = "Herrajes del Valle" : frmP.txtCiu.Text = "14" : frmP.GuardarToolStripButton.PerformClick()
+        Assert.Equal("", frmP.ErrorProv.GetError(frmP.txtCiu))
+        Assert.Equal("0014", CStr(Renglon("SELECT * FROM OpePrv WHERE OpePrv_Cve = @Cve", "00306")(5)).Trim)
+        frmP.Close()
+    End Sub
 End Class
