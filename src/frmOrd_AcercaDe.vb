@@ -46,7 +46,7 @@ Public Class frmOrd_AcercaDe
 
     Private Sub frmOrd_AcercaDe_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblSistema.Text = "Sistema Ordenes de Compra (" & modSistema & ")"
-        lblVersion.Text = "Versión: " & modVersionSoftware & "   " & Application.ProductVersion
+        lblVersion.Text = "Versión: " & modVersionSoftware & "   " & Application.ProductVersion.Split("+"c)(0)
         lblEmpresa.Text = "Empresa: " & modNombreEmpresa
         lblLicencia.Text = "Licencia: " & modClaveLicencia
     End Sub

@@ -217,4 +217,14 @@ Public Class ArranqueTests
         Assert.Equal(0, mCerSes)
         Assert.False(frm.Visible)
     End Sub
+
+    <Fact>
+    Public Sub Acerca_de_muestra_el_numero_de_version()
+        ' La versión del producto lleva tras "+" el commit: la etiqueta muestra el número y cabe en ella.
+        Dim frm As New frmOrd_AcercaDe : frm.Show()
+        Dim lbl As Label = frm.lblVersion
+        Assert.Contains(Application.ProductVersion.Split("+"c)(0), lbl.Text)
+        Assert.True(lbl.GetPreferredSize(New Drawing.Size(lbl.Width, 0)).Height <= lbl.Height, "versión cortada: " & lbl.Text)
+        frm.Close()
+    End Sub
 End Class
