@@ -1119,14 +1119,12 @@ Public Class frmOrd_ManBorConc
 
         lblReg.Text = davCdxIns.Count.ToString
 
-        If davCdxIns.Count > 0 Then
-            lblSub.Text = Format(decTotSub, "#,##0.00").ToString
-            decTotTot = decTotSub + decTotIva
-            decTotTot = Math.Round(decTotTot, 2)
-            lblTot.Text = Format(decTotTot, "#,##0.00").ToString
+        lblSub.Text = Format(decTotSub, "#,##0.00").ToString
+        decTotTot = decTotSub + decTotIva
+        decTotTot = Math.Round(decTotTot, 2)
+        lblTot.Text = Format(decTotTot, "#,##0.00").ToString
 
-            grdCdx.CurrentRowIndex = intReg - 1
-        End If
+        If davCdxIns.Count > 0 Then grdCdx.CurrentRowIndex = intReg - 1
 
         claImpTxt.Clase_DblImporte = decTotTot
         claImpTxt.Clase_StrImporte = ""

@@ -392,7 +392,7 @@ Public Class ConcursoFlujoTests
     End Sub
 
     ' Un concurso sin renglones, primero en la lista: su rejilla vacía cerraba el programa al tomar el foco (al
-    ' abrir) o al clic, él mostraba los totales del anterior y cada concurso sumaba su primer renglón una vez por renglón.
+    ' abrir) o al clic, él mostraba los totales del anterior (subtotal y total aun en .NET) y cada concurso sumaba su primer renglón una vez por renglón.
     <Fact>
     Public Sub Borrar_concursos_con_un_concurso_sin_renglones_da_los_totales_de_cada_uno()
         For Each strFol In {"000001", "000002"}
@@ -406,7 +406,7 @@ Public Class ConcursoFlujoTests
         ' 10 × 3 + 5 × 20 = 130.00
         Assert.Equal("2 130.00", frm.lblReg.Text & " " & frm.lblSub.Text)
         frm.grdDoc.CurrentRowIndex = 0 : Evento(frm.grdDoc, "OnClick")
-        Assert.Equal("0", frm.lblReg.Text)
+        Assert.Equal("0 0.00", frm.lblReg.Text & " " & frm.lblSub.Text)
         frm.Close()
     End Sub
 
@@ -463,24 +463,16 @@ Public Class ConcursoFlujoTests
     End Sub
 
     ' Un concurso sin proveedores aún, primero en la lista: su rejilla vacía cerraba el programa al tomar el foco
-    ' (al abrir) o al clic.
+    ' (al abrir) o al clic. Un filtro de folio que vacía la lista, quitado: la lista no mostraba nada y un clic
+    ' cerraba el programa.
     <Fact>
-    Public Sub Proveedores_en_concursos_con_el_primero_sin_proveedores_abre_y_sigue_el_clic()
+    Public Sub Proveedores_en_concursos_sin_proveedores_y_tras_un_filtro_sin_concursos_sigue_el_clic()
         Dos_concursos()
         Ejecuta("DELETE FROM OpePco")
         Dim frm As New frmOrd_ConsultarConcPrv
         frm.Show()
         Evento(frm.grdCdx, "OnClick")
         Assert.Equal("000001", frm.txtFac.Text)
-        frm.Close()
-    End Sub
-
-    ' Un filtro de folio que vacía la lista, quitado: la lista no mostraba nada y un clic cerraba el programa.
-    <Fact>
-    Public Sub Proveedores_en_concursos_sigue_el_clic_tras_un_filtro_sin_concursos()
-        Dos_concursos()
-        Dim frm As New frmOrd_ConsultarConcPrv
-        frm.Show()
         frm.txtFactura.Text = "9"
         frm.txtFactura.Text = ""
         frm.grdDoc.CurrentRowIndex = 1
