@@ -112,6 +112,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 decSur = decSur / decFem
             End If
 
+            Definir_DecIvaIns()
             Registra_EnGrid()
         Next
 

@@ -370,6 +370,17 @@ Partial Public Class frmOrd_OrdenesDeCompra
 
         Try
 
+            If lblTitOc.Text = "Pedido" Then
+                ' Un presupuesto cargado es un renglón de OpePre (vwPre): se marca ahí, no en OpeOco.
+                cnnBDOpe.ConnectionString = modstrcnnBDOpe
+                cnnBDOpe.Open()
+                cmdDatos = New SqlCommand("UPDATE OpePre SET OpePre_Sfa = @Sfa WHERE OpePre_Cve = @Cve", cnnBDOpe)
+                cmdDatos.Parameters.AddWithValue("@Sfa", "0")
+                cmdDatos.Parameters.AddWithValue("@Cve", modClave)
+                cmdDatos.ExecuteNonQuery()
+                Exit Sub
+            End If
+
             strOc = "UPDATE OpeOco SET " +
                     "OpeOco_Sfa = " + PreparaStr("0") +
                     " WHERE OpeOco_Cve = " + PreparaStr(modClave)
@@ -383,6 +394,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             dapOc.Dispose()
+            cnnBDOpe.Close()
         End Try
 
     End Sub

@@ -421,6 +421,20 @@ Public Class OrdenCompraTests
                                                                                                                    End Sub)
         Assert.Equal("000002", frm.lblOc.Text)
         Assert.Equal({"100002"}, CType(frm.grdCdx.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("aIns").ToString.Trim).ToArray)
+        ' Grabado, el presupuesto queda surtido en OpePre y no toca la requisición autorizada de la misma clave;
+        ' los renglones cargados del presupuesto y luego de esa requisición llevan su IVA (16 %).
+        Ejecuta("INSERT INTO OpeOco (OpeOco_Cve, OpeOco_Num, OpeOco_Fec, OpeOco_Sta, OpeOco_Sfa, OpeOco_Alm) VALUES (@p0, '99001', @p1, '0', '1', '001')", strAno & "000002", Today)
+        Ejecuta("INSERT INTO OpeMoc (OpeMoc_Cve, OpeMoc_Ins, OpeMoc_Can, OpeMoc_Uni, OpeMoc_Sur, OpeMoc_Iva, OpeMoc_Txt) VALUES (@p0, '100001', 2, 10, 0, 3.2, 'TORNILLO')", strAno & "000002")
+        Entorno.Consulta(modstrcnnBDOpe, "UPDATE OpeFol SET OpeFol_Oco = 2")
+        frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001"
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal({"0", "1"}, {CStr(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpePre_Sfa FROM OpePre WHERE OpePre_Cve = '" & strAno & "000002'")), Oco("OpeOco_Sfa", strAno & "000002")})
+        frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001"
+        EnDialogo(Of frmOrd_ConsultarOrdCom)(AddressOf frm.ConsultarRequisicionesToolStripMenuItem.PerformClick, Sub(f) f.InsertarToolStripButton.PerformClick())
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal("0", Oco("OpeOco_Sfa", strAno & "000002"))
+        Assert.Equal({"8", "3.2"}, {strAno & "000003", strAno & "000004"}.Select(Function(c) CDec(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeMoc_Iva FROM OpeMoc WHERE OpeMoc_Cve = '" & c & "'")).ToString("0.##")).ToArray)
+        Assert.Equal("", avi.Todos())
         frm.Close()
     End Sub
 End Class
