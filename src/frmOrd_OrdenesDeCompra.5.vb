@@ -314,7 +314,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
 
         Grabar_Doc()
 
-        If Mid(modVecFac, 91, 1) = "1" Then
+        If Mid(modVecFac, 91, 1) = "1" And bolImp = False Then
 
             Crear_DocCsv() 'csv
 

@@ -172,12 +172,14 @@ Public Class OrdenCompraTests
 
     <Fact>
     Public Sub Exhibir_imprime_no_registrado_y_no_deja_la_orden()
+        Mid(modVecFac, 91, 1) = "1" ' CSV por correo al grabar: sólo la orden registrada
         Dim frm = Orden("00010")
         Assert.Equal("ORDEN DE COMPRA 20", Imprime(frm.Imprimir2ToolStripButton))
         Assert.Equal("NO REGISTRADO", modMsgTra)
         Assert.Equal({"100001", "100002"}, modDataView.Cast(Of DataRowView).Select(Function(r) r("aIns").ToString.Trim).ToArray)
         Assert.Equal(strAno & "100001", modDataView(0)("aCve").ToString)
         Assert.Equal(0, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeOco")) + CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeMoc")))
+        Assert.Equal(0, CInt(Entorno.Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeEnv")))
         frm.Close()
     End Sub
 
