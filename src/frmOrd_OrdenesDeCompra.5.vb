@@ -356,7 +356,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
 
         End If
 
-        If lblOc.Text <> "" Then
+        If lblOc.Text <> "" And bolImp = False Then
             Actualizar_StatusFac2()
         End If
 

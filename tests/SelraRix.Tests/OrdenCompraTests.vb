@@ -433,6 +433,10 @@ Public Class OrdenCompraTests
         Assert.Equal({"0", "1"}, {CStr(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpePre_Sfa FROM OpePre WHERE OpePre_Cve = '" & strAno & "000002'")), Oco("OpeOco_Sfa", strAno & "000002")})
         frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001"
         EnDialogo(Of frmOrd_ConsultarOrdCom)(AddressOf frm.ConsultarRequisicionesToolStripMenuItem.PerformClick, Sub(f) f.InsertarToolStripButton.PerformClick())
+        Imprime(frm.Imprimir2ToolStripButton)
+        Assert.Equal("1", Oco("OpeOco_Sfa", strAno & "000002")) ' la vista previa (Exhibir) no surte la requisición
+        frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001"
+        EnDialogo(Of frmOrd_ConsultarOrdCom)(AddressOf frm.ConsultarRequisicionesToolStripMenuItem.PerformClick, Sub(f) f.InsertarToolStripButton.PerformClick())
         frm.GuardarToolStripButton.PerformClick()
         Assert.Equal("0", Oco("OpeOco_Sfa", strAno & "000002"))
         Assert.Equal({"8", "3.2"}, {strAno & "000003", strAno & "000004"}.Select(Function(c) CDec(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeMoc_Iva FROM OpeMoc WHERE OpeMoc_Cve = '" & c & "'")).ToString("0.##")).ToArray)
