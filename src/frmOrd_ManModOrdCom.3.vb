@@ -114,8 +114,9 @@ Partial Public Class frmOrd_ManModOrdCom
     End Sub
     Private Sub btnBorrar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBorrar.Click
         ' Every statement after Then runs only when a row is selected. The row is deleted before
-        ' the totals so they exclude it.
-        If grdCdx.CurrentRowIndex <> -1 Then davCdx.Delete(grdCdx.CurrentRowIndex) : Calcula_total() : Calcula_TotalExt() : btnBorrar.Visible = False : btnGrabar.Visible = False : Inicializar_Insumo() : ActivarInactivar_Grabar(True) : txtTipIns.Focus()
+        ' the totals so they exclude it, and the grid is bound again: on Mono the grid whose last row
+        ' is deleted throws IndexOutOfRange and then ignores CurrentRowIndex.
+        If grdCdx.CurrentRowIndex <> -1 Then davCdx.Delete(grdCdx.CurrentRowIndex) : grdCdx.DataSource = Nothing : grdCdx.DataSource = davCdx : Calcula_total() : Calcula_TotalExt() : btnBorrar.Visible = False : btnGrabar.Visible = False : Inicializar_Insumo() : ActivarInactivar_Grabar(True) : txtTipIns.Focus()
 
         bolNuevoCdx = True
     End Sub

@@ -396,7 +396,7 @@ Partial Public Class frmOrd_ManModOrdCom
         intReg = davCdx.Count.ToString
 
 
-        grdCdx.CurrentRowIndex = 0
+        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' on Mono, with no rows, this throws IndexOutOfRange
 
         decTotSub = 0
         decTotIva = 0

@@ -171,7 +171,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
     End Sub
     Private Sub Calcula_total()
         intReg = davCdx.Count.ToString
-        grdCdx.CurrentRowIndex = 0
+        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' en Mono, con la lista vacía, lanza IndexOutOfRange
         decTotSub = 0
         decTotIva = 0
         For intI = 1 To intReg Step 1

@@ -489,6 +489,23 @@ Public Class ConcursoFlujoTests
         frm.Close()
     End Sub
 
+    ' Borrar el último renglón: Mono lanzaba IndexOutOfRange al volver la rejilla al renglón 0 y luego
+    ' ya no la seguía (totales viejos, el clic elegía el primer renglón).
+    <Fact>
+    Public Sub Concurso_borra_su_ultimo_renglon_y_suma_los_que_quedan()
+        Dim frm As New frmOrd_AltaConcursoIns
+        frm.Show()
+        Renglon(frm, "100001", "100", "2.50")
+        Renglon(frm, "100002", "10", "350")
+        Renglon(frm, "100001", "2", "5")
+        Clic(frm.grdCdx, 2)
+        frm.btnBorrar.PerformClick()
+        Assert.Equal("2 3,750.00 600.00", frm.lblReg.Text & " " & frm.lblSub.Text & " " & frm.txtIva.Text)
+        Clic(frm.grdCdx, 1)
+        Assert.Equal("100002 350.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
+        frm.Close()
+    End Sub
+
     ' Una orden de dos renglones copiada al concurso sumaba el primero dos veces.
     <Fact>
     Public Sub Orden_de_dos_renglones_copiada_al_concurso_suma_ambos()
@@ -520,6 +537,25 @@ Public Class ConcursoFlujoTests
         frm.GuardarToolStripButton.PerformClick()
         frm.Close()
         Assert.Equal({"32"}, Filas("SELECT OpeCot_Iva FROM OpeCot"))
+    End Sub
+
+    ' Borrar el último renglón de la cotización: Mono lanzaba IndexOutOfRange y luego ya no seguía la rejilla.
+    <Fact>
+    Public Sub Cotizacion_borra_su_ultimo_renglon_y_suma_los_que_quedan()
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
+        Dim frm = Cotizacion("1", "10")
+        For Each strRen In {"00001,10,8", "00002,10,12", "00001,2,5"}
+            Dim v = strRen.Split(","c)
+            frm.txtTipIns.Text = "1" : frm.txtIns.Text = v(0)
+            Captura(frm.txtCan, v(1))
+            Captura(frm.txtUni, v(2))
+        Next
+        Clic(frm.grdCdx, 2)
+        frm.btnBorrar.PerformClick()
+        Assert.Equal("2 200.00 32.00", frm.lblReg.Text & " " & frm.lblSub.Text & " " & frm.txtIva.Text)
+        Clic(frm.grdCdx, 1)
+        Assert.Equal("100002 12.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
+        frm.Close()
     End Sub
 
     ' Tras "Cargar concurso" el total cuenta cada renglón, el clic elige el renglón pulsado y, cambiado, se

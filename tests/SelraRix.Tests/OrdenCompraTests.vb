@@ -369,6 +369,27 @@ Public Class OrdenCompraTests
         frm.Close()
     End Sub
 
+    ' Borrar el último renglón: Mono lanzaba IndexOutOfRange al volver la rejilla al renglón 0 y luego
+    ' ya no la seguía (totales viejos, el clic cargaba el primer renglón); borrado el único, lanzaba
+    ' con la rejilla vacía.
+    <Fact>
+    Public Sub Ultimo_renglon_borrado_deja_totales_y_clic_al_dia()
+        Entorno.Consulta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100003', 'ARANDELA', 'PZA', '1')")
+        Dim frm = Orden("00010")
+        Linea(frm, "00003", "2", "5")
+        ClicRenglon(frm.grdCdx, 2)
+        frm.btnBorrar.PerformClick()
+        Assert.Equal({"2", "30.00", "34.80"}, {frm.lblReg.Text, frm.lblSub.Text, frm.lblTot.Text})
+        ClicRenglon(frm.grdCdx, 1)
+        Assert.Equal({"00002", "4.0000"}, {frm.txtIns.Text, frm.txtCan.Text})
+        frm.btnBorrar.PerformClick()
+        ClicRenglon(frm.grdCdx, 0)
+        frm.btnBorrar.PerformClick()
+        Assert.Equal("0", frm.lblReg.Text)
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
     <Fact>
     Public Sub Orden_cargada_por_agrupacion_elige_el_segundo_renglon()
         For Each strSql As String In {"DELETE FROM OpeGpo", "INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Desc) VALUES ('010', 'FERRETERIA')", "DELETE FROM OpeStk",

@@ -380,6 +380,28 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
+    ' Borrar el último renglón: Mono lanzaba IndexOutOfRange al volver la rejilla al renglón 0 y luego
+    ' ya no la seguía (los totales, y el iva que se graba, contaban el primero una vez por renglón);
+    ' borrado el único, lanzaba con la rejilla vacía.
+    <Fact>
+    Public Sub Modificar_borra_el_ultimo_renglon_hasta_vaciar_la_orden()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100002", 4, 50, 0}, {"100002", 1, 5, 0}, {"100001", 3, 10, 0})
+        Dim frm = Modificar(strAno & "000001")
+        Evento(frm.txtTabIva, "OnLostFocus") ' lee la tasa de la tabla 1 (16 %)
+        ClicRenglon(frm.grdCdx, 2)
+        frm.btnBorrar.PerformClick()
+        ' 4 × 50 + 1 × 5 = 205.00; IVA 16 % = 32.80.
+        Assert.Equal({"2", "205.00", "32.80"}, {frm.lblReg.Text, frm.lblSub.Text, frm.txtIva.Text})
+        ClicRenglon(frm.grdCdx, 1)
+        Assert.Equal("1.0000", frm.txtCan.Text)
+        frm.btnBorrar.PerformClick()
+        ClicRenglon(frm.grdCdx, 0)
+        frm.btnBorrar.PerformClick()
+        Assert.Equal("0", frm.lblReg.Text)
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
     <Fact>
     Public Sub Consultar_filtro_que_vacia_la_lista()
         Consultar().Close() ' sin órdenes, la lista abre vacía sin error
