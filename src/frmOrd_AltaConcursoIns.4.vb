@@ -92,7 +92,7 @@ Partial Public Class frmOrd_AltaConcursoIns
         ' is still set True, so the next entry adds a line.
         If grdCdx.CurrentRowIndex <> -1 Then
             davCdx.Delete(grdCdx.CurrentRowIndex)
-            grdCdx.DataSource = Nothing : grdCdx.DataSource = davCdx ' Bound again: on Mono the grid whose last row is deleted throws IndexOutOfRange and then ignores CurrentRowIndex.
+            grdCdx.DataSource = Nothing : grdCdx.DataSource = davCdx ' en Mono, la rejilla ligada a la que se le borra su último renglón lanza IndexOutOfRange y deja de seguir CurrentRowIndex
             Call Calcula_total() : Call Calcula_TotalExt()
             btnBorrar.Visible = False : btnGrabar.Visible = False
             Call Inicializar_Insumo() : ActivarInactivar_Grabar(True) : Me.txtTipIns.Focus()

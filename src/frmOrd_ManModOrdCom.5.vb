@@ -396,7 +396,7 @@ Partial Public Class frmOrd_ManModOrdCom
         intReg = davCdx.Count.ToString
 
 
-        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' on Mono, with no rows, this throws IndexOutOfRange
+        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' en Mono, con la lista vacía, lanza IndexOutOfRange
 
         decTotSub = 0
         decTotIva = 0
