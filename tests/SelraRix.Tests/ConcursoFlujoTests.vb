@@ -510,28 +510,10 @@ Public Class ConcursoFlujoTests
     End Sub
 
     ' Con dos renglones o más, el total contaba el primero una vez por renglón (y Mono
-    ' dejaba de seguir la rejilla al entrar el primer renglón, también al consultar el concurso).
+    ' dejaba de seguir la rejilla al entrar el primer renglón, también al consultar el concurso); borrado el
+    ' último renglón, Mono lanzaba IndexOutOfRange al volver la rejilla al renglón 0 y luego ya no la seguía.
     <Fact>
-    Public Sub Concurso_de_dos_renglones_suma_ambos_y_al_consultarlo_se_elige_el_segundo()
-        Dim frm As New frmOrd_AltaConcursoIns
-        frm.Show()
-        Renglon(frm, "100001", "100", "2.50")
-        Renglon(frm, "100002", "10", "350")
-        ' 100 × 2.50 + 10 × 350 = 3,750.00; IVA 16 % = 600.00.
-        Assert.Equal("3,750.00 600.00", frm.lblSub.Text & " " & frm.txtIva.Text)
-        frm.GuardarToolStripButton.PerformClick()
-        Assert.Equal({"600"}, Filas("SELECT OpeCon_Iva FROM OpeCon"))
-        Elige_Concurso(frm, "000001")
-        Assert.Equal("3,750.00", frm.lblSub.Text)
-        Clic(frm.grdCdx, 1)
-        Assert.Equal("100002 350.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
-        frm.Close()
-    End Sub
-
-    ' Borrar el último renglón: Mono lanzaba IndexOutOfRange al volver la rejilla al renglón 0 y luego
-    ' ya no la seguía (totales viejos, el clic elegía el primer renglón).
-    <Fact>
-    Public Sub Concurso_borra_su_ultimo_renglon_y_suma_los_que_quedan()
+    Public Sub Concurso_de_tres_renglones_borra_el_ultimo_suma_los_otros_y_al_consultarlo_se_elige_el_segundo()
         Dim frm As New frmOrd_AltaConcursoIns
         frm.Show()
         Renglon(frm, "100001", "100", "2.50")
@@ -539,7 +521,14 @@ Public Class ConcursoFlujoTests
         Renglon(frm, "100001", "2", "5")
         Clic(frm.grdCdx, 2)
         frm.btnBorrar.PerformClick()
+        ' 100 × 2.50 + 10 × 350 = 3,750.00; IVA 16 % = 600.00.
         Assert.Equal("2 3,750.00 600.00", frm.lblReg.Text & " " & frm.lblSub.Text & " " & frm.txtIva.Text)
+        Clic(frm.grdCdx, 1)
+        Assert.Equal("100002 350.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal({"600"}, Filas("SELECT OpeCon_Iva FROM OpeCon"))
+        Elige_Concurso(frm, "000001")
+        Assert.Equal("3,750.00", frm.lblSub.Text)
         Clic(frm.grdCdx, 1)
         Assert.Equal("100002 350.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
         frm.Close()
@@ -560,27 +549,10 @@ Public Class ConcursoFlujoTests
         frm.Close()
     End Sub
 
-    ' La cotización tecleada de dos renglones sumaba y grababa el iva del primero dos veces.
+    ' La cotización tecleada de dos renglones sumaba y grababa el iva del primero dos veces; borrado el último
+    ' renglón, Mono lanzaba IndexOutOfRange y luego ya no seguía la rejilla.
     <Fact>
-    Public Sub Cotizacion_de_dos_renglones_suma_y_graba_el_iva_de_ambos()
-        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
-        Dim frm = Cotizacion("1", "10")
-        For Each strRen In {"00001,10,8", "00002,10,12"}
-            Dim v = strRen.Split(","c)
-            frm.txtTipIns.Text = "1" : frm.txtIns.Text = v(0)
-            Captura(frm.txtCan, v(1))
-            Captura(frm.txtUni, v(2))
-        Next
-        ' 10 × 8 + 10 × 12 = 200.00; IVA 16 % = 32.00.
-        Assert.Equal("200.00 32.00", frm.lblSub.Text & " " & frm.txtIva.Text)
-        frm.GuardarToolStripButton.PerformClick()
-        frm.Close()
-        Assert.Equal({"32"}, Filas("SELECT OpeCot_Iva FROM OpeCot"))
-    End Sub
-
-    ' Borrar el último renglón de la cotización: Mono lanzaba IndexOutOfRange y luego ya no seguía la rejilla.
-    <Fact>
-    Public Sub Cotizacion_borra_su_ultimo_renglon_y_suma_los_que_quedan()
+    Public Sub Cotizacion_de_tres_renglones_borra_el_ultimo_suma_y_graba_el_iva_de_los_otros()
         Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
         Dim frm = Cotizacion("1", "10")
         For Each strRen In {"00001,10,8", "00002,10,12", "00001,2,5"}
@@ -591,10 +563,13 @@ Public Class ConcursoFlujoTests
         Next
         Clic(frm.grdCdx, 2)
         frm.btnBorrar.PerformClick()
+        ' 10 × 8 + 10 × 12 = 200.00; IVA 16 % = 32.00.
         Assert.Equal("2 200.00 32.00", frm.lblReg.Text & " " & frm.lblSub.Text & " " & frm.txtIva.Text)
         Clic(frm.grdCdx, 1)
         Assert.Equal("100002 12.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
+        frm.GuardarToolStripButton.PerformClick()
         frm.Close()
+        Assert.Equal({"32"}, Filas("SELECT OpeCot_Iva FROM OpeCot"))
     End Sub
 
     ' Tras "Cargar concurso" el total cuenta cada renglón, el clic elige el renglón pulsado y, cambiado, se
