@@ -27,7 +27,10 @@ export SELRARIX_CORREO_DIR=$(mktemp -u /tmp/selrarix-correo.XXXXXX)
 dotnet build -nologo -v q stubs/Norretix/Norretix.vbproj || exit 1
 dotnet stubs/Norretix/bin/Debug/net10.0/Norretix.dll --port 14380 & pids+=($!)
 # --- end of stand-ins ---
-runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
+# The runner, copied beside the tests with their configuration (the Norretix endpoint of App.config),
+# runs them in its own app domain: Mono could hang unloading a test domain (its timer thread aborted).
+bin=tests/SelraRix.Tests/bin/Debug/net48
+cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$bin"/ && cp "$bin/SelraRix.Tests.dll.config" "$bin/xunit.console.exe.config"
 # Each test class runs in a Mono process of its own: the screens share Module1's globals and
 # Mono's WinForms state within a process. Arguments (e.g. -method X) go to the runner.
 log=$(mktemp /tmp/selrarix-tests.XXXXXX)
@@ -36,7 +39,7 @@ classes=$(grep -ho '^Public Class \w*Tests' tests/SelraRix.Tests/*.vb | awk '{pr
 rc=0
 for class in $classes; do
   filter=(-class "$class"); [ "$class" = todas ] && filter=("$@")
-  mono "$runner/xunit.console.exe" tests/SelraRix.Tests/bin/Debug/net48/SelraRix.Tests.dll -noshadow "${filter[@]}" | tee -a "$log"
+  mono "$bin/xunit.console.exe" "$bin/SelraRix.Tests.dll" -appdomains denied "${filter[@]}" | tee -a "$log"
   [ "${PIPESTATUS[0]}" = 0 ] || rc=1
 done
 passed=0; failed=0
