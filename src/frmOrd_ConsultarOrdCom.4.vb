@@ -621,7 +621,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
                 Call Verifica_ExhibirCosto()
                 Call Verifica_Empaque()
 
-                grdCdx.DataSource = davCdxIns
+                grdCdx.DataSource = If(davCdxIns.Count > 0, davCdxIns, Nothing) ' vacía, sin ligar: en Mono la rejilla vacía ligada se cae al tomar el foco y al clic no da CurrentRowIndex -1
 
             End If
         Catch ex

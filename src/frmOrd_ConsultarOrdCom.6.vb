@@ -17,7 +17,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
     Private Sub Calcula_total()
         intReg = CInt(davCdxIns.Count.ToString)
 
-        grdCdx.CurrentRowIndex = 0
+        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' sin renglones la rejilla va sin ligar: en Mono moverla la atora y deja de seguir CurrentRowIndex
 
         decTotSub = 0
 
@@ -30,20 +30,13 @@ Partial Public Class frmOrd_ConsultarOrdCom
 
         lblReg.Text = davCdxIns.Count.ToString
 
-        ' With no rows, only lblReg changes ("0") and decTotTot keeps its previous value, so the
-        ' amount in words below reflects the last total computed.
-        If davCdxIns.Count > 0 Then
+        lblSub.Text = Format(decTotSub, "#,##0.00").ToString
+        decTotTot = decTotSub + decTotIva
+        decTotTot = Math.Round(decTotTot, 2)
+        lblTot.Text = Format(decTotTot, "#,##0.00").ToString
 
-            lblSub.Text = Format(decTotSub, "#,##0.00").ToString
-            decTotTot = decTotSub + decTotIva
-            decTotTot = Math.Round(decTotTot, 2)
-            lblTot.Text = Format(decTotTot, "#,##0.00").ToString
-
-
-            ' Leaves the grid positioned on the last row.
-            grdCdx.CurrentRowIndex = intReg - 1
-
-        End If
+        ' Leaves the grid positioned on the last row.
+        If davCdxIns.Count > 0 Then grdCdx.CurrentRowIndex = intReg - 1
 
         claImpTxt.Clase_DblImporte = Convert.ToDouble(decTotTot)
         claImpTxt.Clase_StrImporte = ""

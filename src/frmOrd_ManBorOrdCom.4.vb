@@ -257,7 +257,7 @@ Partial Public Class frmOrd_ManBorOrdCom
                 ' The conversion must run before binding, so the grid shows package quantities
                 ' rather than stored ones.
                 Verifica_Empaque()
-                grdCdx.DataSource = davCdxIns
+                grdCdx.DataSource = If(davCdxIns.Count > 0, davCdxIns, Nothing) ' vacía, sin ligar: en Mono la rejilla vacía ligada se cae al tomar el foco y al clic no da CurrentRowIndex -1
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)

@@ -305,7 +305,7 @@ Partial Public Class frmOrd_ManBorOrdCom
     ''' </summary>
     Private Sub Calcula_total()
         intReg = davCdxIns.Count.ToString
-        grdCdx.CurrentRowIndex = 0
+        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' sin renglones la rejilla va sin ligar: en Mono moverla la atora y deja de seguir CurrentRowIndex
         decTotSub = 0
         For intI = 1 To intReg
             strClaveIns = davCdxIns(grdCdx.CurrentRowIndex)("aIns")
@@ -314,15 +314,11 @@ Partial Public Class frmOrd_ManBorOrdCom
             grdCdx.CurrentRowIndex = intI
         Next intI
         lblReg.Text = davCdxIns.Count.ToString
-        ' With no rows the labels are not rewritten, and decTotTot keeps its last value, which is
-        ' still spelled out below.
-        If davCdxIns.Count > 0 Then
-            lblSub.Text = Format(decTotSub, "#,##0.00").ToString
-            decTotTot = decTotSub + decTotIva
-            decTotTot = Math.Round(decTotTot, 2)
-            lblTot.Text = Format(decTotTot, "#,##0.00").ToString
-            grdCdx.CurrentRowIndex = intReg - 1
-        End If
+        lblSub.Text = Format(decTotSub, "#,##0.00").ToString
+        decTotTot = decTotSub + decTotIva
+        decTotTot = Math.Round(decTotTot, 2)
+        lblTot.Text = Format(decTotTot, "#,##0.00").ToString
+        If davCdxIns.Count > 0 Then grdCdx.CurrentRowIndex = intReg - 1
         claImpTxt.Clase_DblImporte = decTotTot
         claImpTxt.Clase_StrImporte = ""
         If radP.Checked Then

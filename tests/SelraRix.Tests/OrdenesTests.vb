@@ -419,6 +419,29 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
+    ' Con la primera orden sin renglones, su rejilla vacía cerraba el programa al abrir (toma el foco) o al clic,
+    ' ella mostraba los totales de la anterior y cada orden después sumaba su primer renglón una vez por renglón.
+    <Fact>
+    Public Sub Consultar_y_borrar_con_la_primera_orden_sin_renglones_dan_los_totales_de_cada_una()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1")
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 0}, {"100002", 1, 5, 0})
+        Dim frmC = Consultar()
+        Evento(frmC.grdCdx, "OnClick")
+        Elige(frmC.grdDoc, strAno & "000002")
+        Dim lst As New List(Of String) From {frmC.lblReg.Text & " " & frmC.lblSub.Text}
+        Elige(frmC.grdDoc, strAno & "000001")
+        lst.Add(frmC.lblReg.Text & " " & frmC.lblSub.Text) : frmC.Close()
+        Dim frmB = Borrar()
+        Evento(frmB.grdCdx, "OnClick")
+        Elige(frmB.grdDoc, strAno & "000002")
+        lst.Add(frmB.lblReg.Text & " " & frmB.lblSub.Text)
+        Elige(frmB.grdDoc, strAno & "000001")
+        lst.Add(frmB.lblReg.Text & " " & frmB.lblSub.Text) : frmB.Close()
+        ' 2 × 10 + 1 × 5 = 25.00
+        Assert.Equal({"2 25.00", "0 0.00", "2 25.00", "0 0.00"}, lst)
+        Assert.Equal("", avi.Todos())
+    End Sub
+
     <Fact>
     Public Sub Borrar_todo_vacia_la_lista()
         Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 2, 10, 2})
