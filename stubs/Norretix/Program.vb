@@ -112,6 +112,9 @@ Module Program
         ctx.Response.StatusCode = intCodigo
         ctx.Response.ContentType = "text/xml; charset=utf-8"
         ctx.Response.ContentLength64 = bytes.Length
+        ' Una conexión por llamada: el cliente de Mono, al volver a usar la conexión, llegó a esperar su
+        ' segunda respuesta hasta agotar el tiempo (1 de unas 400 llamadas).
+        ctx.Response.KeepAlive = False
         ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
         ctx.Response.Close()
     End Sub
