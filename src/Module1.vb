@@ -561,6 +561,20 @@ Module Module1
 
     End Sub
 
+    ''' <summary>
+    ''' La vista que se liga a una rejilla de sólo lectura: la misma si tiene renglones; vacía, una
+    ''' vacía aparte sin renglón nuevo. En Mono la rejilla sin ligar se cae al dejar o tomar el foco,
+    ''' y ligada otra vez a su vista ya vacía deja de seguir CurrentRowIndex al llenarse. Ligada a la
+    ''' vacía, Mono da CurrentRowIndex 0 (no -1): quien lo use revisa también Count.
+    ''' </summary>
+    Public Function Vista_Rejilla(ByVal dav As DataView) As DataView
+        If dav.Table Is Nothing Then Return Nothing ' aún sin leer
+        If dav.Count > 0 Then Return dav
+        Dim davVacia As DataView = dav.Table.Clone().DefaultView
+        davVacia.AllowNew = False
+        Return davVacia
+    End Function
+
 #Region "Estructuras del Sistema"
 
     'Registro de Empresa que se carga al seleccionar una Empresa

@@ -378,7 +378,7 @@ Public Class frmOrd_AltaAgrupaciones
             dasStk = New DataSet
             dapStk.Fill(dasStk, "tblStk")
             davStk = dasStk.Tables("tblStk").DefaultView
-            grdStk.DataSource = davStk
+            grdStk.DataSource = Vista_Rejilla(davStk)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
@@ -473,7 +473,7 @@ Public Class frmOrd_AltaAgrupaciones
         txtGpo.Text = "" : lblGpo.Text = ""
         Inicializar_Insumo()
         ErrorProv.SetError(txtGpo, "")
-        grdStk.DataSource = Nothing
+        Exhibir_grid() ' sin grupo, vacía pero ligada: sin ligar, en Mono se cae al dejar el foco
     End Sub
 
     Private Sub Msg_Error()

@@ -263,6 +263,7 @@ Public MustInherit Class frmOrd_ConsultaCatalogo
     Private Sub Procesa_grid()
         strFiltro = Filtro_Lista(strColNombre)
         davCat.RowFilter = strFiltro
+        grdCat.DataSource = Vista_Rejilla(davCat)
         If intRep <> 0 Then
             modStrFiltro = strFiltro
         End If
@@ -270,7 +271,7 @@ Public MustInherit Class frmOrd_ConsultaCatalogo
     End Sub
 
     Private Sub grdCat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCat.Click
-        If grdCat.CurrentRowIndex <> -1 Then
+        If grdCat.CurrentRowIndex <> -1 And davCat.Count > 0 Then
             grdCat.Select(grdCat.CurrentRowIndex)
         End If
     End Sub

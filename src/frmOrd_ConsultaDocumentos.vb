@@ -149,7 +149,7 @@ Public MustInherit Class frmOrd_ConsultaDocumentos
             davDoc.RowFilter = Filtro_Docs()
         Catch ex As Exception
         End Try
-        grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1 y, al llenarse, la rejilla deja de seguir los clics
+        grdDoc.DataSource = Vista_Rejilla(davDoc)
         Exhibe_Documento()
     End Sub
 

@@ -336,7 +336,7 @@ Partial Public Class frmOrd_ConsultarComparativo
             With dasPrvConc.Tables("tblPrvConc")
                 davPrvConc = .DefaultView
             End With
-            grdPrv.DataSource = davPrvConc
+            grdPrv.DataSource = Vista_Rejilla(davPrvConc)
         Catch err As Exception
             MessageBox.Show(err.Message.ToString)
         Finally

@@ -96,7 +96,7 @@ Partial Public Class frmOrd_ConsultarComparativo
             If dasCdx Is Nothing = False Then
                 davCdx = New DataView
                 davCdx = dasCdx.Tables("tblCdx").DefaultView
-                grdCdx.DataSource = davCdx
+                grdCdx.DataSource = Vista_Rejilla(davCdx)
             End If
 
         Catch exc As Exception
@@ -114,7 +114,7 @@ Partial Public Class frmOrd_ConsultarComparativo
 #Region "grdCdx_Click"
     Private Sub grdCdx_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCdx.Click, grdCdx.DoubleClick
         ' -1 means the grid has no current row.
-        If grdCdx.CurrentRowIndex <> -1 Then
+        If grdCdx.CurrentRowIndex <> -1 And davCdx.Count > 0 Then
             Asigna_campos()
             grdCdx.Select(grdCdx.CurrentRowIndex)
         End If

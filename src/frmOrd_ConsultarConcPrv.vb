@@ -167,6 +167,7 @@ Public Class frmOrd_ConsultarConcPrv
         ' With no contests loaded there is nothing for the single-contest report to show.
         If davDoc.Count <= 0 Then
             ImprimirToolStripButton.Enabled = False
+            strClave = "" : Leer_Cdx() ' sin concursos, la rejilla de proveedores queda ligada (vacía): sin ligar, en Mono se cae al dejar el foco
         End If
         Select Case modRep
             Case 15
@@ -262,7 +263,7 @@ Public Class frmOrd_ConsultarConcPrv
     ''' A click reloads the lower panel for the clicked contest and highlights the whole row.
     ''' </summary>
     Private Sub grdDoc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.Click
-        If grdDoc.CurrentRowIndex <> -1 Then
+        If grdDoc.CurrentRowIndex <> -1 And davDoc.Count > 0 Then
             Exhibe_Factura()
             grdDoc.Select(grdDoc.CurrentRowIndex)
         End If
@@ -272,7 +273,7 @@ Public Class frmOrd_ConsultarConcPrv
     ''' button.
     ''' </summary>
     Private Sub grdDoc_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.DoubleClick
-        If grdDoc.CurrentRowIndex <> -1 Then
+        If grdDoc.CurrentRowIndex <> -1 And davDoc.Count > 0 Then
             Asigna_campos()
             Me.Close()
         End If
@@ -281,7 +282,7 @@ Public Class frmOrd_ConsultarConcPrv
     ''' Handles both click and double click, only highlighting the row; supplier rows open nothing.
     ''' </summary>
     Private Sub grdCdx_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCdx.DoubleClick, grdCdx.Click
-        If grdCdx.CurrentRowIndex <> -1 Then
+        If grdCdx.CurrentRowIndex <> -1 And davCdxIns.Count > 0 Then
             grdCdx.Select(grdCdx.CurrentRowIndex)
         End If
     End Sub
@@ -590,7 +591,7 @@ Public Class frmOrd_ConsultarConcPrv
             If Not dasCdxIns Is Nothing Then
                 davCdxIns = New DataView
                 davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
-                grdCdx.DataSource = If(davCdxIns.Count > 0, davCdxIns, Nothing) ' vacía, sin ligar: en Mono la rejilla vacía ligada se cae al tomar el foco y al clic no da CurrentRowIndex -1
+                grdCdx.DataSource = Vista_Rejilla(davCdxIns)
             End If
             Return
 
@@ -724,7 +725,7 @@ Public Class frmOrd_ConsultarConcPrv
 
     Private Sub Procesa_grid()
         Ejecuta_Filtro()
-        grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1 y, al llenarse, la rejilla deja de seguir los clics
+        grdDoc.DataSource = Vista_Rejilla(davDoc)
         If grdDoc.CurrentRowIndex <> -1 Then
 
         End If
@@ -925,7 +926,7 @@ Public Class frmOrd_ConsultarConcPrv
 #End Region
 
     Private Sub InsertarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertarToolStripButton.Click
-        If grdDoc.CurrentRowIndex <> -1 Then
+        If grdDoc.CurrentRowIndex <> -1 And davDoc.Count > 0 Then
             Asigna_campos()
             Me.Close()
         End If

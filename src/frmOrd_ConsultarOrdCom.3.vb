@@ -225,6 +225,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
         Inicializar_Campos() : Exhibe_Docs() : If Not bLoad Then Procesa_grid()
         Exhibe_Factura()
         If davDoc.Count <= 0 Then InsertarToolStripButton.Enabled = False
+        If davDoc.Count <= 0 Then strClave = "" : Leer_Cdx() ' sin órdenes, la rejilla de renglones queda ligada (vacía): sin ligar, en Mono se cae al dejar el foco
         Select Case modRep
             Case 15 : Me.Text = "Sistema Ordenes de Compra - Consultar Ordenes de compra"
         End Select
@@ -289,7 +290,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
 
     Private Sub grdDoc_Click(ByVal sender As System.Object, _
  ByVal e As System.EventArgs) Handles grdDoc.Click
-        If grdDoc.CurrentRowIndex <> -1 Then Exhibe_Factura() : _
+        If grdDoc.CurrentRowIndex <> -1 And davDoc.Count > 0 Then Exhibe_Factura() : _
             grdDoc.Select(grdDoc.CurrentRowIndex)
     End Sub
 

@@ -17,7 +17,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
     Private Sub grdDoc_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.DoubleClick
         Dim bolSel As Boolean = True
 
-        If grdDoc.CurrentRowIndex = -1 Then Exit Sub
+        If grdDoc.CurrentRowIndex = -1 Or davDoc.Count = 0 Then Exit Sub
 
         Select Case mSuperv
             Case 0
@@ -172,7 +172,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
     ''' </summary>
     Private Sub grdCdx_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCdx.Click, grdCdx.DoubleClick
 
-        If grdCdx.CurrentRowIndex <> -1 Then
+        If grdCdx.CurrentRowIndex <> -1 And davCdxIns.Count > 0 Then
             grdCdx.Select(grdCdx.CurrentRowIndex)
         End If
 
@@ -621,7 +621,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
                 Call Verifica_ExhibirCosto()
                 Call Verifica_Empaque()
 
-                grdCdx.DataSource = If(davCdxIns.Count > 0, davCdxIns, Nothing) ' vacía, sin ligar: en Mono la rejilla vacía ligada se cae al tomar el foco y al clic no da CurrentRowIndex -1
+                grdCdx.DataSource = Vista_Rejilla(davCdxIns)
 
             End If
         Catch ex

@@ -77,8 +77,8 @@ Partial Public Class frmOrd_ConsultarOrdCom
             If dasDoc Is Nothing = False Then
                 davDoc = New DataView
                 davDoc = dasDoc.Tables("tabDoc").DefaultView
-                grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1
-                If grdDoc.CurrentRowIndex <> -1 Then
+                grdDoc.DataSource = Vista_Rejilla(davDoc)
+                If grdDoc.CurrentRowIndex <> -1 And davDoc.Count > 0 Then
                     grdDoc.CurrentRowIndex = 0
                     grdDoc.Select(grdDoc.CurrentRowIndex)
                 End If
@@ -275,9 +275,9 @@ Partial Public Class frmOrd_ConsultarOrdCom
         ' Ejecuta Filtro
         Ejecuta_Filtro()
 
-        grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1 y, al llenarse, la rejilla deja de seguir los clics
+        grdDoc.DataSource = Vista_Rejilla(davDoc)
 
-        If grdDoc.CurrentRowIndex <> -1 Then
+        If grdDoc.CurrentRowIndex <> -1 And davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
             grdDoc.CurrentRowIndex = 0
             grdDoc.Select(grdDoc.CurrentRowIndex)

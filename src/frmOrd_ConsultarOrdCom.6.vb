@@ -17,7 +17,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
     Private Sub Calcula_total()
         intReg = CInt(davCdxIns.Count.ToString)
 
-        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' sin renglones la rejilla va sin ligar: en Mono moverla la atora y deja de seguir CurrentRowIndex
+        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' sin renglones no hay renglón 0 a dónde moverla
 
         decTotSub = 0
 
@@ -404,7 +404,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
     End Sub
 
     Private Sub InsertarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertarToolStripButton.Click
-        If grdDoc.CurrentRowIndex <> -1 Then
+        If grdDoc.CurrentRowIndex <> -1 And davDoc.Count > 0 Then
             Asigna_campos()
             Me.Close()
         End If

@@ -137,6 +137,7 @@ Public Class frmOrd_ManBorConc
         Exhibe_Factura()
         If davDoc.Count <= 0 Then
             ImprimirToolStripButton.Enabled = False
+            strClave = "" : Leer_Cdx() ' sin concursos, la rejilla de renglones queda ligada (vacía): sin ligar, en Mono se cae al dejar el foco
         End If
 
         Select Case modRep
@@ -359,7 +360,7 @@ Public Class frmOrd_ManBorConc
     End Sub
     Private Sub grdDoc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.Click
 
-        If grdDoc.CurrentRowIndex <> -1 Then
+        If grdDoc.CurrentRowIndex <> -1 And davDoc.Count > 0 Then
             Call Exhibe_Factura()
             grdDoc.Select(grdDoc.CurrentRowIndex)
         End If
@@ -370,7 +371,7 @@ Public Class frmOrd_ManBorConc
     ''' </summary>
     Private Sub grdDoc_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.DoubleClick
 
-        If grdDoc.CurrentRowIndex <> -1 Then
+        If grdDoc.CurrentRowIndex <> -1 And davDoc.Count > 0 Then
             Call Asigna_campos()
             Me.Close()
         End If
@@ -378,7 +379,7 @@ Public Class frmOrd_ManBorConc
     End Sub
     Private Sub grdCdx_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCdx.Click, grdCdx.DoubleClick
 
-        If grdCdx.CurrentRowIndex <> -1 Then
+        If grdCdx.CurrentRowIndex <> -1 And davCdxIns.Count > 0 Then
             grdCdx.Select(grdCdx.CurrentRowIndex)
         End If
 
@@ -788,7 +789,7 @@ Public Class frmOrd_ManBorConc
             If Not dasCdxIns Is Nothing Then
                 davCdxIns = New DataView
                 davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
-                grdCdx.DataSource = If(davCdxIns.Count > 0, davCdxIns, Nothing) ' vacía, sin ligar: en Mono la rejilla vacía ligada se cae al tomar el foco y al clic no da CurrentRowIndex -1
+                grdCdx.DataSource = Vista_Rejilla(davCdxIns)
             End If
 
         Catch ex As Exception
@@ -932,7 +933,7 @@ Public Class frmOrd_ManBorConc
     End Sub
     Private Sub Procesa_grid()
         Ejecuta_Filtro()
-        grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1 y, al llenarse, la rejilla deja de seguir los clics
+        grdDoc.DataSource = Vista_Rejilla(davDoc)
         lblDoc.Text = davDoc.Count.ToString
 
     End Sub
@@ -1107,7 +1108,7 @@ Public Class frmOrd_ManBorConc
 
         intReg = CInt(davCdxIns.Count.ToString)
 
-        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' sin renglones la rejilla va sin ligar: en Mono moverla la atora y deja de seguir CurrentRowIndex
+        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' sin renglones no hay renglón 0 a dónde moverla
 
         decTotSub = 0
         For intI = 1 To intReg

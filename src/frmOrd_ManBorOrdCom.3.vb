@@ -313,6 +313,7 @@ Partial Public Class frmOrd_ManBorOrdCom
         Exhibe_Factura()
         ' Printing is disabled when no orders match the filters.
         If davDoc.Count <= 0 Then ImprimirToolStripButton.Enabled = False
+        If davDoc.Count <= 0 Then strClave = "" : Leer_Cdx() ' sin órdenes, la rejilla de renglones queda ligada (vacía): sin ligar, en Mono se cae al dejar el foco
 
         Select Case modRep
             Case 15 : Me.Text = "Sistema Ordenes de Compra - Consultar Ordenes de compra"
@@ -390,11 +391,11 @@ Partial Public Class frmOrd_ManBorOrdCom
     End Sub
 
     Private Sub grdDoc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.Click
-        If Not grdDoc.CurrentRowIndex = -1 Then Exhibe_Factura() : grdDoc.Select(grdDoc.CurrentRowIndex)
+        If Not grdDoc.CurrentRowIndex = -1 And davDoc.Count > 0 Then Exhibe_Factura() : grdDoc.Select(grdDoc.CurrentRowIndex)
     End Sub
 
     Private Sub grdDoc_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.DoubleClick
-        If Not grdDoc.CurrentRowIndex = -1 Then
+        If Not grdDoc.CurrentRowIndex = -1 And davDoc.Count > 0 Then
             Select Case mSuperv
                 Case 0 : Beep() : MessageBox.Show("No autorizado...", "Sólo supervisores...", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1) : Exit Sub
                 Case 1
@@ -478,7 +479,7 @@ Partial Public Class frmOrd_ManBorOrdCom
     End Sub
 
     Private Sub grdCdx_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCdx.Click, grdCdx.DoubleClick
-        If Not grdCdx.CurrentRowIndex = -1 Then
+        If Not grdCdx.CurrentRowIndex = -1 And davCdxIns.Count > 0 Then
             grdCdx.Select(grdCdx.CurrentRowIndex)
         End If
     End Sub

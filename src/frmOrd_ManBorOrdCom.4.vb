@@ -257,7 +257,7 @@ Partial Public Class frmOrd_ManBorOrdCom
                 ' The conversion must run before binding, so the grid shows package quantities
                 ' rather than stored ones.
                 Verifica_Empaque()
-                grdCdx.DataSource = If(davCdxIns.Count > 0, davCdxIns, Nothing) ' vacía, sin ligar: en Mono la rejilla vacía ligada se cae al tomar el foco y al clic no da CurrentRowIndex -1
+                grdCdx.DataSource = Vista_Rejilla(davCdxIns)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
@@ -348,10 +348,10 @@ Partial Public Class frmOrd_ManBorOrdCom
             If Not dasDoc Is Nothing Then ' si hay datos con ese where
                 davDoc = New DataView
                 davDoc = dasDoc.Tables("tabDoc").DefaultView
-                grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1
+                grdDoc.DataSource = Vista_Rejilla(davDoc)
                 ' The first row is selected only when the grid has a current row; an empty list
                 ' leaves it at -1.
-                If grdDoc.CurrentRowIndex <> -1 Then
+                If grdDoc.CurrentRowIndex <> -1 And davDoc.Count > 0 Then
                     grdDoc.CurrentRowIndex = 0
                     grdDoc.Select(grdDoc.CurrentRowIndex)
                 End If
@@ -538,8 +538,8 @@ Partial Public Class frmOrd_ManBorOrdCom
     Private Sub Procesa_grid()
 
         Ejecuta_Filtro()
-        grdDoc.DataSource = If(davDoc.Count > 0, davDoc, Nothing) ' vacía, sin ligar: en Mono una lista vacía ligada no da CurrentRowIndex -1 y, al llenarse, la rejilla deja de seguir los clics
-        If grdDoc.CurrentRowIndex <> -1 Then
+        grdDoc.DataSource = Vista_Rejilla(davDoc)
+        If grdDoc.CurrentRowIndex <> -1 And davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
             grdDoc.CurrentRowIndex = 0
             grdDoc.Select(grdDoc.CurrentRowIndex)

@@ -305,7 +305,7 @@ Partial Public Class frmOrd_ManBorOrdCom
     ''' </summary>
     Private Sub Calcula_total()
         intReg = davCdxIns.Count.ToString
-        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' sin renglones la rejilla va sin ligar: en Mono moverla la atora y deja de seguir CurrentRowIndex
+        If intReg > 0 Then grdCdx.CurrentRowIndex = 0 ' sin renglones no hay renglón 0 a dónde moverla
         decTotSub = 0
         For intI = 1 To intReg
             strClaveIns = davCdxIns(grdCdx.CurrentRowIndex)("aIns")

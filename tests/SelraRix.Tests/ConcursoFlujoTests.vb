@@ -392,7 +392,7 @@ Public Class ConcursoFlujoTests
     End Sub
 
     ' Un concurso sin renglones, primero en la lista: su rejilla vacía cerraba el programa al tomar el foco (al
-    ' abrir) o al clic, él mostraba los totales del anterior (subtotal y total aun en .NET) y cada concurso sumaba su primer renglón una vez por renglón.
+    ' abrir), al dejarlo o al clic, él mostraba los totales del anterior (subtotal y total aun en .NET) y cada concurso sumaba su primer renglón una vez por renglón.
     <Fact>
     Public Sub Borrar_concursos_con_un_concurso_sin_renglones_da_los_totales_de_cada_uno()
         For Each strFol In {"000001", "000002"}
@@ -401,12 +401,13 @@ Public Class ConcursoFlujoTests
         Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva) VALUES (@p0, '100001', 10, 3, 0)", strAno & "000002")
         Ejecuta("INSERT INTO OpeMco (OpeMco_Cve, OpeMco_Ins, OpeMco_Can, OpeMco_Uni, OpeMco_Iva) VALUES (@p0, '100002', 5, 20, 0)", strAno & "000002")
         Dim frm = Borrar_concursos()
-        Evento(frm.grdCdx, "OnClick")
-        frm.grdDoc.CurrentRowIndex = 1 : Evento(frm.grdDoc, "OnClick")
+        frm.grdCdx.Focus() : Evento(frm.grdCdx, "OnClick")
+        frm.grdDoc.Focus() : frm.grdDoc.CurrentRowIndex = 1 : Evento(frm.grdDoc, "OnClick")
         ' 10 × 3 + 5 × 20 = 130.00
         Assert.Equal("2 130.00", frm.lblReg.Text & " " & frm.lblSub.Text)
         frm.grdDoc.CurrentRowIndex = 0 : Evento(frm.grdDoc, "OnClick")
         Assert.Equal("0 0.00", frm.lblReg.Text & " " & frm.lblSub.Text)
+        frm.grdCdx.Focus() : Evento(frm.grdCdx, "OnClick") : frm.txtFactura.Focus()
         frm.Close()
     End Sub
 
@@ -463,20 +464,22 @@ Public Class ConcursoFlujoTests
     End Sub
 
     ' Un concurso sin proveedores aún, primero en la lista: su rejilla vacía cerraba el programa al tomar el foco
-    ' (al abrir) o al clic. Un filtro de folio que vacía la lista, quitado: la lista no mostraba nada y un clic
-    ' cerraba el programa.
+    ' (al abrir), al dejarlo o al clic. Un filtro de folio que vacía la lista: un clic en ella cerraba el programa;
+    ' quitado, la lista no mostraba nada.
     <Fact>
     Public Sub Proveedores_en_concursos_sin_proveedores_y_tras_un_filtro_sin_concursos_sigue_el_clic()
         Dos_concursos()
-        Ejecuta("DELETE FROM OpePco")
+        Ejecuta("UPDATE OpePco SET OpePco_Cve = @p0", strAno & "000002")
         Dim frm As New frmOrd_ConsultarConcPrv
         frm.Show()
-        Evento(frm.grdCdx, "OnClick")
+        frm.grdCdx.Focus() : Evento(frm.grdCdx, "OnClick")
         Assert.Equal("000001", frm.txtFac.Text)
-        frm.txtFactura.Text = "9"
-        frm.txtFactura.Text = ""
-        frm.grdDoc.CurrentRowIndex = 1
-        Evento(frm.grdDoc, "OnClick")
+        frm.grdDoc.Focus() : frm.grdDoc.CurrentRowIndex = 1 : Evento(frm.grdDoc, "OnClick")
+        Assert.Equal("000002 2", frm.txtFac.Text & " " & CType(frm.grdCdx.DataSource, DataView).Count)
+        frm.txtFactura.Focus() : frm.txtFactura.Text = "9"
+        frm.grdDoc.Focus() : Evento(frm.grdDoc, "OnClick") : Evento(frm.grdDoc, "OnDoubleClick")
+        frm.txtFactura.Focus() : frm.txtFactura.Text = ""
+        frm.grdDoc.Focus() : frm.grdDoc.CurrentRowIndex = 1 : Evento(frm.grdDoc, "OnClick")
         Assert.Equal("000002", frm.txtFac.Text)
         frm.Close()
     End Sub

@@ -127,7 +127,9 @@ Public Class ConcursosTests
         frm.Show()
         Assert.Equal("", modClave)
         Assert.False(frm.ImprimirToolStripButton.Enabled)
-        frm.txtFactura.Text = "000002"
+        ' La lista vaciada por el filtro con el foco: volver al filtro cerraba el programa.
+        frm.txtFactura.Focus() : frm.txtFactura.Text = "9" : frm.grdDoc.Focus()
+        frm.txtFactura.Focus() : frm.txtFactura.Text = "000002"
         frm.InsertarToolStripButton.PerformClick()
         Assert.Equal(strAno & "000002", modClave)
         Assert.True(frm.IsDisposed)

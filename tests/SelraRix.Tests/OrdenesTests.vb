@@ -419,28 +419,56 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ' Con la primera orden sin renglones, su rejilla vacía cerraba el programa al abrir (toma el foco) o al clic,
-    ' ella mostraba los totales de la anterior y cada orden después sumaba su primer renglón una vez por renglón.
+    ' Con la primera orden sin renglones, su rejilla vacía cerraba el programa al abrir (toma el foco), al dejarlo o
+    ' al clic, ella mostraba los totales de la anterior y cada orden después sumaba su primer renglón una vez por
+    ' renglón. Un clic en la lista vaciada por el filtro también lo cerraba.
     <Fact>
     Public Sub Consultar_y_borrar_con_la_primera_orden_sin_renglones_dan_los_totales_de_cada_una()
         Orden(strAno & "000001", "00010", Today, "0", 1D, "1")
         Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 0}, {"100002", 1, 5, 0})
         Dim frmC = Consultar()
-        Evento(frmC.grdCdx, "OnClick")
-        Elige(frmC.grdDoc, strAno & "000002")
+        frmC.grdCdx.Focus() : Evento(frmC.grdCdx, "OnClick")
+        frmC.grdDoc.Focus() : Elige(frmC.grdDoc, strAno & "000002")
         Dim lst As New List(Of String) From {frmC.lblReg.Text & " " & frmC.lblSub.Text}
         Elige(frmC.grdDoc, strAno & "000001")
-        lst.Add(frmC.lblReg.Text & " " & frmC.lblSub.Text) : frmC.Close()
+        lst.Add(frmC.lblReg.Text & " " & frmC.lblSub.Text)
+        frmC.grdCdx.Focus() : Evento(frmC.grdCdx, "OnClick") : frmC.txtFactura.Focus() : frmC.txtFactura.Text = "9"
+        frmC.grdDoc.Focus() : Evento(frmC.grdDoc, "OnClick") : Evento(frmC.grdDoc, "OnDoubleClick") : frmC.txtFactura.Focus() : frmC.Close()
         Dim frmB = Borrar()
-        Evento(frmB.grdCdx, "OnClick")
-        Elige(frmB.grdDoc, strAno & "000002")
+        frmB.grdCdx.Focus() : Evento(frmB.grdCdx, "OnClick")
+        frmB.grdDoc.Focus() : Elige(frmB.grdDoc, strAno & "000002")
         lst.Add(frmB.lblReg.Text & " " & frmB.lblSub.Text)
         Elige(frmB.grdDoc, strAno & "000001")
-        lst.Add(frmB.lblReg.Text & " " & frmB.lblSub.Text) : frmB.Close()
+        lst.Add(frmB.lblReg.Text & " " & frmB.lblSub.Text)
+        frmB.grdCdx.Focus() : Evento(frmB.grdCdx, "OnClick") : frmB.txtFactura.Focus() : frmB.txtFactura.Text = "9"
+        frmB.grdDoc.Focus() : Evento(frmB.grdDoc, "OnClick") : Evento(frmB.grdDoc, "OnDoubleClick") : frmB.txtFactura.Focus() : frmB.Close()
         ' 2 × 10 + 1 × 5 = 25.00
         Assert.Equal({"2 25.00", "0 0.00", "2 25.00", "0 0.00"}, lst)
         Assert.Equal("", avi.Todos())
     End Sub
+
+    ' Sin nada que mostrar, cada rejilla quedaba sin ligar o ligada a una vista vacía con renglón nuevo: en Mono
+    ' tomar el foco (un clic, o al abrir) o dejarlo cerraba el programa.
+    <Fact>
+    Public Sub Pantallas_sin_nada_que_mostrar_toman_y_dejan_el_foco_en_sus_rejillas()
+        For Each strTabla In {"OpeCon", "OpeMco", "OpePco", "OpeGpo", "OpeStk"}
+            Ejecuta("DELETE FROM " & strTabla)
+        Next
+        For Each frm As Form In {New frmOrd_ConsultarOrdCom, New frmOrd_ManBorOrdCom, New frmOrd_ManBorConc, New frmOrd_ConsultarConcPrv,
+                New frmOrd_ConsultarComparativo, New frmOrd_ConsultaGrupos, New frmOrd_AltaAgrupaciones}
+            frm.Show()
+            Dim txt = Controles(frm).OfType(Of TextBox).First(Function(t) t.Visible And t.Enabled)
+            For Each grd In Controles(frm).OfType(Of DataGrid)
+                grd.Focus() : Evento(grd, "OnClick") : Evento(grd, "OnDoubleClick") : txt.Focus()
+            Next
+            frm.Close()
+        Next
+        Assert.Equal("", avi.Todos())
+    End Sub
+
+    Private Shared Function Controles(ByVal ctl As Control) As IEnumerable(Of Control)
+        Return ctl.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Controles(c)))
+    End Function
 
     <Fact>
     Public Sub Borrar_todo_vacia_la_lista()
