@@ -51,6 +51,7 @@ Public Class frmOrd_AltaAgrupaciones
     Private intCon As Integer
     Private decMax As Decimal
     Private strClaveIns As String
+    Private bolRevisando As Boolean
     Private MsgErr(10) As String
 
     Public Sub New()
@@ -152,7 +153,8 @@ Public Class frmOrd_AltaAgrupaciones
         If Len(txtGpo.Text) = 0 Then Exit Sub
         ' Rellena con ceros a la izquierda: "5" queda "005".
         txtGpo.Text = StrDup(3 - Len(txtGpo.Text), "0") & txtGpo.Text
-        Proceso_Grupo()
+        ' El foco que pone una revisión de Guardar sólo rellena: lo tecleado se queda en pantalla.
+        If bolRevisando = False Then Proceso_Grupo()
     End Sub
 
     Private Sub txtTipIns_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTipIns.TextChanged
@@ -178,7 +180,7 @@ Public Class frmOrd_AltaAgrupaciones
         If Len(txtIns.Text) = 0 Or Len(txtTipIns.Text) = 0 Then Exit Sub
         ' Rellena con ceros a la izquierda: "42" queda "00042".
         txtIns.Text = StrDup(5 - Len(txtIns.Text), "0") & txtIns.Text
-        Proceso_Insumo()
+        If bolRevisando = False Then Proceso_Insumo()
     End Sub
 
     Private Sub txtMax_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMax.KeyPress
@@ -228,7 +230,12 @@ Public Class frmOrd_AltaAgrupaciones
     End Sub
 
     Private Sub GuardarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuardarToolStripButton.Click
-        If ValidaCampos() = False Then Exit Sub
+        bolRevisando = True
+        ' El grupo o el insumo pudieron teclearse sin salir del campo: se rellenan como al salir de ellos.
+        txtGpo_LostFocus(txtGpo, EventArgs.Empty) : txtIns_LostFocus(txtIns, EventArgs.Empty)
+        Dim bolValido As Boolean = ValidaCampos()
+        bolRevisando = False
+        If bolValido = False Then Exit Sub
         Grabar_Stk()
         ' El grupo se conserva para seguir capturando sus insumos.
         Inicializar_Insumo()

@@ -351,4 +351,29 @@ Public Class AltasTests
         Assert.Equal("0014", CStr(Renglon("SELECT * FROM OpePrv WHERE OpePrv_Cve = @Cve", "00306")(5)).Trim)
         frmP.Close()
     End Sub
+
+    <Fact>
+    Public Sub Agrupacion_Guardar_rechazado_conserva_lo_tecleado_y_rellena_las_claves()
+        Ejecuta("INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Desc) VALUES ('050', 'Papelería')")
+        Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des) VALUES ('100051', 'Lápiz')")
+        Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des) VALUES ('100052', 'Goma')")
+        Ejecuta("INSERT INTO OpeStk (OpeStk_Gpo, OpeStk_Ins, OpeStk_Max) VALUES ('050', '100051', 60)")
+        Dim frm As New frmOrd_AltaAgrupaciones : frm.Show()
+        ' Sin grupo, con el insumo cargado, el máximo tecleado y el foco de vuelta en el insumo: se rechaza y el 44 se queda.
+        frm.txtTipIns.Text = "1" : frm.txtIns.Text = "00051" : Salir(frm.txtIns)
+        frm.txtMax.Focus() : frm.txtMax.Text = "44" : frm.txtIns.Focus() : frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal("Este campo requiere información", frm.ErrorProv.GetError(frm.txtGpo))
+        Assert.Equal("44.0000", frm.txtMax.Text)
+        ' El grupo tecleado sin ceros es el 050: se modifica su renglón con el 44.
+        frm.txtGpo.Text = "50" : frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal(44D, CDec(Consulta(modstrcnnBDOpe, "SELECT OpeStk_Max FROM OpeStk WHERE OpeStk_Gpo = '050' AND OpeStk_Ins = '100051'")))
+        ' Máximo 5, sin insumo y el grupo tecleado al último: se rechaza con la marca en el insumo y el 5 se queda.
+        frm.txtMax.Focus() : frm.txtMax.Text = "5" : frm.txtGpo.Focus() : frm.txtGpo.Text = "050" : frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal("Este campo requiere información", frm.ErrorProv.GetError(frm.txtIns))
+        Assert.Equal("5.0000", frm.txtMax.Text)
+        ' El insumo tecleado al último sin ceros es el 00052.
+        frm.txtTipIns.Text = "1" : frm.txtIns.Text = "52" : frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal(5D, CDec(Consulta(modstrcnnBDOpe, "SELECT OpeStk_Max FROM OpeStk WHERE OpeStk_Gpo = '050' AND OpeStk_Ins = '100052'")))
+        frm.Close()
+    End Sub
 End Class
