@@ -575,6 +575,15 @@ Module Module1
         Return davVacia
     End Function
 
+    ''' <summary>
+    ''' La vista de renglones de una captura, para ligarla a su rejilla: vacía, sin renglón nuevo (en
+    ''' Mono, vacía y con renglón nuevo se cae al tomar el foco); antes de AddNew se vuelve a permitir.
+    ''' </summary>
+    Public Function Vista_Captura(ByVal dav As DataView) As DataView
+        dav.AllowNew = dav.Count > 0
+        Return dav
+    End Function
+
 #Region "Estructuras del Sistema"
 
     'Registro de Empresa que se carga al seleccionar una Empresa

@@ -49,6 +49,7 @@ Partial Public Class frmOrd_ManModOrdCom
             Try
                 ' AddNew on the view adds a row to tblCdx marked as Added, so the adapter Update
                 ' in Grabar_Cdx inserts it.
+                davCdx.AllowNew = True ' Vista_Captura la deja sin renglón nuevo mientras está vacía
                 Dim viwNva As DataRowView = davCdx.AddNew()
                 viwNva.BeginEdit()
                 viwNva("aIns") = strClaveIns.Trim
@@ -403,7 +404,7 @@ Partial Public Class frmOrd_ManModOrdCom
             If Not dasCdx Is Nothing Then
                 davCdx = New DataView
                 davCdx = dasCdx.Tables("tblCdx").DefaultView
-                grdCdx.DataSource = davCdx
+                grdCdx.DataSource = Vista_Captura(davCdx)
             End If
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
@@ -429,7 +430,7 @@ Partial Public Class frmOrd_ManModOrdCom
             dapCdx.Fill(dasCdx, "tblCdx")
             davCdx = New DataView
             davCdx = dasCdx.Tables("tblCdx").DefaultView
-            grdCdx.DataSource = davCdx
+            grdCdx.DataSource = Vista_Captura(davCdx)
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally

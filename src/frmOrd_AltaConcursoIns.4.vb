@@ -92,7 +92,7 @@ Partial Public Class frmOrd_AltaConcursoIns
         ' is still set True, so the next entry adds a line.
         If grdCdx.CurrentRowIndex <> -1 Then
             davCdx.Delete(grdCdx.CurrentRowIndex)
-            grdCdx.DataSource = Nothing : grdCdx.DataSource = davCdx ' en Mono, la rejilla ligada a la que se le borra su último renglón lanza IndexOutOfRange y deja de seguir CurrentRowIndex
+            grdCdx.DataSource = Nothing : grdCdx.DataSource = Vista_Captura(davCdx) ' en Mono, la rejilla ligada a la que se le borra su último renglón lanza IndexOutOfRange y deja de seguir CurrentRowIndex
             Call Calcula_total() : Call Calcula_TotalExt()
             btnBorrar.Visible = False : btnGrabar.Visible = False
             Call Inicializar_Insumo() : ActivarInactivar_Grabar(True) : Me.txtTipIns.Focus()
@@ -387,7 +387,7 @@ Partial Public Class frmOrd_AltaConcursoIns
         intPos = grdCdx.CurrentRowIndex
         Call Calcula_total()
         Call Calcula_TotalExt()
-        grdCdx.CurrentRowIndex = intPos
+        If davCdx.Count > 0 Then grdCdx.CurrentRowIndex = intPos ' vacía no hay renglón a dónde moverla
         If davCdx.Count > 0 Then
             ' Keys are stored as the type digit followed by the supply code. For example, "100042"
             ' splits into type "1" and code "00042".
@@ -435,6 +435,7 @@ Partial Public Class frmOrd_AltaConcursoIns
             ' Unbound while the row goes in; bound, Mono's grid would then ignore CurrentRowIndex.
             grdCdx.DataSource = Nothing
             Try
+                davCdx.AllowNew = True ' Vista_Captura la deja sin renglón nuevo mientras está vacía
                 Dim drwNewReg As DataRowView : drwNewReg = davCdx.AddNew : drwNewReg.BeginEdit()
                 drwNewReg.Item("aIns") = strClaveIns.Trim : drwNewReg.Item("aTxt") = lblIns.Text.Trim
                 drwNewReg.Item("aCan") = decCan : drwNewReg.Item("aUco") = lblUni.Text.Trim

@@ -28,6 +28,7 @@ Partial Public Class frmOrd_AltaConcursoIns
                 Dim drw As DataRowView
                 ' New rows go through the grid's DataView, so they land in tblCdx and are saved
                 ' and totalled with the loaded rows.
+                davCdx.AllowNew = True ' Vista_Captura la deja sin renglón nuevo mientras está vacía
                 drw = davCdx.AddNew 'Agrega renglon a Grid
                 drw.BeginEdit() 'Comienza edición
                 drw("aIns") = strClaveIns.Trim
@@ -169,7 +170,7 @@ Partial Public Class frmOrd_AltaConcursoIns
             dapCdx.Fill(dasCdx, "tblCdx")
             davCdx = New DataView
             davCdx = dasCdx.Tables("tblCdx").DefaultView
-            grdCdx.DataSource = davCdx
+            grdCdx.DataSource = Vista_Captura(davCdx)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString) 'PRESENTA EL MENSAJE GENERADO POR EL SISTEMA
         Finally

@@ -19,7 +19,7 @@ Partial Public Class frmOrd_AltaCotiza
         'Calculos de Totales 
         Calcula_total()
         Calcula_TotalExt()
-        grdCdx.CurrentRowIndex = intPos
+        If davCdx.Count > 0 Then grdCdx.CurrentRowIndex = intPos ' vacía no hay renglón a dónde moverla
         If davCdx.Count > 0 Then
             strClaveIns = davCdx(grdCdx.CurrentRowIndex).Item("aIns").ToString.Trim
             txtTipIns.Text = Mid(strClaveIns, 1, 1)
@@ -225,6 +225,7 @@ Partial Public Class frmOrd_AltaCotiza
             grdCdx.DataSource = Nothing
             Try
                 Dim drvNuevoCdx As DataRowView
+                davCdx.AllowNew = True ' Vista_Captura la deja sin renglón nuevo mientras está vacía
                 drvNuevoCdx = davCdx.AddNew()
                 drvNuevoCdx.BeginEdit()
                 drvNuevoCdx("aIns") = strClaveIns.Trim
@@ -398,7 +399,7 @@ Partial Public Class frmOrd_AltaCotiza
             If Not dasCdx Is Nothing Then
                 davCdx = New DataView()
                 davCdx = dasCdx.Tables("tblCdx").DefaultView
-                grdCdx.DataSource = (davCdx)
+                grdCdx.DataSource = Vista_Captura(davCdx)
             End If
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
@@ -421,7 +422,7 @@ Partial Public Class frmOrd_AltaCotiza
             dapCdx.Fill(dasCdx, "tblCdx")
             davCdx = New DataView()
             davCdx = dasCdx.Tables("tblCdx").DefaultView
-            grdCdx.DataSource = (davCdx)
+            grdCdx.DataSource = Vista_Captura(davCdx)
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally

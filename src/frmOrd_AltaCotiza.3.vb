@@ -17,7 +17,7 @@ Partial Public Class frmOrd_AltaCotiza
             dapCdx.Fill(dasCdx, "tblCdx")
             davCdx = New DataView()
             davCdx = dasCdx.Tables("tblCdx").DefaultView
-            grdCdx.DataSource = davCdx
+            grdCdx.DataSource = Vista_Captura(davCdx)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally

@@ -153,6 +153,7 @@ Partial Public Class frmOrd_AltaCotiza
             ' Unbound while the row goes in; bound, Mono's grid would then ignore CurrentRowIndex.
             grdCdx.DataSource = Nothing
             Try
+                davCdx.AllowNew = True ' Vista_Captura la deja sin renglón nuevo mientras está vacía
                 Dim drwCdx As DataRowView = davCdx.AddNew
                 drwCdx.BeginEdit()
                 drwCdx("aIns") = strClaveIns.Trim 'Clave

@@ -156,7 +156,7 @@ Partial Public Class frmOrd_AltaCotiza
         If grdCdx.CurrentRowIndex <> -1 Then
             ' The row is deleted by its position in the view, and then both totals are recomputed.
             davCdx.Delete(grdCdx.CurrentRowIndex)
-            grdCdx.DataSource = Nothing : grdCdx.DataSource = davCdx ' en Mono, la rejilla ligada a la que se le borra su último renglón lanza IndexOutOfRange y deja de seguir CurrentRowIndex
+            grdCdx.DataSource = Nothing : grdCdx.DataSource = Vista_Captura(davCdx) ' en Mono, la rejilla ligada a la que se le borra su último renglón lanza IndexOutOfRange y deja de seguir CurrentRowIndex
             Calcula_total()
             Calcula_TotalExt()
             btnBorrar.Visible = False

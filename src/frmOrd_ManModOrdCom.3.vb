@@ -116,7 +116,7 @@ Partial Public Class frmOrd_ManModOrdCom
         ' Every statement after Then runs only when a row is selected. The row is deleted before
         ' the totals so they exclude it, and the grid is bound again: on Mono the grid whose last row
         ' is deleted throws IndexOutOfRange and then ignores CurrentRowIndex.
-        If grdCdx.CurrentRowIndex <> -1 Then davCdx.Delete(grdCdx.CurrentRowIndex) : grdCdx.DataSource = Nothing : grdCdx.DataSource = davCdx : Calcula_total() : Calcula_TotalExt() : btnBorrar.Visible = False : btnGrabar.Visible = False : Inicializar_Insumo() : ActivarInactivar_Grabar(True) : txtTipIns.Focus()
+        If grdCdx.CurrentRowIndex <> -1 Then davCdx.Delete(grdCdx.CurrentRowIndex) : grdCdx.DataSource = Nothing : grdCdx.DataSource = Vista_Captura(davCdx) : Calcula_total() : Calcula_TotalExt() : btnBorrar.Visible = False : btnGrabar.Visible = False : Inicializar_Insumo() : ActivarInactivar_Grabar(True) : txtTipIns.Focus()
 
         bolNuevoCdx = True
     End Sub

@@ -141,7 +141,7 @@ Partial Public Class frmOrd_ManModOrdCom
                 davCdx = New DataView
                 davCdx = dasCdx.Tables("tblCdx").DefaultView
                 Verifica_Empaque()
-                grdCdx.DataSource = davCdx
+                grdCdx.DataSource = Vista_Captura(davCdx)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)

@@ -258,6 +258,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
             grdCdx.DataSource = Nothing ' en Mono, el primer renglón que aparece en la lista ligada deja la rejilla sin seguir CurrentRowIndex
             Try
 
+                davCdx.AllowNew = True ' Vista_Captura la deja sin renglón nuevo mientras está vacía
                 Dim rwvFila As DataRowView = davCdx.AddNew
                 rwvFila.BeginEdit()
                 rwvFila.Item("aIns") = strClaveIns.Trim

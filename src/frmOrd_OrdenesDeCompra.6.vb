@@ -158,7 +158,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
 
                 Verifica_ExhibirCosto()
 
-                grdCdx.DataSource = davCdx
+                grdCdx.DataSource = Vista_Captura(davCdx)
                 ' CurrentRowIndex is -1 when the grid has no rows. Selecting row 0 is then
                 ' skipped.
                 If grdCdx.CurrentRowIndex <> -1 Then
@@ -192,7 +192,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
 
             Verifica_ExhibirCosto()
 
-            grdCdx.DataSource = davCdx
+            grdCdx.DataSource = Vista_Captura(davCdx)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally

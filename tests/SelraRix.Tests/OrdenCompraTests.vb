@@ -388,6 +388,10 @@ Public Class OrdenCompraTests
         ClicRenglon(frm.grdCdx, 0)
         frm.btnBorrar.PerformClick()
         Assert.Equal("0", frm.lblReg.Text)
+        ' La rejilla ya vacía toma y deja el foco (en Mono cerraba el programa), y admite otro renglón.
+        frm.grdCdx.Focus() : Evento(frm.grdCdx, "OnClick") : frm.txtTipIns.Focus()
+        Linea(frm, "00003", "2", "5")
+        Assert.Equal({"1", "10.00"}, {frm.lblReg.Text, frm.lblSub.Text})
         Assert.Equal("", avi.Todos())
         frm.Close()
     End Sub

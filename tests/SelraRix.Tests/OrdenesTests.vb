@@ -447,19 +447,20 @@ Public Class OrdenesTests
         Assert.Equal("", avi.Todos())
     End Sub
 
-    ' Sin nada que mostrar, cada rejilla quedaba sin ligar o ligada a una vista vacía con renglón nuevo: en Mono
-    ' tomar el foco (un clic, o al abrir) o dejarlo cerraba el programa.
+    ' Sin nada que mostrar (y en las capturas, sin renglones), cada rejilla quedaba sin ligar o ligada a una vista
+    ' vacía con renglón nuevo: en Mono tomar el foco (un clic, o al abrir) o dejarlo cerraba el programa.
     <Fact>
     Public Sub Pantallas_sin_nada_que_mostrar_toman_y_dejan_el_foco_en_sus_rejillas()
         For Each strTabla In {"OpeCon", "OpeMco", "OpePco", "OpeGpo", "OpeStk"}
             Ejecuta("DELETE FROM " & strTabla)
         Next
         For Each frm As Form In {New frmOrd_ConsultarOrdCom, New frmOrd_ManBorOrdCom, New frmOrd_ManBorConc, New frmOrd_ConsultarConcPrv,
-                New frmOrd_ConsultarComparativo, New frmOrd_ConsultaGrupos, New frmOrd_AltaAgrupaciones}
+                New frmOrd_ConsultarComparativo, New frmOrd_ConsultaGrupos, New frmOrd_AltaAgrupaciones, New frmOrd_OrdenesDeCompra,
+                New frmOrd_AltaConcursoIns, New frmOrd_AltaCotiza, New frmOrd_ManModOrdCom}
             frm.Show()
-            Dim txt = Controles(frm).OfType(Of TextBox).First(Function(t) t.Visible And t.Enabled)
             For Each grd In Controles(frm).OfType(Of DataGrid)
-                grd.Focus() : Evento(grd, "OnClick") : Evento(grd, "OnDoubleClick") : txt.Focus()
+                grd.Focus() : Evento(grd, "OnClick") : Evento(grd, "OnDoubleClick")
+                frm.SelectNextControl(grd, True, True, True, True)
             Next
             frm.Close()
         Next
