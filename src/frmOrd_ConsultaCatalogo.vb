@@ -226,7 +226,6 @@ Public MustInherit Class frmOrd_ConsultaCatalogo
             dapCat.Fill(dasCat, "tabCat")
             Completa_Catalogo(dasCat.Tables("tabCat"))
             davCat = dasCat.Tables("tabCat").DefaultView
-            grdCat.DataSource = davCat
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString(), "Error", _
             MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -141,7 +141,7 @@ Public MustInherit Class frmOrd_ConsultaDocumentos
 
 #Region " Procedimientos "
     Protected Sub Exhibe_Docs()
-        If Leer_Reporte(strDoc, "tabDoc", davDoc) Then grdDoc.DataSource = davDoc
+        Leer_Reporte(strDoc, "tabDoc", davDoc)
     End Sub
 
     Protected Sub Procesa_grid()
