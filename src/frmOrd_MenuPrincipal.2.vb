@@ -44,6 +44,8 @@ Partial Public Class frmOrd_MenuPrincipal
         strClave = "0001"
         ' Timer2 ticks once a second; every intSegundos ticks it starts the logo turn of Timer1.
         intSegundos = 60
+        ' Teclas que la rejilla vacía de Mono no soporta (claseFiltroTeclasRejilla), para todas las pantallas.
+        Application.AddMessageFilter(New claseFiltroTeclasRejilla)
 
         'El Diseñador de Windows Forms requiere esta llamada.
         InitializeComponent()

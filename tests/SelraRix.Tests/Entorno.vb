@@ -57,6 +57,13 @@ Public Module Entorno
         Evento(ctl, "OnKeyDown", New KeyEventArgs(tecla))
     End Sub
 
+    ''' <summary>Una tecla como la pasa el ciclo de mensajes: primero los filtros de la aplicación, luego PreProcessMessage.</summary>
+    Public Sub TeclaDelCiclo(ByVal ctl As Control, ByVal tecla As Keys)
+        Dim m As Message = Message.Create(ctl.Handle, &H100, New IntPtr(tecla), IntPtr.Zero)
+        If Not Application.FilterMessage(m) Then ctl.PreProcessControlMessage(m)
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Hace clic en el renglón de la rejilla de renglones (el manejador toma la posición del ratón).</summary>
     Public Sub ClicRenglon(ByVal grd As DataGrid, ByVal intRen As Integer)
         grd.CurrentRowIndex = intRen

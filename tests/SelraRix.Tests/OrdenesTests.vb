@@ -467,6 +467,28 @@ Public Class OrdenesTests
         Assert.Equal("", avi.Todos())
     End Sub
 
+    ' Teclas en una rejilla vacía con el foco: en Mono Tab, flecha derecha, Inicio, Fin, RePág y AvPág fallaban
+    ' dentro del ciclo de mensajes y el programa terminaba. Tab pasa al control siguiente.
+    <Fact>
+    Public Sub Teclas_en_rejillas_vacias_no_cierran_el_programa()
+        For Each strTabla In {"OpeGpo", "OpeStk"}
+            Ejecuta("DELETE FROM " & strTabla)
+        Next
+        Dim frmMenu As New frmOrd_MenuPrincipal
+        For Each frm As Form In {New frmOrd_AltaAgrupaciones, New frmOrd_ConsultaGrupos, New frmOrd_OrdenesDeCompra}
+            frm.Show()
+            For Each grd In Controles(frm).OfType(Of DataGrid).Where(Function(g) g.CanFocus)
+                grd.Focus()
+                For Each intTecla In {Keys.Right, Keys.Home, Keys.End, Keys.PageUp, Keys.PageDown, Keys.Tab}
+                    TeclaDelCiclo(grd, intTecla)
+                Next
+                Assert.False(grd.ContainsFocus, frm.Name)
+            Next
+            frm.Close()
+        Next
+        Assert.Equal("", avi.Todos())
+    End Sub
+
     Private Shared Function Controles(ByVal ctl As Control) As IEnumerable(Of Control)
         Return ctl.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Controles(c)))
     End Function
