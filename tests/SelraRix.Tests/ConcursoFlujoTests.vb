@@ -604,4 +604,54 @@ Public Class ConcursoFlujoTests
         Assert.Equal("100002 12.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
         frm.Close()
     End Sub
+
+    ' En Mono, el renglón que el clic marca (Select) seguía marcado al ligar la rejilla a otra lista, y el siguiente
+    ' clic (OnMouseDown) en una más corta lanzaba IndexOutOfRange: en Insumos, el renglón 3, Guardar y el renglón 1
+    ' del siguiente concurso, de dos; en Borrar concursos, el renglón 3 de un concurso y el 1 del otro, de dos, y un
+    ' clic en la lista tras borrar el último concurso.
+    <Fact>
+    Public Sub Insumos_y_borrar_concursos_siguen_el_clic_en_una_lista_mas_corta_que_la_anterior()
+        Dim frm As New frmOrd_AltaConcursoIns
+        frm.Show()
+        Renglon(frm, "100001", "100", "2.50") : Renglon(frm, "100002", "10", "350") : Renglon(frm, "100001", "2", "5")
+        ClicRenglon(frm.grdCdx, 2)
+        frm.GuardarToolStripButton.PerformClick()
+        Renglon(frm, "100002", "1", "3") : Renglon(frm, "100001", "4", "5")
+        ClicRenglon(frm.grdCdx, 0)
+        Assert.Equal("100002 3.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
+        frm.GuardarToolStripButton.PerformClick()
+        frm.Close()
+        Dim frmB = Borrar_concursos()
+        ClicRenglon(frmB.grdDoc, 0) : ClicRenglon(frmB.grdCdx, 2)
+        ClicRenglon(frmB.grdDoc, 1) : ClicRenglon(frmB.grdCdx, 0)
+        Assert.Equal("000002 2", frmB.txtFac.Text & " " & frmB.lblReg.Text)
+        Using avi As New Avisos
+            frmB.BorrarToolStripButton.PerformClick()
+        End Using
+        ClicRenglon(frmB.grdDoc, 0, 1)
+        Assert.Equal("000001 3", frmB.txtFac.Text & " " & frmB.lblReg.Text)
+        frmB.Close()
+    End Sub
+
+    ' Lo mismo en la cotización, al pasar a otro proveedor (Esc en la cotización), y en Proveedores en concurso, al
+    ' pasar a otro concurso; el clic, en otra columna del renglón 1 (en la celda actual Mono no quita lo marcado).
+    <Fact>
+    Public Sub Cotizacion_y_proveedores_en_concurso_siguen_el_clic_en_una_lista_mas_corta_que_la_anterior()
+        Concurso_cotizado(strAno, "00010,8,12", "00020,9,")
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000002", Today)
+        Ejecuta("INSERT INTO OpePco (OpePco_Cve, OpePco_Pos, OpePco_Prv) VALUES (@p0, '01', '00010')", strAno & "000002")
+        Dim frm = Cotizacion("1", "10")
+        ClicRenglon(frm.grdCdx, 1)
+        Evento(frm.txtCot, "OnKeyUp", New KeyEventArgs(Keys.Escape))
+        Captura(frm.txtPrv, "20")
+        ClicRenglon(frm.grdCdx, 0, 1)
+        Assert.Equal("100001 9.0000", frm.txtTipIns.Text & frm.txtIns.Text & " " & frm.txtUni.Text)
+        frm.Close()
+        Dim frmP As New frmOrd_ConsultarConcPrv
+        frmP.Show()
+        ClicRenglon(frmP.grdDoc, 0) : ClicRenglon(frmP.grdCdx, 1)
+        ClicRenglon(frmP.grdDoc, 1) : ClicRenglon(frmP.grdCdx, 0, 1)
+        Assert.Equal("000002 1", frmP.txtFac.Text & " " & CType(frmP.grdCdx.DataSource, DataView).Count)
+        frmP.Close()
+    End Sub
 End Class

@@ -57,10 +57,12 @@ Public Module Entorno
         Evento(ctl, "OnKeyDown", New KeyEventArgs(tecla))
     End Sub
 
-    ''' <summary>Hace clic en el renglón de la rejilla de renglones (el manejador toma la posición del ratón).</summary>
-    Public Sub ClicRenglon(ByVal grd As DataGrid, ByVal intRen As Integer)
+    ''' <summary>Hace clic en el renglón (en su columna intCol) como el ratón: foco, OnMouseDown en la celda y OnClick (el manejador toma la posición del ratón).</summary>
+    Public Sub ClicRenglon(ByVal grd As DataGrid, ByVal intRen As Integer, Optional ByVal intCol As Integer = 0)
+        grd.Focus()
+        Dim rec As Drawing.Rectangle = grd.GetCellBounds(intRen, intCol)
+        Evento(grd, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, rec.X + 3, rec.Y + 3, 0))
         grd.CurrentRowIndex = intRen
-        Dim rec As Drawing.Rectangle = grd.GetCellBounds(intRen, 0)
         Cursor.Position = grd.PointToScreen(New Drawing.Point(rec.X + 3, rec.Y + 3))
         Application.DoEvents()
         Evento(grd, "OnClick")

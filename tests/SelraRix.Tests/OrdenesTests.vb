@@ -274,10 +274,9 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ''' <summary>frmOrd_ManModOrdCom: Consultar abre frmOrd_ConsultarOrdCom (modRep 15); un timer elige la orden e Insertar la trae.</summary>
-    Private Function Modificar(ByVal strClave As String) As frmOrd_ManModOrdCom
-        Dim frm As New frmOrd_ManModOrdCom
-        frm.Show()
+    ''' <summary>frmOrd_ManModOrdCom (la dada o una nueva): Consultar abre frmOrd_ConsultarOrdCom (modRep 15); un timer elige la orden e Insertar la trae.</summary>
+    Private Function Modificar(ByVal strClave As String, Optional ByVal frm As frmOrd_ManModOrdCom = Nothing) As frmOrd_ManModOrdCom
+        If frm Is Nothing Then frm = New frmOrd_ManModOrdCom : frm.Show()
         Dim tmr As New Timer With {.Interval = 100}
         AddHandler tmr.Tick, Sub()
                                  Dim frmCon = Application.OpenForms.OfType(Of frmOrd_ConsultarOrdCom)().FirstOrDefault()
@@ -482,5 +481,34 @@ Public Class OrdenesTests
         Assert.Equal({"Confirmar...", "Fin de proceso..."}, avi.Textos.Select(Function(s) s.Split(":"c)(0)).ToArray)
         Assert.EndsWith("Fueron borradas 2 órdenes de compra, que ya estaban surtidas totalmente.", avi.Todos())
         frm.Close()
+    End Sub
+
+    ' En Mono, el renglón que el clic marca (Select) seguía marcado al ligar la rejilla a otra lista, y el siguiente
+    ' clic (OnMouseDown) en una más corta lanzaba IndexOutOfRange: el renglón 3 de una orden y el 1 de otra, de dos, en
+    ' Consultar, Modificar y Borrar; en Borrar, también un clic en la lista tras borrar la última orden.
+    <Fact>
+    Public Sub Consultar_modificar_y_borrar_siguen_el_clic_en_una_lista_mas_corta_que_la_anterior()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0}, {"100002", 1, 5, 0}, {"100001", 3, 10, 0})
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100002", 2, 10, 0}, {"100001", 1, 5, 0})
+        Dim frmC = Consultar()
+        ClicRenglon(frmC.grdDoc, 0) : ClicRenglon(frmC.grdCdx, 2)
+        ClicRenglon(frmC.grdDoc, 1) : ClicRenglon(frmC.grdCdx, 0, 1)
+        Assert.Equal("000002 2", frmC.txtFac.Text & " " & frmC.lblReg.Text)
+        frmC.Close()
+        Dim frmM = Modificar(strAno & "000001")
+        ClicRenglon(frmM.grdCdx, 2)
+        Modificar(strAno & "000002", frmM)
+        ClicRenglon(frmM.grdCdx, 0, 1)
+        Assert.Equal("2.0000", frmM.txtCan.Text)
+        frmM.Close()
+        Dim frmB = Borrar()
+        ClicRenglon(frmB.grdDoc, 0) : ClicRenglon(frmB.grdCdx, 2)
+        ClicRenglon(frmB.grdDoc, 1) : ClicRenglon(frmB.grdCdx, 0, 1)
+        Assert.Equal("000002 2", frmB.txtFac.Text & " " & frmB.lblReg.Text)
+        Assert.Equal("", avi.Todos())
+        frmB.BorrarToolStripButton.PerformClick()
+        ClicRenglon(frmB.grdDoc, 0, 1)
+        Assert.Equal("000001 3", frmB.txtFac.Text & " " & frmB.lblReg.Text)
+        frmB.Close()
     End Sub
 End Class
