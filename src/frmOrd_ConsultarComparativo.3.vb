@@ -331,6 +331,7 @@ Partial Public Class frmOrd_ConsultarComparativo
                            PreparaStr(strClaveConc) & _
                          " ORDER BY aPos"
             dapPrvConc.SelectCommand = New SqlClient.SqlCommand(strPrvConc, cnnBDOpePrvConc)
+            dasPrvConc = New DataSet
             dapPrvConc.Fill(dasPrvConc, "tblPrvConc")
             davPrvConc = New DataView
             With dasPrvConc.Tables("tblPrvConc")

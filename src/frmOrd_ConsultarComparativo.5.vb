@@ -371,6 +371,7 @@ Partial Public Class frmOrd_ConsultarComparativo
         Cursor.Current = Cursors.Default
     End Sub
     Private Sub FraficaToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FraficaToolStripButton.Click
+        If davCdx.Count <= 0 Then Exit Sub
         modFecImp = Today.ToShortDateString
         modCanImp = "Importe"
         modConc = "CONCURSO:  " & txtConc.Text & "  " & dtpFec.Text & "  " & CStr(modPos)

@@ -497,6 +497,26 @@ Public Class ConcursoFlujoTests
         Assert.Equal(2, CType(frm.grdCdx.DataSource, DataView).Count)
         frm.Close()
     End Sub
+    ' Sin concursos, la Gráfica cerraba el programa; tras Generar o al elegir otro concurso, la rejilla de
+    ' proveedores no mostraba sus renglones y tomar el foco la cerraba (Mono).
+    <Fact>
+    Public Sub Comparativo_muestra_los_proveedores_tras_generar_y_de_otro_concurso()
+        Dim frm = Comparativo()
+        frm.FraficaToolStripButton.PerformClick()
+        Concurso_cotizado(strAno, "00010,8,12", "00020,9,11")
+        Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Tca, OpeCon_Mon, OpeCon_Tiv, OpeCon_CotOpt) VALUES (@p0, @p1, 1, '0', '1', 0)", strAno & "000002", Today)
+        Ejecuta("INSERT INTO OpePco (OpePco_Cve, OpePco_Pos, OpePco_Prv) VALUES (@p0, '01', '00020')", strAno & "000002")
+        Captura(frm.txtConc, "1")
+        Generar(frm)
+        For Each intPrv In {2, 1}
+            Assert.Equal(intPrv, frm.grdPrv.BindingContext(frm.grdPrv.DataSource, frm.grdPrv.DataMember).Count)
+            Assert.True(frm.grdPrv.GetCellBounds(intPrv - 1, 0).Height > 0)
+            frm.grdPrv.Focus() : Application.DoEvents()
+            Assert.True(frm.grdPrv.Focused)
+            Captura(frm.txtConc, "2")
+        Next
+        frm.Close()
+    End Sub
     ' GAPS §9 #18: copiar una orden sobre el renglón elegido dejaba el texto viejo (escribía aDes, se graba aTxt).
     <Fact>
     Public Sub Orden_copiada_sobre_un_renglon_elegido_graba_su_texto()
