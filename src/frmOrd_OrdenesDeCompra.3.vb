@@ -285,6 +285,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 End If
             Next
         Loop
+        grdCdx.DataSource = Nothing : grdCdx.DataSource = Vista_Captura(davCdx) ' como tras Borrar: en Mono, la rejilla ligada a la que se le borra su último renglón lanza IndexOutOfRange, y vacía con renglón nuevo se cae al tomar el foco
         Beep()
         Calcula_total()
         Calcula_TotalExt()

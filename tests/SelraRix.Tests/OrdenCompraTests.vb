@@ -396,6 +396,37 @@ Public Class OrdenCompraTests
         frm.Close()
     End Sub
 
+    ' Renglones en cero (bandera 114): Eliminar_InsumosCero los borraba de la vista ligada; en Mono,
+    ' borrado el último renglón, Calcula_total lanzaba al mover la rejilla, y vacía con renglón nuevo
+    ' se caía al tomar el foco.
+    <Fact>
+    Public Sub Renglones_en_cero_se_quitan_y_la_rejilla_sigue()
+        Mid(modVecCom, 114, 1) = "1"
+        Entorno.Consulta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100003', 'ARANDELA', 'PZA', '1')")
+        Dim frm = Orden("00010")
+        Linea(frm, "00003", "0.00001", "5")
+        frm.EliminarToolStripButton1.PerformClick()
+        Assert.Equal({"2", "30.00", "34.80"}, {frm.lblReg.Text, frm.lblSub.Text, frm.lblTot.Text})
+        Linea(frm, "00003", "0.00001", "5")
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal({"100001 10 2.5 00010", "100002 4 1.25 00010"}, Lineas(strAno & "000001"))
+        Assert.Equal(30D, CDec(Entorno.Consulta(modstrcnnBDOpe, "SELECT SUM(aExt) FROM vwMoc WHERE aCve = '" & strAno & "000001'")))
+        frm.Close()
+        ' Todos en cero: Guardar los quita y no graba; la rejilla vacía toma el foco y admite otro renglón.
+        frm = New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001"
+        Linea(frm, "00001", "0.00001", "2.5")
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal({"0", "1"}, {frm.lblReg.Text, CStr(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeFol_Oco FROM OpeFol"))})
+        frm.grdCdx.Focus() : Application.DoEvents() : frm.txtTipIns.Focus()
+        Linea(frm, "00001", "10", "2.5")
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal({"100001 10 2.5 00010"}, Lineas(strAno & "000002"))
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
     <Fact>
     Public Sub Orden_cargada_por_agrupacion_elige_el_segundo_renglon()
         For Each strSql As String In {"DELETE FROM OpeGpo", "INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Desc) VALUES ('010', 'FERRETERIA')", "DELETE FROM OpeStk",
