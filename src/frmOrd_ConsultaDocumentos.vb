@@ -33,13 +33,8 @@ Public MustInherit Class frmOrd_ConsultaDocumentos
         MyBase.Dispose(disposing)
     End Sub
 
-    Protected Function Columna(ByVal strMapeo As String, ByVal strTitulo As String, ByVal intAncho As Integer, Optional ByVal strFormato As String = "") As DataGridTextBoxColumn
-        Dim col As New DataGridTextBoxColumn
-        col.MappingName = strMapeo
-        col.HeaderText = strTitulo
-        col.Width = intAncho
-        col.Format = strFormato
-        Return col
+    Protected Function Columna(ByVal strMapeo As String, ByVal strTitulo As String, ByVal intAncho As Integer, Optional ByVal strFormato As String = "") As DataGridTextBoxColumnNoActiveCell
+        Return New DataGridTextBoxColumnNoActiveCell(strMapeo, strTitulo, intAncho, strFormato)
     End Function
 
     ''' <summary>

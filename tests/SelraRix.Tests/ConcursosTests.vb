@@ -129,8 +129,15 @@ Public Class ConcursosTests
         Assert.False(frm.ImprimirToolStripButton.Enabled)
         ' La lista vaciada por el filtro con el foco: volver al filtro cerraba el programa.
         frm.txtFactura.Focus() : frm.txtFactura.Text = "9" : frm.grdDoc.Focus()
-        frm.txtFactura.Focus() : frm.txtFactura.Text = "000002"
-        frm.InsertarToolStripButton.PerformClick()
+        ' El folio tecleado letra por letra se queda entero en el filtro; el doble clic en la lista toma el renglón.
+        frm.txtFactura.Focus() : frm.txtFactura.Text = ""
+        For Each strLetra In "000002"
+            frm.txtFactura.SelectedText = strLetra : Application.DoEvents()
+            Assert.True(frm.txtFactura.Focused)
+        Next
+        ClicRenglon(frm.grdDoc, 0, 1)
+        Assert.True(frm.grdDoc.Focused)
+        Evento(frm.grdDoc, "OnDoubleClick")
         Assert.Equal(strAno & "000002", modClave)
         Assert.True(frm.IsDisposed)
     End Sub
