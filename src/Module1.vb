@@ -584,6 +584,15 @@ Module Module1
         Return dav
     End Function
 
+    ''' <summary>
+    ''' Quita la marca de los renglones de dav, la lista aún ligada a grd, antes de ligarle otra: en Mono
+    ''' lo marcado con Select seguiría marcado en la lista nueva, y si es más corta el siguiente clic
+    ''' lanzaría IndexOutOfRange.
+    ''' </summary>
+    Public Sub Desmarcar_Renglones(ByVal grd As DataGrid, ByVal dav As DataView)
+        For intR As Integer = 0 To dav.Count - 1 : grd.UnSelect(intR) : Next
+    End Sub
+
 #Region "Estructuras del Sistema"
 
     'Registro de Empresa que se carga al seleccionar una Empresa

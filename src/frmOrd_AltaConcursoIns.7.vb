@@ -160,7 +160,7 @@ Partial Public Class frmOrd_AltaConcursoIns
         Try
             ' Clearing first keeps a reload from adding the rows of the previous tender. The grid is
             ' unbound until the rows are in; bound, Mono's grid would then ignore CurrentRowIndex.
-            For intR As Integer = 0 To davCdx.Count - 1 : grdCdx.UnSelect(intR) : Next ' en Mono, el renglón marcado seguiría marcado en la lista nueva y el siguiente clic lanzaría IndexOutOfRange si es más corta
+            Desmarcar_Renglones(grdCdx, davCdx)
             grdCdx.DataSource = Nothing
             dasCdx.Clear()
             cnnBDOpeCdx.ConnectionString = modstrcnnBDOpe

@@ -413,7 +413,7 @@ Partial Public Class frmOrd_AltaCotiza
     Private Sub Leer_Cdx()
         Try
             ' Unbound while the rows go in; bound, Mono's grid would then ignore CurrentRowIndex.
-            For intR As Integer = 0 To davCdx.Count - 1 : grdCdx.UnSelect(intR) : Next ' en Mono, el renglón marcado seguiría marcado en la lista nueva y el siguiente clic lanzaría IndexOutOfRange si es más corta
+            Desmarcar_Renglones(grdCdx, davCdx)
             grdCdx.DataSource = Nothing
             dasCdx.Clear()
             Me.cnnBDOpeCdx.ConnectionString = modstrcnnBDOpe

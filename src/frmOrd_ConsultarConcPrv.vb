@@ -589,7 +589,7 @@ Public Class frmOrd_ConsultarConcPrv
             dapCdxIns.Fill(dasCdxIns, "tblcdxIns")
 
             If Not dasCdxIns Is Nothing Then
-                For intR As Integer = 0 To davCdxIns.Count - 1 : grdCdx.UnSelect(intR) : Next ' en Mono, el renglón marcado seguiría marcado en la lista nueva y el siguiente clic lanzaría IndexOutOfRange si es más corta
+                Desmarcar_Renglones(grdCdx, davCdxIns)
                 davCdxIns = New DataView
                 davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
                 grdCdx.DataSource = Vista_Rejilla(davCdxIns)

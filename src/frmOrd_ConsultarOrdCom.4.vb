@@ -613,7 +613,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
 
             If Not dasCdxIns Is Nothing Then
 
-                For intR As Integer = 0 To davCdxIns.Count - 1 : grdCdx.UnSelect(intR) : Next ' en Mono, el renglón marcado seguiría marcado en la lista nueva y el siguiente clic lanzaría IndexOutOfRange si es más corta
+                Desmarcar_Renglones(grdCdx, davCdxIns)
                 davCdxIns = New DataView
                 davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
 

@@ -787,7 +787,7 @@ Public Class frmOrd_ManBorConc
             dapCdxIns.Fill(dasCdxIns, "tblcdxIns")
 
             If Not dasCdxIns Is Nothing Then
-                For intR As Integer = 0 To davCdxIns.Count - 1 : grdCdx.UnSelect(intR) : Next ' en Mono, el renglón marcado seguiría marcado en la lista nueva y el siguiente clic lanzaría IndexOutOfRange si es más corta
+                Desmarcar_Renglones(grdCdx, davCdxIns)
                 davCdxIns = New DataView
                 davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
                 grdCdx.DataSource = Vista_Rejilla(davCdxIns)
@@ -819,7 +819,7 @@ Public Class frmOrd_ManBorConc
             datDoc = dasDoc.Tables("tabDoc")
 
             If Not dasDoc Is Nothing Then
-                For intR As Integer = 0 To davDoc.Count - 1 : grdDoc.UnSelect(intR) : Next ' en Mono, el renglón marcado seguiría marcado en la lista nueva y el siguiente clic lanzaría IndexOutOfRange si es más corta
+                Desmarcar_Renglones(grdDoc, davDoc)
                 davDoc = New DataView
                 davDoc = dasDoc.Tables("tabDoc").DefaultView
                 grdDoc.DataSource = davDoc

@@ -252,7 +252,7 @@ Partial Public Class frmOrd_ManBorOrdCom
             dasCdxIns = New DataSet
             dapCdxIns.Fill(dasCdxIns, "tblcdxIns")
             If Not dasCdxIns Is Nothing Then ' si hay datos con ese where
-                For intR As Integer = 0 To davCdxIns.Count - 1 : grdCdx.UnSelect(intR) : Next ' en Mono, el renglón marcado seguiría marcado en la lista nueva y el siguiente clic lanzaría IndexOutOfRange si es más corta
+                Desmarcar_Renglones(grdCdx, davCdxIns)
                 davCdxIns = New DataView
                 davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
                 ' The conversion must run before binding, so the grid shows package quantities
@@ -347,7 +347,7 @@ Partial Public Class frmOrd_ManBorOrdCom
             dapDoc.Fill(dasDoc, "tabDoc")
             datDoc = dasDoc.Tables("tabDoc")
             If Not dasDoc Is Nothing Then ' si hay datos con ese where
-                For intR As Integer = 0 To davDoc.Count - 1 : grdDoc.UnSelect(intR) : Next ' en Mono, el renglón marcado seguiría marcado en la lista nueva y el siguiente clic lanzaría IndexOutOfRange si es más corta
+                Desmarcar_Renglones(grdDoc, davDoc)
                 davDoc = New DataView
                 davDoc = dasDoc.Tables("tabDoc").DefaultView
                 grdDoc.DataSource = Vista_Rejilla(davDoc)

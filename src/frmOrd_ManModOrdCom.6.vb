@@ -138,7 +138,7 @@ Partial Public Class frmOrd_ManModOrdCom
             dasCdx = New DataSet
             dapCdx.Fill(dasCdx, "tblCdx")
             If dasCdx IsNot Nothing Then
-                For intR As Integer = 0 To davCdx.Count - 1 : grdCdx.UnSelect(intR) : Next ' en Mono, el renglón marcado seguiría marcado en la lista nueva y el siguiente clic lanzaría IndexOutOfRange si es más corta
+                Desmarcar_Renglones(grdCdx, davCdx)
                 davCdx = New DataView
                 davCdx = dasCdx.Tables("tblCdx").DefaultView
                 Verifica_Empaque()
