@@ -237,9 +237,8 @@ Partial Public Class frmOrd_ManModOrdCom
             ' Each call multiplies the prices again, so conversion must happen once per save.
             For intI = 0 To davCdx.Count - 1
                 Try
-                    ' Rows are taken by table index while counting the view; the two line up only
-                    ' while the view shows every table row in table order.
-                    dr1 = dasCdx.Tables("tblCdx").Rows(intI)
+                    ' Rows are taken through the view, so they follow the rows the view shows.
+                    dr1 = davCdx(intI).Row
                     Try
                         strClaveIns = dr1("aIns")
                         ' A row whose price cannot be converted keeps its value, with no message.
@@ -314,7 +313,7 @@ Partial Public Class frmOrd_ManModOrdCom
         Try
             bolExisteMoc = False
             strMoc = "SELECT * FROM OpeMoc WHERE OpeMoc_Cve = " & PreparaStr(strClave) & _
-            " AND OpeMoc_Ins = "
+            " AND OpeMoc_Ins = " & PreparaStr(strClaveIns)
             cmdMoc = New SqlCommand(strMoc, cnnBDOpeMoc)
             dapMoc.SelectCommand = New SqlCommand(strMoc, cnnBDOpeMoc)
             darMoc = cmdMoc.ExecuteReader()
@@ -333,7 +332,7 @@ Partial Public Class frmOrd_ManModOrdCom
         Finally
             cmdMoc.Dispose()
             dapMoc.Dispose()
-            darMoc.Close()
+            If darMoc IsNot Nothing Then darMoc.Close()
         End Try
     End Sub
 
@@ -573,7 +572,7 @@ Partial Public Class frmOrd_ManModOrdCom
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
