@@ -95,7 +95,7 @@ Partial Public Class frmOrd_AltaConcursoIns
             grdCdx.DataSource = Nothing : grdCdx.DataSource = Vista_Captura(davCdx) ' en Mono, la rejilla ligada a la que se le borra su último renglón lanza IndexOutOfRange y deja de seguir CurrentRowIndex
             Call Calcula_total() : Call Calcula_TotalExt()
             btnBorrar.Visible = False : btnGrabar.Visible = False
-            Call Inicializar_Insumo() : ActivarInactivar_Grabar(True) : Me.txtTipIns.Focus()
+            Call Inicializar_Insumo() : ActivarInactivar_Grabar(davCdx.Count > 0) : Me.txtTipIns.Focus()
         End If
         bolNuevoCdx = True
     End Sub
@@ -106,6 +106,7 @@ Partial Public Class frmOrd_AltaConcursoIns
         ' Text that does not parse is taken as 0 rather than stopping the save.
         Try : decCan = txtCan.Text : Catch ex As Exception : decCan = 0 : End Try
         Try : decUni = txtUni.Text : Catch ex As Exception : decUni = 0 : End Try
+        Call Definir_DecIvaIns()
         Call Proceso_BorraModifica() : Call ActivarInactivar_Grabar(True) : Me.txtTipIns.Focus()
     End Sub
     Private Sub chkIva_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkIva.CheckedChanged
