@@ -3,6 +3,8 @@ Namespace SelraRix
 Partial Public Class frmOrd_AltaConcursoIns
     Inherits System.Windows.Forms.Form
 
+    Private bolFallaDatos As Boolean
+
     Private Sub Grabar_Doc()
 
         ' Must run first, because decTca feeds the dollar conversion of decIva below.
@@ -35,6 +37,7 @@ Partial Public Class frmOrd_AltaConcursoIns
 
         If bolExisteDoc = False Then
             Genera_folio()
+            If intFolio = 0 Then Exit Sub
 
             ' A new key is the year plus the folio padded to six digits, e.g. folio 42 gives
             ' modAno & "000042". A folio longer than six digits makes the StrDup count negative,
@@ -64,11 +67,12 @@ Partial Public Class frmOrd_AltaConcursoIns
                 strDatos = strCompras
                 Actualiza_datos(New SqlParameter() {New SqlParameter("@Tiv", txtTabIva.Text.Trim), _
                                                     New SqlParameter("@Cve", strClave)})
+                If bolFallaDatos Then Exit Sub
 
                 strTipo = "M"
                 strActividad = "Modificación: Concurso " + txtFac.Text.Trim + " " + dtpFec.Value.ToShortDateString
-                ' Actualiza_datos shows its own errors and does not rethrow, so this audit entry
-                ' is recorded even when the write failed.
+                ' Actualiza_datos shows its own errors and does not rethrow, so bolFallaDatos
+                ' is checked above to skip this audit entry when the write failed.
                 Registra_seguridad()
             Else
                 ' Positional INSERT: the fifteen values must follow OpeCon's column order exactly.
@@ -95,6 +99,7 @@ Partial Public Class frmOrd_AltaConcursoIns
                                                     New SqlParameter("@Tiv", txtTabIva.Text.Trim), _
                                                     New SqlParameter("@Usu", modClaveUsuarioAcceso), _
                                                     New SqlParameter("@Nom", modNombreUsuarioAcceso)})
+                If bolFallaDatos Then Exit Sub
                 strTipo = "A"
                 strActividad = "Alta: Concurso, " + txtFac.Text.Trim + ", " + dtpFec.Value.ToShortDateString
                 Registra_seguridad()
@@ -106,8 +111,8 @@ Partial Public Class frmOrd_AltaConcursoIns
         End Try
 
 
-        ' Lines are saved after the header so they carry the same strClave. This runs even when
-        ' the header save failed.
+        ' Lines are saved after the header so they carry the same strClave. This is skipped when
+        ' the header write reports a failure.
         Grabar_Cdx()
 
 
@@ -115,7 +120,7 @@ Partial Public Class frmOrd_AltaConcursoIns
 
 
     ''' <summary>
-    ''' Multiplies each line's unit price by decTca in place. A second call scales again, e.g. 10
+    ''' Multiplies each line's unit price and tax by decTca in place. A second call scales again, e.g. 10
     ''' becomes 200, then 4000 at a rate of 20. Rows whose aIns or aUni cannot be read are left
     ''' unchanged.
     ''' </summary>
@@ -126,10 +131,11 @@ Partial Public Class frmOrd_AltaConcursoIns
         If davCdx.Count > 0 Then                            'Procesa el grid agrupado
             For intI = 0 To davCdx.Count - 1
                 Try
-                    dr1 = dasCdx.Tables("tblCdx").Rows(intI)
+                    dr1 = davCdx(intI).Row
                     Try
                         strClaveIns = dr1("aIns")
                         dr1("aUni") = dr1("aUni") * decTca
+                        dr1("aIva") = dr1("aIva") * decTca
                     Catch er As Exception
                     End Try
 
@@ -210,13 +216,14 @@ Partial Public Class frmOrd_AltaConcursoIns
             "Error",
             MessageBoxButtons.OK, MessageBoxIcon.Stop)
         Finally
-            cmdDatos.Dispose()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
     End Sub
 
     Private Sub Actualiza_datos(ByVal prmDatos As SqlParameter())
+        bolFallaDatos = False
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
@@ -224,11 +231,12 @@ Partial Public Class frmOrd_AltaConcursoIns
             cmdDatos.Parameters.AddRange(prmDatos)
             cmdDatos.ExecuteNonQuery()
         Catch er As Exception
+            bolFallaDatos = True
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, _
             "Error",
             MessageBoxButtons.OK, MessageBoxIcon.Stop)
         Finally
-            cmdDatos.Dispose()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -246,7 +254,7 @@ Partial Public Class frmOrd_AltaConcursoIns
             "Error",
             MessageBoxButtons.OK, MessageBoxIcon.Stop)
         Finally
-            cmdDatos.Dispose()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
         End Try
     End Sub
 
@@ -379,9 +387,9 @@ Partial Public Class frmOrd_AltaConcursoIns
         Catch er As Exception
             MessageBox.Show(er.Message.ToString)
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -456,9 +464,9 @@ Partial Public Class frmOrd_AltaConcursoIns
         Catch er As Exception
             MessageBox.Show(er.Message.ToString)
         Finally
-            cmdIns.Dispose()
+            If cmdIns IsNot Nothing Then cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -481,6 +489,7 @@ Partial Public Class frmOrd_AltaConcursoIns
     End Sub
 
     Private Sub Leer_Costo_PorIva()
+        decPorIva = 0
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
@@ -507,9 +516,9 @@ Partial Public Class frmOrd_AltaConcursoIns
         Catch er As Exception
             MessageBox.Show(er.Message.ToString)
         Finally
-            cmdIns.Dispose()
+            If cmdIns IsNot Nothing Then cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -529,18 +538,19 @@ Partial Public Class frmOrd_AltaConcursoIns
                 If darIva.Read Then                        'Si hay
                     Try
                         decPiv = darIva.GetDecimal(1)         'Porcentaje de iva
-                        lblIva.Text = Format(decPiv, "###0.0000")
                     Catch er As Exception
+                        decPiv = 0
                     End Try
+                    lblIva.Text = Format(decPiv, "###0.0000")
                     bolExisteIva = True
                 End If
             End If
         Catch er As Exception
             MessageBox.Show(er.Message.ToString)
         Finally
-            cmdIva.Dispose()
+            If cmdIva IsNot Nothing Then cmdIva.Dispose()
             dapIva.Dispose()
-            darIva.Close()
+            If darIva IsNot Nothing Then darIva.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -549,7 +559,7 @@ Partial Public Class frmOrd_AltaConcursoIns
     ''' <summary>
     ''' Runs on its own connection because Leer_Costo_PorIva calls it while darIns is still open on
     ''' cnnBDOpe. Unless MARS is enabled, an open reader blocks further commands on that connection.
-    ''' If the table row is missing, decPorIva keeps its previous value.
+    ''' If the table row is missing, decPorIva keeps the 0 that Leer_Costo_PorIva set.
     ''' </summary>
     Private Sub Leer_PorIva()
         Try
@@ -572,9 +582,9 @@ Partial Public Class frmOrd_AltaConcursoIns
         Catch er As Exception
             MessageBox.Show(er.Message.ToString)
         Finally
-            cmdPorIva.Dispose()
+            If cmdPorIva IsNot Nothing Then cmdPorIva.Dispose()
             dapPorIva.Dispose()
-            darPorIva.Close()
+            If darPorIva IsNot Nothing Then darPorIva.Close()
             cnnBDOpePorIva.Close()
             cnnBDOpePorIva.Dispose()
         End Try
@@ -596,9 +606,8 @@ Partial Public Class frmOrd_AltaConcursoIns
             If chkIva.Checked = False Then
                 decTotIva = decTotIva + ((decTem * decPiv) / 100)
             Else
-                ' If the item or its IVA table is not found, decPorIva is left over from the
-                ' previous line, so that line's rate is applied here. Each line in this mode costs
-                ' two queries.
+                ' If the item or its IVA table is not found, decPorIva is 0. Each line in this mode
+                ' costs two queries.
                 Leer_Costo_PorIva()
 
                 decTotIva = decTotIva + ((decTem * decPorIva) / 100)
