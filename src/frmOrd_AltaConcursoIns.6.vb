@@ -21,14 +21,14 @@ Partial Public Class frmOrd_AltaConcursoIns
             Else
                 dtpFec.MinDate = New Date(modAno, modMesOpe, 1)
                 dtpFec.MaxDate = New Date(modAno, modMesOpe, modDia)
-                ' The day number comes from today. Value must lie between MinDate and MaxDate, or
-                ' the assignment raises an exception.
-                dtpFec.Value = New Date(modAno, modMesOpe, StrDup(2 - Len(Today.Day.ToString), "0") & Today.Day.ToString)
+                ' The day number comes from today, capped at the MaxDate day. Value must lie between
+                ' MinDate and MaxDate, or the assignment raises an exception.
+                dtpFec.Value = New Date(modAno, modMesOpe, Math.Min(Today.Day, dtpFec.MaxDate.Day))
             End If
         Else
             dtpFec.MinDate = New Date(modAno, modMesOpe, 1)
             dtpFec.MaxDate = New Date(modAno, modMesOpe, modDia)
-            dtpFec.Value = New Date(modAno, modMesOpe, StrDup(2 - Len(Today.Day.ToString), "0") & Today.Day.ToString)
+            dtpFec.Value = New Date(modAno, modMesOpe, Math.Min(Today.Day, dtpFec.MaxDate.Day))
         End If
 
     End Sub
@@ -202,13 +202,14 @@ Partial Public Class frmOrd_AltaConcursoIns
             cnnBDOpefolio.ConnectionString = modstrcnnBDOpe
             cnnBDOpefolio.Open()
             cmdFolio = New SqlCommand(strIncFolio, cnnBDOpefolio)
-            ' On failure the error is shown and intFolio keeps its prior value.
+            ' On failure the error is shown and intFolio is 0, so Grabar_Doc saves nothing.
             intFolio = cmdFolio.ExecuteScalar
             Exit Try
         Catch excErr As Exception
             MessageBox.Show(excErr.Message.ToString)
+            intFolio = 0
         Finally
-            cmdFolio.Dispose()
+            If cmdFolio IsNot Nothing Then cmdFolio.Dispose()
             cnnBDOpefolio.Close()
             cnnBDOpefolio.Dispose()
         End Try
@@ -277,11 +278,11 @@ Partial Public Class frmOrd_AltaConcursoIns
             If darOpe.HasRows Then
                 If darOpe.Read Then
                     Try
-                        ' Column 15 holds the last folio used. If reading it fails, intFolio keeps
-                        ' its prior value and strFolio is rebuilt from that below.
+                        ' Column 15 holds the last folio used. If reading it fails, intFolio restarts
+                        ' from zero and strFolio is rebuilt from that below.
                         intFolio = darOpe.GetInt32(15)
                     Catch excErr As Exception
-                        strFolio = "0"
+                        intFolio = 0
                     End Try
                     intFolio = intFolio + 1
                     strFolio = intFolio.ToString
@@ -298,9 +299,9 @@ Partial Public Class frmOrd_AltaConcursoIns
             MessageBox.Show(excErr.Message.ToString, "Status",
             MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdOpe.Dispose()
+            If cmdOpe IsNot Nothing Then cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -594,9 +595,9 @@ Partial Public Class frmOrd_AltaConcursoIns
             MessageBox.Show(excErr.Message.ToString)
 
         Finally
-            cmdGpo.Dispose()
+            If cmdGpo IsNot Nothing Then cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -697,9 +698,9 @@ Partial Public Class frmOrd_AltaConcursoIns
         Catch excErr As Exception
             MessageBox.Show(excErr.Message.ToString)
         Finally
-            cmdIns.Dispose()
+            If cmdIns IsNot Nothing Then cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
