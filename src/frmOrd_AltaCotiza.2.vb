@@ -91,9 +91,9 @@ Partial Public Class frmOrd_AltaCotiza
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdPrv.Dispose()
+            If cmdPrv IsNot Nothing Then cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -145,9 +145,9 @@ Partial Public Class frmOrd_AltaCotiza
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdCot.Dispose()
+            If cmdCot IsNot Nothing Then cmdCot.Dispose()
             dapCot.Dispose()
-            darCot.Close()
+            If darCot IsNot Nothing Then darCot.Close()
             cnnBDOpeCot.Close()
             cnnBDOpeCot.Dispose()
         End Try
@@ -167,7 +167,7 @@ Partial Public Class frmOrd_AltaCotiza
                     Try
                         dtpFec.Text = darConc.GetDateTime(2).ToShortDateString
                     Catch exc As Exception
-                        dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, StrDup(2 - Len(Today.Day.ToString), "0") & Today.Day.ToString)
+                        dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, Math.Min(Today.Day, Date.DaysInMonth(CInt(modAno), CInt(modMesOpe))))
                     End Try
                     dtpFecCot.Value = dtpFec.Value
                     dtpFecEnt.Value = dtpFec.Value
@@ -176,7 +176,7 @@ Partial Public Class frmOrd_AltaCotiza
                     If modAno = Today.Year Then
                         dtpFec.Text = Today.ToShortDateString
                     Else
-                        dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, StrDup(2 - Len(Today.Day.ToString), "0") & Today.Day.ToString)
+                        dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, Math.Min(Today.Day, Date.DaysInMonth(CInt(modAno), CInt(modMesOpe))))
                     End If
                     dtpFecCot.Value = dtpFec.Value
                     dtpFecEnt.Value = dtpFec.Value
@@ -185,7 +185,7 @@ Partial Public Class frmOrd_AltaCotiza
                 If modAno = Today.Year Then
                     dtpFec.Text = Today.ToShortDateString
                 Else
-                    dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, StrDup(2 - Len(Today.Day.ToString), "0") & Today.Day.ToString)
+                    dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, Math.Min(Today.Day, Date.DaysInMonth(CInt(modAno), CInt(modMesOpe))))
                 End If
                 dtpFecCot.Value = dtpFec.Value
                 dtpFecEnt.Value = dtpFec.Value
@@ -193,9 +193,9 @@ Partial Public Class frmOrd_AltaCotiza
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdConc.Dispose()
+            If cmdConc IsNot Nothing Then cmdConc.Dispose()
             dapConc.Dispose()
-            darConc.Close()
+            If darConc IsNot Nothing Then darConc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -318,6 +318,7 @@ Partial Public Class frmOrd_AltaCotiza
                 dapCompras.UpdateCommand = New SqlCommand(strCompras, cnnBDOpe)
                 strDatos = strCompras
                 Actualiza_datos()
+                If bolFallaActualiza Then Exit Sub
                 strTipo = "M"
                 strActividad = "Modificación: Cotizacion, " & txtConc.Text & " " & dtpFec.Value.ToShortDateString & ", " & txtCot.Text.Trim & " " & txtPrv.Text & " " & lblPrv.Text.Trim
                 Registra_seguridad()
@@ -333,6 +334,7 @@ Partial Public Class frmOrd_AltaCotiza
                 dapCompras.InsertCommand = New SqlCommand(strCompras, cnnBDOpe)
                 strDatos = strCompras
                 Actualiza_datos()
+                If bolFallaActualiza Then Exit Sub
                 strTipo = "A"
                 strActividad = "Alta: Cotizacion, " & txtConc.Text & " " & dtpFec.Value.ToShortDateString & ", " & txtCot.Text.Trim & " " & txtPrv.Text & " " & lblPrv.Text.Trim
                 Registra_seguridad()
@@ -350,10 +352,12 @@ Partial Public Class frmOrd_AltaCotiza
             For intI = 0 To davCdx.Count - 1
                 Try      'Actualiza  tabla de costo de articulo
 
-                    dr1 = dasCdx.Tables("tblCdx").Rows(intI)
+                    dr1 = davCdx(intI).Row
                     Try
                         strClaveIns = dr1("aIns")
                         dr1("aUni") = dr1("aUni") * decTca
+                        dr1("aIva") = dr1("aIva") * decTca
+                        dr1("aExt") = dr1("aExt") * decTca
                     Catch exc As Exception
                     End Try
                 Catch exc As Exception
@@ -362,16 +366,19 @@ Partial Public Class frmOrd_AltaCotiza
             Next
         End If
     End Sub
+    Private bolFallaActualiza As Boolean
     Private Sub Actualiza_datos()
+        bolFallaActualiza = True
         Try
             Me.cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
             Me.cmdDatos = New SqlCommand(strDatos, cnnBDOpe)
             cmdDatos.ExecuteNonQuery()
+            bolFallaActualiza = False
         Catch exc As Exception
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         Finally
-            cmdDatos.Dispose()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -383,7 +390,7 @@ Partial Public Class frmOrd_AltaCotiza
         Catch exc As Exception
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         Finally
-            cmdDatos.Dispose()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
         End Try
     End Sub
     Private Sub Exhibe_Doc()
