@@ -178,9 +178,9 @@ Partial Public Class frmOrd_AltaCotiza
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdIns.Dispose()
+            If cmdIns IsNot Nothing Then cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -198,6 +198,7 @@ Partial Public Class frmOrd_AltaCotiza
     End Sub
 
     Private Sub Leer_Costo_PorIva()
+        decPorIva = 0
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
@@ -225,9 +226,9 @@ Partial Public Class frmOrd_AltaCotiza
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdIns.Dispose()
+            If cmdIns IsNot Nothing Then cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -248,18 +249,19 @@ Partial Public Class frmOrd_AltaCotiza
                 If darIva.Read Then
                     Try
                         decPiv = darIva.GetDecimal(1)
-                        lblIva.Text = Format(decPiv, "###0.0000")
                     Catch ex As Exception
+                        decPiv = 0
                     End Try
+                    lblIva.Text = Format(decPiv, "###0.0000")
                     bolExisteIva = True
                 End If
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdIva.Dispose()
+            If cmdIva IsNot Nothing Then cmdIva.Dispose()
             dapIva.Dispose()
-            darIva.Close()
+            If darIva IsNot Nothing Then darIva.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -291,9 +293,9 @@ Partial Public Class frmOrd_AltaCotiza
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdPorIva.Dispose()
+            If cmdPorIva IsNot Nothing Then cmdPorIva.Dispose()
             dapPorIva.Dispose()
-            darPorIva.Close()
+            If darPorIva IsNot Nothing Then darPorIva.Close()
             cnnBDOpePorIva.Close()
             cnnBDOpePorIva.Dispose()
         End Try
@@ -384,9 +386,9 @@ Partial Public Class frmOrd_AltaCotiza
         If CDbl(modAno) = Today.Year Then
             dtpFec.Value = Today.Date
         Else
-            ' Builds the date from the working year and month with today's day; DateSerial rolls
-            ' an out-of-range day forward, so day 31 in month 4 becomes day 1 of month 5.
-            dtpFec.Value = DateSerial(CInt(modAno), CInt(StrDup((2 - Len(modMesOpe)), "0") + modMesOpe), CInt(StrDup((2 - Len(Today.Day.ToString)), "0") + Today.Day.ToString))
+            ' Builds the date from the working year and month with today's day, capped at the
+            ' month's last day, so day 31 in month 4 becomes day 30 of month 4.
+            dtpFec.Value = DateSerial(CInt(modAno), CInt(StrDup((2 - Len(modMesOpe)), "0") + modMesOpe), Math.Min(Today.Day, Date.DaysInMonth(CInt(modAno), CInt(modMesOpe))))
         End If
         Inicializar_parametros()
         Inicializar_proveedor()
