@@ -133,9 +133,9 @@ Partial Public Class frmOrd_AltaCotiza
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdIns.Dispose()
+            If Not cmdIns Is Nothing Then cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If Not darIns Is Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -286,13 +286,13 @@ Partial Public Class frmOrd_AltaCotiza
         Dim formReportes As frmOrd_ImpReportes
         formReportes = New frmOrd_ImpReportes
         formReportes.ShowDialog()
-        Inicializa_proveedor()
         Cursor.Current = Cursors.Default
         ' The security log entry is written after the report dialog closes, and it records tender,
         ' dates, quotation and provider.
         strTipo = "R"
         strActividad = "Reporte: Cotización " & txtConc.Text.Trim & ", " & dtpFec.Value.ToShortDateString & ", " & txtCot.Text.Trim & " " & dtpFecCot.Value.ToShortDateString & ", " & txtPrv.Text & " " & lblPrv.Text.Trim
         Registra_seguridad()
+        Inicializa_proveedor()
         txtPrv.Focus()
     End Sub
     ''' <summary>
