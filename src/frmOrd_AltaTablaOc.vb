@@ -45,6 +45,7 @@ Public Class frmOrd_AltaTablaOc
     Private intMensaje As Integer
     Private Respuesta
     Private bolError As Boolean 'Para validar el tipo de datos de entrada
+    Private bolErrorDatos As Boolean 'Indica si falló la última sentencia de Actualiza_datos
     Private bolExiste As Boolean
     Private bolExisteCli As Boolean
     Private bolExistePrv As Boolean
@@ -290,7 +291,7 @@ Public Class frmOrd_AltaTablaOc
             'Cierra y libera su conexión.
             cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If Not darGpo Is Nothing Then darGpo.Close()
             cnnBDOpeGpo.Close()
             cnnBDOpeGpo.Dispose()
 
@@ -395,6 +396,7 @@ Public Class frmOrd_AltaTablaOc
 
                 strDatos = strAge
                 Actualiza_datos()
+                If bolErrorDatos Then Exit Sub
                 strTipo = "M"
                 strActividad = "Modificación: Tabla Oct, " & _
                 "Cli:" & txtCli.Text & ", " & _
@@ -420,6 +422,7 @@ Public Class frmOrd_AltaTablaOc
                 dapAge.InsertCommand = New SqlCommand(strAge, cnnBDOpe)
                 strDatos = strAge
                 Actualiza_datos()
+                If bolErrorDatos Then Exit Sub
 
                 '//////////////// Inicio Conecta Bitácora Seguridad /////////////////////
                 strTipo = "A"
@@ -440,7 +443,7 @@ Public Class frmOrd_AltaTablaOc
         Finally
             dapAge.Dispose()
         End Try
-        ' Reached only after a save attempt. A validation failure or a missing key returns
+        ' Reached only after a save. A validation failure, a missing key or a failed save returns
         ' earlier, which keeps the entered data on screen.
         Proceso_cancelar()
     End Sub
@@ -483,6 +486,7 @@ Public Class frmOrd_AltaTablaOc
 
                 strDatos = strAge
                 Actualiza_datos()
+                If bolErrorDatos Then Exit Sub
                 strTipo = "B"
                 strActividad = "Baja: Tabla Oct, " & _
                 "Cve:" & lblCon.Text & ", " & _
@@ -529,7 +533,7 @@ Public Class frmOrd_AltaTablaOc
             'Cierra y libera su conexión.
             cmdAge.Dispose()
             dapAge.Dispose()
-            darAge.Close()
+            If Not darAge Is Nothing Then darAge.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
 
@@ -542,6 +546,7 @@ Public Class frmOrd_AltaTablaOc
     ''' </summary>
     Private Sub Actualiza_datos()
         Try
+            bolErrorDatos = False
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
 
@@ -549,6 +554,7 @@ Public Class frmOrd_AltaTablaOc
             cmdDatos.ExecuteNonQuery()
 
         Catch exc As Exception
+            bolErrorDatos = True
             MessageBox.Show(exc.Message.ToString(), "Error", _
                         MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -655,7 +661,7 @@ Public Class frmOrd_AltaTablaOc
             Existe_Age2()
 
             If Not bolExisteAge Then
-                txtCli.Text = strClave
+                txtCli.Text = StrDup(5 - Len(strClave), "0") + strClave
                 txtCli.Focus()
                 cnnBDOpeAge2.Close()
                 cnnBDOpeAge2.Dispose()
@@ -696,7 +702,7 @@ Public Class frmOrd_AltaTablaOc
             'Cierra y libera su conexión.
             cmdAge2.Dispose()
             dapAge2.Dispose()
-            darAge2.Close()
+            If Not darAge2 Is Nothing Then darAge2.Close()
 
         End Try
     End Sub
@@ -762,7 +768,7 @@ Public Class frmOrd_AltaTablaOc
             'Cierra y libera su conexión.
             cmdClientes.Dispose()
             dapClientes.Dispose()
-            darClientes.Close()
+            If Not darClientes Is Nothing Then darClientes.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
 
@@ -843,7 +849,7 @@ Public Class frmOrd_AltaTablaOc
             'Cierra y libera su conexión.
             cmdClientes.Dispose()
             dapClientes.Dispose()
-            darClientes.Close()
+            If Not darClientes Is Nothing Then darClientes.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
 
@@ -891,7 +897,7 @@ Public Class frmOrd_AltaTablaOc
             'Cierra y libera su conexión.
             cmdClientes.Dispose()
             dapClientes.Dispose()
-            darClientes.Close()
+            If Not darClientes Is Nothing Then darClientes.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
 
