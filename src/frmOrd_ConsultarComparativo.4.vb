@@ -441,10 +441,9 @@ Partial Public Class frmOrd_ConsultarComparativo
         If modAno = Today.Year Then
             strFechaG2 = Format(CDate(Today.Date.ToShortDateString), "yyyyMMdd").ToString
         Else
-            ' Builds the date from year modAno, month modMesOpe and today's day. DateSerial rolls
-            ' an overflowing day forward, e.g. day 31 in a 30-day month becomes the 1st of the
-            ' next month.
-            strFechaG2 = Format(DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") + modMesOpe, StrDup(2 - Len(Today.Day.ToString), "0") + Today.Day.ToString), "yyyyMMdd").ToString
+            ' Builds the date from year modAno, month modMesOpe and today's day, capped at the
+            ' month's last day, e.g. day 31 in a 30-day month becomes the 30th.
+            strFechaG2 = Format(DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") + modMesOpe, Math.Min(Today.Day, Date.DaysInMonth(CInt(modAno), CInt(modMesOpe)))), "yyyyMMdd").ToString
         End If
 
         Try
@@ -462,6 +461,8 @@ Partial Public Class frmOrd_ConsultarComparativo
             dapCompras.InsertCommand = New SqlCommand(strCompras, cnnBDOpe)
             strDatos = strCompras
             Actualiza_datos()
+            If bolFallaActualiza Then Exit Sub
+            Grabar_Cdx()
 
             strTipo = "A"
             strActividad = "Alta: Ordenes de Compra, Concurso " & txtConc.Text.Trim & ", " & _
@@ -474,7 +475,6 @@ Partial Public Class frmOrd_ConsultarComparativo
             dapCompras.Dispose()
 
         End Try
-        Grabar_Cdx()
 
     End Sub
 
@@ -508,8 +508,9 @@ Partial Public Class frmOrd_ConsultarComparativo
 
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
+            Throw
         Finally
-            cmdFolio.Dispose()
+            If cmdFolio IsNot Nothing Then cmdFolio.Dispose()
             cnnBDOpefolio.Close()
             cnnBDOpefolio.Dispose()
         End Try
@@ -562,19 +563,22 @@ Partial Public Class frmOrd_ConsultarComparativo
 #End Region
 
 #Region "Actualiza_datos"
+    Private bolFallaActualiza As Boolean
     Private Sub Actualiza_datos()
 
+        bolFallaActualiza = True
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
 
             cmdDatos = New SqlCommand(strDatos, cnnBDOpe)
             cmdDatos.ExecuteNonQuery()
+            bolFallaActualiza = False
         Catch ex As Exception
             MessageBox.Show("Error al actualizar datos:" + Err.Number.ToString + " " + Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
-            cmdDatos.Dispose()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -610,9 +614,9 @@ Partial Public Class frmOrd_ConsultarComparativo
             MessageBox.Show(exc.Message.ToString)
 
         Finally
-            cmdIva.Dispose()
+            If cmdIva IsNot Nothing Then cmdIva.Dispose()
             dapIva.Dispose()
-            darIva.Close()
+            If darIva IsNot Nothing Then darIva.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
