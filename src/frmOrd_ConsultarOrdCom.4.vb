@@ -9,6 +9,8 @@ Namespace SelraRix
 Partial Public Class frmOrd_ConsultarOrdCom
     Inherits System.Windows.Forms.Form
 
+    Private bolDatosActualizados As Boolean
+
     ''' <summary>
     ''' Double-click flips one flag of the selected document: authorization (aSfa) when chkSur is
     ''' unchecked, supplied status (aSta) when checked. Only mSuperv = 1 may proceed; 0 gets a
@@ -71,6 +73,8 @@ Partial Public Class frmOrd_ConsultarOrdCom
 
         ' The row's own key (its year, then the folio), for the UPDATE below.
         strClave = davDoc.Item(grdDoc.CurrentRowIndex).Item("aCve").ToString.Trim
+        ' The row itself: changing its flag can take it out of the filtered view.
+        Dim drDoc As DataRow = davDoc.Item(grdDoc.CurrentRowIndex).Row
 
         Beep()
 
@@ -81,6 +85,8 @@ Partial Public Class frmOrd_ConsultarOrdCom
                         Respuesta = MessageBox.Show("Autorizar Folio " & strFol & "  " & datFecha.ToShortDateString & Chr(13) & "        " & strNum & "  " & strNom, "Confirmar autorizar...", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                     Case "1"
                         Respuesta = MessageBox.Show("No autorizar Folio " & strFol & "  " & datFecha.ToShortDateString & Chr(13) & "        " & strNum & "  " & strNom, "Confirmar no autorizar...", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                    Case Else
+                        Exit Sub
                 End Select
                 If Respuesta <> MsgBoxResult.Yes Then Exit Sub
 
@@ -94,9 +100,13 @@ Partial Public Class frmOrd_ConsultarOrdCom
                         davDoc.Item(grdDoc.CurrentRowIndex).Item("aSfa") = "0"
                         strSfa = "0"
                 End Select
-                ' Actualiza_datos reports a failed update in a message box without rethrowing, so
-                ' the refresh and the audit entry below still run.
+                ' Actualiza_datos reports a failed update in a message box without rethrowing; on
+                ' failure the view row is restored and the refresh and audit entry are skipped.
                 Actualizar_Sfa()
+                If Not bolDatosActualizados Then
+                    drDoc("aSfa") = IIf(strSfa = "1", "0", "1")
+                    Exit Sub
+                End If
                 Call Procesa_grid()
                 Call Exhibe_Factura()
                 strTipo = "M"
@@ -116,6 +126,8 @@ Partial Public Class frmOrd_ConsultarOrdCom
                         Respuesta = MessageBox.Show("Surtido Folio " & strFol & "  " & datFecha.ToShortDateString & Chr(13) & "        " & strNum & "  " & strNom, "Confirmar surtido...", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                     Case "1"
                         Respuesta = MessageBox.Show("No Surtido Folio " & strFol & "  " & datFecha.ToShortDateString & Chr(13) & "        " & strNum & "  " & strNom, "Confirmar no surtido...", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                    Case Else
+                        Exit Sub
                 End Select
                 If Respuesta <> MsgBoxResult.Yes Then Exit Sub
 
@@ -130,6 +142,10 @@ Partial Public Class frmOrd_ConsultarOrdCom
                         strSta = "0"
                 End Select
                 Actualizar_Sta()
+                If Not bolDatosActualizados Then
+                    drDoc("aSta") = IIf(strSta = "1", "0", "1")
+                    Exit Sub
+                End If
                 Call Procesa_grid()
                 Call Exhibe_Factura()
                 strTipo = "M"
@@ -253,12 +269,14 @@ Partial Public Class frmOrd_ConsultarOrdCom
     ''' </summary>
     Private Sub Actualiza_datos()
 
+        bolDatosActualizados = False
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
             cmdDatos = New SqlCommand(strDatos, cnnBDOpe)
 
             cmdDatos.ExecuteNonQuery()
+            bolDatosActualizados = True
         Catch ex As Exception
 
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -338,7 +356,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -383,8 +401,10 @@ Partial Public Class frmOrd_ConsultarOrdCom
                     Catch ex3
                         strCiu = ""
                     End Try
-                    ' Leer_Ciudad fills lblCiu and strEdo. If the city is not found, both keep
-                    ' their previous values, and the line below appends the state after a comma.
+                    ' Leer_Ciudad fills lblCiu and strEdo. If the city is not found, both stay
+                    ' empty, and the line below appends the state after a comma.
+                    lblCiu.Text = ""
+                    strEdo = ""
                     Call Leer_Ciudad()
                     lblCiu.Text = lblCiu.Text.Trim & ", " & strEdo
                     modCiu = lblCiu.Text.Trim
@@ -397,7 +417,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
         Finally
             cmdProveedores.Dispose()
             dapProveedores.Dispose()
-            darProveedores.Close()
+            If darProveedores IsNot Nothing Then darProveedores.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -447,7 +467,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
         Finally
             cmdCiudades.Dispose()
             dapCiudades.Dispose()
-            darCiudades.Close()
+            If darCiudades IsNot Nothing Then darCiudades.Close()
             cnnBDOpeCiu.Close()
             cnnBDOpeCiu.Dispose()
         End Try
@@ -588,7 +608,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
