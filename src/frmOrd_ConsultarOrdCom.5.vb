@@ -9,6 +9,9 @@ Partial Public Class frmOrd_ConsultarOrdCom
     ' ************************************************************************************************
     ' ************************************************************************************************
 
+    Private blnErrStaSur As Boolean = False
+    Private bolErrAvisado As Boolean = False   ' Un solo aviso de error por recorrido de la lista
+
 #End Region
 
     Private Sub Verifica_Empaque()
@@ -103,6 +106,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
             cnnBDOpeCdxIns.Open()
 
             intMax = davDoc.Count
+            bolErrAvisado = False
 
             Parametros_ProgressBar()
 
@@ -120,14 +124,18 @@ Partial Public Class frmOrd_ConsultarOrdCom
                         Try
                             Dim objTemp As Object = cmdSum.ExecuteScalar()
                             ' SUM returns NULL for an order with no items, and that counts as 0. A
-                            ' failed query also counts as 0.
+                            ' failed query is reported and leaves the amounts empty.
                             If IsDBNull(objTemp) Then
                                 decSub = 0
                             Else
                                 decSub = CType(objTemp, Decimal)
                             End If
                         Catch exc As Exception
-                            decSub = 0
+                            If Not bolErrAvisado Then MessageBox.Show(exc.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            bolErrAvisado = True
+                            dr1("aSub") = DBNull.Value
+                            dr1("aTot") = DBNull.Value
+                            Continue For
                         End Try
                         dr1("aSub") = decSub
                         ' The total is the items subtotal plus the stored aIva, e.g. 1000 + 160 =
@@ -160,6 +168,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
             cnnBDOpeCoc.Open()
 
             intMax = davDoc.Count
+            bolErrAvisado = False
 
             Parametros_ProgressBar()
 
@@ -175,6 +184,9 @@ Partial Public Class frmOrd_ConsultarOrdCom
                     strFol = ""
                 End Try
                 Leer_StaSur()
+                If blnErrStaSur Then
+                    Continue For
+                End If
                 If davCoc.Count > 0 Then
                     strSta = "0"
                 Else
@@ -205,7 +217,8 @@ Partial Public Class frmOrd_ConsultarOrdCom
 
         Try
             ' Clearing first empties the rows davCoc still points to, so a failed Fill leaves no
-            ' items from the previous order and the order counts as fully received.
+            ' items from the previous order. A failure is reported and the order status is kept.
+            blnErrStaSur = False
             dasCoc.Clear()
             strCoc = "SELECT * FROM vwMoc WHERE aCve = @aCve AND aSur < aCan"
             dapCoc.SelectCommand = New SqlCommand(strCoc, cnnBDOpeCoc)
@@ -218,6 +231,9 @@ Partial Public Class frmOrd_ConsultarOrdCom
                 davCoc = dasCoc.Tables("tabCoc").DefaultView
             End If
         Catch ex As Exception
+            blnErrStaSur = True
+            If Not bolErrAvisado Then MessageBox.Show(ex.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            bolErrAvisado = True
         Finally
             dapCoc.Dispose()
             dasCoc.Dispose()
