@@ -103,7 +103,11 @@ Public Class frmOrd_ConsultarTabRef
 
         ' Single quotes are doubled so a typed apostrophe does not end the RowFilter literal. The
         ' * on each side matches the text anywhere in the value.
-        strFilNombre = "(aDes LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        If modAc = 0 Then
+            strFilNombre = "(aDes LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        Else
+            strFilNombre = "(aNom LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        End If
         strFiltro = ""
 
         ' An empty box clears the filter and shows every row.
