@@ -785,7 +785,7 @@ Partial Class frmOrd_ManBorOrdCom
         '
         Me.ConsultarOrdenesDeCompraToolStripMenuItem.Name = "ConsultarOrdenesDeCompraToolStripMenuItem"
         Me.ConsultarOrdenesDeCompraToolStripMenuItem.Size = New System.Drawing.Size(230, 22)
-        Me.ConsultarOrdenesDeCompraToolStripMenuItem.Text = "&Consultar ordenes de compra"
+        Me.ConsultarOrdenesDeCompraToolStripMenuItem.Text = "&Consultar almacenes"
         '
         'Label2
         '
