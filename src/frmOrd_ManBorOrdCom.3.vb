@@ -8,6 +8,8 @@ Namespace SelraRix
 Partial Public Class frmOrd_ManBorOrdCom
     Inherits System.Windows.Forms.Form
 
+    Private bolDatosActualizados As Boolean
+
     Private Sub frmOrd_Compras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         strSistema = modSistema
         modClaveAlm = "" : modClaveIva = "" : modClavePrv = "" : modClaveIns = ""
@@ -154,6 +156,7 @@ Partial Public Class frmOrd_ManBorOrdCom
         strDatos = strCompras : Actualiza_datosSvrCorp() : If bolErrCnx Then Exit Sub
 
         Grabar_Cdx2()
+        If bolErrCnx Then MessageBox.Show("Error al grabar partidas de la orden " & strFolio, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
     Private Sub Genera_folioOpeSvrCorp()
@@ -434,6 +437,8 @@ Partial Public Class frmOrd_ManBorOrdCom
 
             ' The key is the row's own aCve (its year followed by the folio).
             strAno = datFecha.Year.ToString : strClave = davDoc(grdDoc.CurrentRowIndex)("aCve").ToString.Trim : Beep()
+            ' The row itself: changing its flag can take it out of the filtered view.
+            Dim drDoc As DataRow = davDoc(grdDoc.CurrentRowIndex).Row
 
             ' Only the status values "0" and "1" can be toggled. Any other value does nothing.
             Select Case strSfa
@@ -446,10 +451,11 @@ Partial Public Class frmOrd_ManBorOrdCom
 
                     If Respuesta = MsgBoxResult.Yes Then
                         ' The grid's view takes the new status before the UPDATE runs. If
-                        ' Actualiza_datos fails, it only shows a message.
+                        ' Actualiza_datos fails, the row gets its status back.
                         davDoc(grdDoc.CurrentRowIndex)("aSfa") = "1"
                         strSta = "1"
                         Actualizar_Sfa()
+                        If Not bolDatosActualizados Then drDoc("aSfa") = "0" : Exit Sub
                         Procesa_grid()
                         Exhibe_Factura()
                     End If
@@ -464,6 +470,7 @@ Partial Public Class frmOrd_ManBorOrdCom
                         davDoc(grdDoc.CurrentRowIndex)("aSfa") = "0"
                         strSta = "0"
                         Actualizar_Sfa()
+                        If Not bolDatosActualizados Then drDoc("aSfa") = "1" : Exit Sub
                         Procesa_grid()
                         Exhibe_Factura()
                     End If
@@ -489,7 +496,7 @@ Partial Public Class frmOrd_ManBorOrdCom
     End Sub
 
     ''' <summary>
-    ''' Any error here is swallowed, so the totals and lines can keep showing the previous order.
+    ''' On any error the lines and totals are cleared, and a read error on a selected order is shown.
     ''' </summary>
     Private Sub Exhibe_Factura()
 
@@ -512,6 +519,11 @@ Partial Public Class frmOrd_ManBorOrdCom
             Calcula_total()
 
         Catch ex As Exception
+            ' Sin orden elegida (lista vacía) no hay mensaje; en ambos casos la rejilla de renglones queda
+            ' ligada y vacía, como en Cargar_Forma, y los totales en cero.
+            If grdDoc.CurrentRowIndex >= 0 And grdDoc.CurrentRowIndex < davDoc.Count Then MessageBox.Show(ex.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            strClave = "" : decTotIva = 0 : txtIva.Text = Strings.Format(decTotIva, "#,##0.00")
+            Leer_Cdx() : Calcula_total()
         End Try
     End Sub
 
@@ -542,12 +554,14 @@ Partial Public Class frmOrd_ManBorOrdCom
     ''' </summary>
     Private Sub Actualiza_datos()
 
+        bolDatosActualizados = False
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe : cnnBDOpe.Open()
 
             cmdDatos = New SqlCommand(strDatos, cnnBDOpe)
 
             cmdDatos.ExecuteNonQuery()
+            bolDatosActualizados = True
 
         Catch ex As Exception
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
