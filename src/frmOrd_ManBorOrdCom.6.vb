@@ -40,7 +40,7 @@ Partial Public Class frmOrd_ManBorOrdCom
         Finally
             cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If darAlm IsNot Nothing Then darAlm.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -211,6 +211,7 @@ Partial Public Class frmOrd_ManBorOrdCom
                                     strSta = "1" : Exit For
                                 End If
                             Catch ex As Exception
+                                strSta = "1" : Exit For
                             End Try
                         Next
                         If strSta = "0" Then
