@@ -320,6 +320,7 @@ Public Class frmOrd_ManEmailWA
         Try
 
             bolExistePrv = False
+            strTel = ""
             strEmail = ""
             strEmail2 = ""
 
@@ -368,7 +369,7 @@ Public Class frmOrd_ManEmailWA
         Finally
             cmdProveedores.Dispose()
             dapProveedores.Dispose()
-            darProveedores.Close()
+            If darProveedores IsNot Nothing Then darProveedores.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -419,7 +420,7 @@ Public Class frmOrd_ManEmailWA
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
             cnnBDOpeCli.Close()
             cnnBDOpeCli.Dispose()
         End Try
