@@ -344,12 +344,13 @@ Partial Public Class frmOrd_ManModOrdCom
             txtTipIns.Text = Mid(strClaveIns, 1, 1) : txtIns.Text = Mid(strClaveIns, 2)
             lblIns.Text = davCdx(grdCdx.CurrentRowIndex)("aTxt").ToString.Trim
             Try
-                ' A null or unconvertible aFem falls back to 1, which shows the stored quantity
+                ' A null, zero or unconvertible aFem falls back to 1, which shows the stored quantity
                 ' and price unchanged.
                 If Not IsDBNull(davCdx(grdCdx.CurrentRowIndex)("aFem")) Then decFem = CDec(davCdx(grdCdx.CurrentRowIndex)("aFem")) Else decFem = 1
             Catch ex As Exception
                 decFem = 1
             End Try
+            If decFem = 0 Then decFem = 1
 
             ' Stored quantity and price are in the base unit. When the factor applies they are
             ' shown per purchase unit. For example, aCan 24 with aFem 12 shows 2.0000, and aUni
