@@ -129,7 +129,7 @@ Partial Public Class frmOrd_ManModOrdCom
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -193,7 +193,7 @@ Partial Public Class frmOrd_ManModOrdCom
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -230,7 +230,7 @@ Partial Public Class frmOrd_ManModOrdCom
         Finally
             cmdIva.Dispose()
             dapIva.Dispose()
-            darIva.Close()
+            If darIva IsNot Nothing Then darIva.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -267,7 +267,7 @@ Partial Public Class frmOrd_ManModOrdCom
         Finally
             cmdPorIva.Dispose()
             dapPorIva.Dispose()
-            darPorIva.Close()
+            If darPorIva IsNot Nothing Then darPorIva.Close()
             cnnBDOpePorIva.Close()
             cnnBDOpePorIva.Dispose()
         End Try
@@ -347,7 +347,7 @@ Partial Public Class frmOrd_ManModOrdCom
         Finally
             cmdProveedores.Dispose()
             dapProveedores.Dispose()
-            darProveedores.Close()
+            If darProveedores IsNot Nothing Then darProveedores.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -385,7 +385,7 @@ Partial Public Class frmOrd_ManModOrdCom
         Finally
             cmdCiudades.Dispose()
             dapCiudades.Dispose()
-            darCiudades.Close()
+            If darCiudades IsNot Nothing Then darCiudades.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -757,7 +757,7 @@ Partial Public Class frmOrd_ManModOrdCom
                     Try
                         intFolio = darOpe.GetInt32(9)
                     Catch ex As Exception
-                        strFolio = "0"
+                        intFolio = 0
                     End Try
                     ' Nothing is written back here. The next number is only computed for display.
                     intFolio = intFolio + 1
@@ -786,7 +786,7 @@ Partial Public Class frmOrd_ManModOrdCom
         Finally
             cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
