@@ -120,9 +120,9 @@ Partial Public Class frmOrd_ManModOrdCom
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -634,9 +634,9 @@ Partial Public Class frmOrd_ManModOrdCom
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdAge.Dispose()
+            If cmdAge IsNot Nothing Then cmdAge.Dispose()
             dapAge.Dispose()
-            darAge.Close()
+            If darAge IsNot Nothing Then darAge.Close()
             cnnBDOpeAge.Close()
             cnnBDOpeAge.Dispose()
         End Try
