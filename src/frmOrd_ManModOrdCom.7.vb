@@ -26,6 +26,7 @@ Partial Public Class frmOrd_ManModOrdCom
         '" Para mostrar nombre del almacen
         Try
             bolExisteAlm = False
+            strNomAlm = ""
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
             strAlm = "SELECT * FROM OpeAlm WHERE OpeAlm_Clave = " & PreparaStr(txtAlm.Text)
@@ -33,7 +34,7 @@ Partial Public Class frmOrd_ManModOrdCom
             dapAlm.SelectCommand = New SqlCommand(strAlm, cnnBDOpe)
             darAlm = cmdAlm.ExecuteReader
             ' strNomAlm is only assigned when a row is read. If the warehouse key matches nothing,
-            ' the field keeps whatever name it held before and bolExisteAlm stays False.
+            ' the field stays empty and bolExisteAlm stays False.
             If darAlm.HasRows Then
                 If darAlm.Read Then
                     Try
@@ -51,9 +52,9 @@ Partial Public Class frmOrd_ManModOrdCom
         Finally
             ' These calls run even when Open or ExecuteReader failed. cnnBDOpe is disposed here,
             ' so the next user has to set its connection string and open it again.
-            cmdAlm.Dispose()
+            If cmdAlm IsNot Nothing Then cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If darAlm IsNot Nothing Then darAlm.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -244,9 +245,8 @@ Partial Public Class frmOrd_ManModOrdCom
                     davCdxIns(intI).Item("aCan") = davCdxIns(intI).Item("aCan") / davCdxIns(intI).Item("aFem")
                 Catch ex As Exception
                 End Try
-                ' decFem is the form field, not the row's aFem, so every row takes the same
-                ' branch.
-                If decFem > 1 Then
+                ' Each row takes the branch for its own packing factor aFem.
+                If Not IsDBNull(davCdxIns(intI).Item("aFem")) AndAlso davCdxIns(intI).Item("aFem") > 1 Then
                     Try
                         davCdxIns(intI).Item("aUco") = davCdxIns(intI).Item("aUem")
                     Catch ex As Exception
