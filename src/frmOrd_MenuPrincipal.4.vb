@@ -519,7 +519,7 @@ Partial Public Class frmOrd_MenuPrincipal
         mPswEmiAlt = ""
         If File.Exists(strTxt) = True Then
             FileOpen(1, strTxt, OpenMode.Input)
-            strLinea = LineInput(1)
+            If EOF(1) Then strLinea = "" Else strLinea = LineInput(1)
             Dim strArr() As String
             strArr = Split(strLinea, ",")
             Try
@@ -562,6 +562,7 @@ Partial Public Class frmOrd_MenuPrincipal
         strPath = "\Grupo Cumbre\Ordenes de Compra\"
         strSft = "SelraRix.Exe"
         strSft = strPF & strPath & strSft
+        If File.Exists(strSft) = False Then strSft = Application.ExecutablePath
         Me.lblVer.Text = FileVersionInfo.GetVersionInfo(strSft).FileVersion
 
         If Mid(modOpciones, 37, 1) = "1" Then
@@ -604,6 +605,7 @@ Partial Public Class frmOrd_MenuPrincipal
                 Cursor.Current = Cursors.Default
                 Beep()
                 Me.Close()
+                Exit Sub
         End Select
 
         clsResizeParent = New claseResizeForm
