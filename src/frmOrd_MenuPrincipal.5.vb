@@ -45,8 +45,8 @@ Partial Public Class frmOrd_MenuPrincipal
             MessageBox.Show("Error al leer registro: " & Err.Number & " " & Err.Description, "Error", _
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdDatos.Dispose()
-            darTemp.Close()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
+            If darTemp IsNot Nothing Then darTemp.Close()
             cnnBDSEG.Close()
             cnnBDSEG.Dispose()
         End Try
@@ -209,8 +209,8 @@ Partial Public Class frmOrd_MenuPrincipal
             MessageBox.Show(myExceptionU.Message.ToString, "Error", _
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdDatos.Dispose()
-            darTemp.Close()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
+            If darTemp IsNot Nothing Then darTemp.Close()
             cnnBDSEG.Close()
             cnnBDSEG.Dispose()
         End Try
