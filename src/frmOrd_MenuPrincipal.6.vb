@@ -250,9 +250,9 @@ Partial Public Class frmOrd_MenuPrincipal
         Finally
             ' The Finally always closes and disposes the connection and helpers, whether or not a
             ' row was found.
-            cmdOpe.Dispose()
+            If cmdOpe IsNot Nothing Then cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -314,7 +314,11 @@ Partial Public Class frmOrd_MenuPrincipal
         ' box is measured.
         ReDim Preserve points(2)
         grx.DrawImage(img, points)
+        grx.Dispose()
+        img.Dispose()
+        Dim imgAnt As Image = PicLogo.Image
         PicLogo.Image = imgRot
+        If imgAnt IsNot Nothing Then imgAnt.Dispose()
         ' After the 360-degree frame the animation stops itself, and Timer2 restarts it.
         If intIr > 360 Then
             Timer1.Enabled = False
@@ -488,16 +492,17 @@ Partial Public Class frmOrd_MenuPrincipal
             ' sp_password takes its arguments in the order old password, new password, login,
             ' matching the parameters added below.
             strParametros = "EXEC sp_password @PswAnt, @PswNew, @Usuario"
-            cmdParametros = New SqlCommand(strParametros, cnnBDSEG)
+            cmdParametros = New SqlCommand(strParametros, cnnBDOpe)
             cmdParametros.Parameters.AddWithValue("@PswAnt", If(modPswSql, ""))
             cmdParametros.Parameters.AddWithValue("@PswNew", If(modPswSqlNew, ""))
             cmdParametros.Parameters.AddWithValue("@Usuario", If(modSa, ""))
-            dapParametros.UpdateCommand = New SqlCommand(strParametros, cnnBDSEG)
+            dapParametros.UpdateCommand = New SqlCommand(strParametros, cnnBDOpe)
             cmdParametros.ExecuteNonQuery()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             dapParametros.Dispose()
-            cmdParametros.Dispose()
+            If cmdParametros IsNot Nothing Then cmdParametros.Dispose()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
