@@ -60,7 +60,7 @@ Partial Public Class frmOrd_MenuPrincipal
         Catch exc As Exception
         Finally
             dapVersion.Dispose()
-            cmdVersion.Dispose()
+            If cmdVersion IsNot Nothing Then cmdVersion.Dispose()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -85,7 +85,7 @@ Partial Public Class frmOrd_MenuPrincipal
                 MessageBox.Show("Error al actualizar datos:" & CStr(Err.Number) & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 cnnBDOpe.Close()
-                cmdOpe.Dispose()
+                If cmdOpe IsNot Nothing Then cmdOpe.Dispose()
             End Try
             ' Sounds whether the update succeeded or failed. The inner Catch has already shown any
             ' database error.
@@ -139,7 +139,7 @@ Partial Public Class frmOrd_MenuPrincipal
         objErrLog = My.Computer.FileSystem.OpenTextFileWriter(Mid(CurDir(), 1, 2) + "\SierraDocs\Bitacoras\Bitacora_Ord.log", True)
         ' The timestamp shows day, upper-cased abbreviated month, four-digit year and 24-hour
         ' time, followed by the message.
-        objErrLog.WriteLine(Format(Now, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper() + strMsgLog, False)
+        objErrLog.WriteLine(Format(Now, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper() + strMsgLog)
         objErrLog.Close()
     End Sub
 
@@ -208,7 +208,7 @@ Partial Public Class frmOrd_MenuPrincipal
         Catch exc As Exception
         Finally
             dapVersion.Dispose()
-            cmdVersion.Dispose()
+            If cmdVersion IsNot Nothing Then cmdVersion.Dispose()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -326,9 +326,9 @@ Partial Public Class frmOrd_MenuPrincipal
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdPdv.Dispose()
+            If cmdPdv IsNot Nothing Then cmdPdv.Dispose()
             dapPdv.Dispose()
-            darPdv.Close()
+            If darPdv IsNot Nothing Then darPdv.Close()
             cnnBDPdv.Close()
             cnnBDPdv.Dispose()
         End Try
