@@ -52,6 +52,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         ' The connection is opened once for the whole loop. Leer_InsIns runs its query on it and
         ' leaves it open.
         cnnBDOpeIns.Open()
+        Try
         For intJ = 0 To davCdxIns.Count - 1
             ' Rows are taken by table index while the count comes from the view, so davCdxIns must
             ' keep table order (no sort or filter).
@@ -79,8 +80,8 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 decSur = 0.0
             End Try
             decCan = decCan - decSur
-            txtCan.Text = decCan
             If decCan < 0 Then decCan = 0.0
+            txtCan.Text = decCan
 
             lblUni.Text = dr3.Item("aUco")
             Try
@@ -115,9 +116,10 @@ Partial Public Class frmOrd_OrdenesDeCompra
             Definir_DecIvaIns()
             Registra_EnGrid()
         Next
-
+        Finally
         cnnBDOpeIns.Close()
         cnnBDOpeIns.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -334,7 +336,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
             cnnBDOpeCli.Close()
             cnnBDOpeCli.Dispose()
         End Try
@@ -375,6 +377,8 @@ Partial Public Class frmOrd_OrdenesDeCompra
     Private Sub Calcular_MinMax()
         Try
             bolExisteIns = False
+            decMin = 0.0
+            decMax = 0.0
             strIfi = "SELECT * FROM OpeIfi WHERE OpeIfi_Cve = @Cve"
             cmdIfi = New SqlCommand(strIfi, cnnBDOpeIfi)
             cmdIfi.Parameters.AddWithValue("@Cve", txtAlm.Text & strClaveIns)
@@ -565,6 +569,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
 
     Private Sub Leer_Almacen()
         Try
+            Dim strCveAlm As String = txtAlm.Text
             bolExisteAlm = False
             txtAlm.Text = ""
             strCtaAlm = ""
@@ -573,7 +578,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
             cnnBDOpe.Open()
             strAlm = "SELECT * FROM OpeAlm WHERE OpeAlm_Clave = @Clave"
             cmdAlm = New SqlCommand(strAlm, cnnBDOpe)
-            cmdAlm.Parameters.AddWithValue("@Clave", txtAlm.Text)
+            cmdAlm.Parameters.AddWithValue("@Clave", strCveAlm)
             dapAlm.SelectCommand = New SqlCommand(strAlm, cnnBDOpe)
             darAlm = cmdAlm.ExecuteReader
 
@@ -599,7 +604,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If darAlm IsNot Nothing Then darAlm.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -614,11 +619,11 @@ Partial Public Class frmOrd_OrdenesDeCompra
             strClave = modClave
             Leer_CdxPre()
             ' Conversion runs before the total so that the total is in the selected currency. Any
-            ' error leaves the budget partly loaded without a message.
+            ' error is shown and leaves the budget partly loaded.
             If radD.Checked Then Convierte_a_Dolares()
             Calcula_total()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
