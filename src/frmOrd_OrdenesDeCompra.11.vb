@@ -70,7 +70,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdDoc2.Dispose()
             dapDoc2.Dispose()
-            darDoc2.Close()
+            If darDoc2 IsNot Nothing Then darDoc2.Close()
             cnnBDOpe2.Close()
             cnnBDOpe2.Dispose()
         End Try
@@ -129,7 +129,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         ' is "C:\SierraDocs\Bitacora_Ord.log" when running from drive C. The file is opened for
         ' appending.
         objEscritura2 = My.Computer.FileSystem.OpenTextFileWriter(Mid(CurDir, 1, 2) & "\SierraDocs\Bitacora_Ord.log", True)
-        objEscritura2.WriteLine(Format(Now, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper & strMsgLog, False)
+        objEscritura2.WriteLine(Format(Now, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper & strMsgLog)
         objEscritura2.Close()
     End Sub
     ''' <summary>
@@ -376,6 +376,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 End If
                 Grabar_Mail()
                 pd.Hide()
+                pd.Dispose()
             End If
         End If
 
@@ -390,15 +391,15 @@ Partial Public Class frmOrd_OrdenesDeCompra
                     ' modVecCom.
                     If Mid(mVecAutPdv, 40, 1) = "1" Then  ' 40-Envío automático de pedidos por WhatsApp.   0-No   1-Si
                         Enviar_WhatsApp()
+                        Select Case bolInter
+                            Case False
+                                strMensaje = strMensaje & " WhatsApp PDF no enviado. "
+                                bolErrInt = True
+                            Case True
+                                strMensaje = strMensaje & " WhatsApp PDF enviado. "
+                        End Select
                     End If
                 End If
-                Select Case bolInter
-                    Case False
-                        strMensaje = strMensaje & " WhatsApp PDF no enviado. "
-                        bolErrInt = True
-                    Case True
-                        strMensaje = strMensaje & " WhatsApp PDF enviado. "
-                End Select
             End If
         End If
 
