@@ -390,6 +390,11 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 End If
             End If
         Catch ex As Exception
+            Try
+                FileClose(1)
+            Catch ex2 As Exception
+            End Try
+            cnnBDOpeAud.Close()
             Beep()
             MessageBox.Show("No hay conexión al Servidor Corporativo " & mUrlSvrCorp & Chr(13) & "Falla de internet, o no hay conexión a la Base de Datos." & Chr(13) & Chr(13) & "Verifique, o intentar mas tarde.", "No se permite auditar....", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
