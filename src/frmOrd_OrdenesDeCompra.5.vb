@@ -4,6 +4,8 @@ Namespace SelraRix
 Partial Public Class frmOrd_OrdenesDeCompra
     Inherits System.Windows.Forms.Form
 
+    Private bolFalloDoc As Boolean = False
+
     Private Sub mnuConOrdCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConOrdCom.Click
 
         Cursor.Current = Cursors.WaitCursor
@@ -39,9 +41,16 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 Try : strUco = dr3("aUco") : Catch ex As Exception : strUco = "" : End Try
                 Try : strUem = dr3("aUem") : Catch ex As Exception : strUem = lblUni.Text.Trim : End Try
                 Try : decCan = dr3("aCan") : Catch ex As Exception : decCan = 0 : End Try
-                txtCan.Text = Format(decCan, "#,##0.00").ToString
+                ' Con la posición 173 en "1", Verifica_Empaque2 ya dejó cantidad y precio en empaques
+                If Mid(modVecCom, 173, 1) <> "1" And decFem > 1 Then
+                    decCan = decCan / decFem
+                End If
+                txtCan.Text = Format(decCan, "#,##0.0000").ToString
                 Try : lblUni.Text = dr3("aUco") : Catch ex As Exception : lblUni.Text = "" : End Try
                 Try : decUni = dr3("aUni") : Catch ex As Exception : decUni = 0 : End Try
+                If Mid(modVecCom, 173, 1) <> "1" And decFem > 1 Then
+                    decUni = decUni * decFem
+                End If
                 txtUni.Text = Format(decUni, "#,##0.00").ToString
                 Try : decExt = dr3("aExt") : Catch ex As Exception : decExt = 0 : End Try
                 txtUni.Text = Format(decUni, "#,##0.0000").ToString
@@ -74,6 +83,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
 
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
+            davCdx3 = New DataView
         Finally
             dapCdx3.Dispose()
             dasCdx3.Dispose()
@@ -313,7 +323,11 @@ Partial Public Class frmOrd_OrdenesDeCompra
 
         strClavePol = ""
 
+        bolFalloDoc = False
         Grabar_Doc()
+        If bolFalloDoc Then
+            Exit Sub
+        End If
 
         If Mid(modVecFac, 91, 1) = "1" And bolImp = False Then
 
@@ -350,6 +364,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 End If
 
                 frmOrd_ManEnviando.Hide()
+                frmOrd_ManEnviando.Dispose()
 
                 Grabar_Mail()
 
@@ -510,7 +525,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         If modAno = Today.Year Then
             strFechaG2 = Format(CDate(Today.Date.ToShortDateString), "yyyyMMdd").ToString
         Else
-            strFechaG2 = Format(DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") + modMesOpe, StrDup(2 - Len(Today.Day.ToString), "0") + Today.Day.ToString), "yyyyMMdd").ToString
+            strFechaG2 = Format(DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") + modMesOpe, Math.Min(Today.Day, Date.DaysInMonth(CInt(modAno), CInt(modMesOpe)))), "yyyyMMdd").ToString
         End If
 
         Try
@@ -576,6 +591,8 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Catch ex As Exception
             MessageBox.Show("Error al grabar cliente: " + CStr(Err.Number) + " " + Err.Description,
                             "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            bolFalloDoc = True
+            Exit Sub
         Finally
             dapCompras.Dispose()
         End Try
