@@ -74,7 +74,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdZon.Dispose()
             dapZon.Dispose()
-            darZon.Close()
+            If darZon IsNot Nothing Then darZon.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -475,7 +475,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -501,18 +501,18 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Dim er As Exception
         Tipo_de_Cambio()
         If davCdx.Count > 0 Then
-            ' The loop counts rows through the view but indexes the table's Rows. The two line up
-            ' only while the view has no sort or filter.
+            ' Rows are taken through the view, so a line deleted in the grid is skipped.
             For intI = 0 To davCdx.Count - 1
                 Try
-                    dr1 = dasCdx.Tables("tblCdx").Rows(intI)
-                    ' A row whose aIns or aUni cannot be read or converted is skipped silently.
-                    ' Only failures outside this block show a message.
+                    dr1 = davCdx(intI).Row
+                    ' A row whose aIns or aUni cannot be read or converted is skipped, and its
+                    ' error is shown.
                     Try
                         strClaveIns = dr1("aIns")
                         ' For example, 10.0000 at a rate of 18.5000 becomes 185.0000.
                         dr1("aUni") = dr1("aUni") * decTca
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message.ToString)
                     End Try
                 Catch er
                     MessageBox.Show(er.Message.ToString)
@@ -576,7 +576,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpeCto.Close()
             cnnBDOpeCto.Dispose()
         End Try
@@ -609,7 +609,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdIva.Dispose()
             dapIva.Dispose()
-            darIva.Close()
+            If darIva IsNot Nothing Then darIva.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -642,7 +642,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdPorIva.Dispose()
             dapPorIva.Dispose()
-            darPorIva.Close()
+            If darPorIva IsNot Nothing Then darPorIva.Close()
             cnnBDOpePorIva.Close()
             cnnBDOpePorIva.Dispose()
         End Try
