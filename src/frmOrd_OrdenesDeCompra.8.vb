@@ -9,6 +9,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         strClaveIns = txtTipIns.Text + txtIns.Text
         cnnBDOpeExi.ConnectionString = modstrcnnBDOpe
         cnnBDOpeExi.Open()
+        Try
 
         decCanInvFisicoInicial = 0
         strOpeExi = "SELECT * FROM vwIfiCif WHERE aCve = " + PreparaStr(txtAlm.Text + strClaveIns)
@@ -77,8 +78,10 @@ Partial Public Class frmOrd_OrdenesDeCompra
         dapOpeExi.Dispose()
         dasOpeExi.Dispose()
 
+        Finally
         cnnBDOpeExi.Close()
         cnnBDOpeExi.Dispose()
+        End Try
     End Sub
 
     Private Sub Leer_Mov()
@@ -227,9 +230,9 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString())
         Finally
-            cmdGpo.Dispose()
+            If cmdGpo IsNot Nothing Then cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpe.Close()         'Se cierra la conexion
             cnnBDOpe.Dispose()
         End Try
@@ -261,9 +264,9 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString())
         Finally
-            cmdAlm.Dispose()
+            If cmdAlm IsNot Nothing Then cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If darAlm IsNot Nothing Then darAlm.Close()
             cnnBDOpe.Close()         'Se cierra la conexion
             cnnBDOpe.Dispose()
         End Try
@@ -575,9 +578,13 @@ Partial Public Class frmOrd_OrdenesDeCompra
                     GoTo Sigue
                 Catch exc As Exception
                     MessageBox.Show(exc.Message.ToString())
+                Finally
+                    COLCorreo.Dispose()
                 End Try
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString())
+            Finally
+                datAdjunto.Dispose()
             End Try
 
 Sigue:
