@@ -35,9 +35,9 @@ Partial Public Class frmOrd_OrdenesDeCompra
                     bolSsl = True
             End Select
             attachment = New System.Net.Mail.Attachment(strPath1)
+            Dim SmtpMail As New SmtpClient
+            Dim correo As New MailMessage
             Try
-                Dim SmtpMail As New SmtpClient
-                Dim correo As New MailMessage
                 If mDeEmiAlt = "" Then
                     SmtpMail.Credentials = New System.Net.NetworkCredential(mDeEmi, mPswEmi)
                 Else
@@ -71,6 +71,10 @@ Partial Public Class frmOrd_OrdenesDeCompra
                 End Try
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString)
+            Finally
+                correo.Dispose()
+                SmtpMail.Dispose()
+                attachment.Dispose()
             End Try
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
@@ -116,6 +120,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
             Genera_folioOpeSvrCorp()
             strClaveP = modAno & "1" & StrDup(5 - Len(intFolio.ToString), "0") & intFolio.ToString
             strFolio = "1" & StrDup(5 - Len(intFolio.ToString), "0") & intFolio.ToString
+            If bolErrCnx = True Then Exit Sub
         End If
 
         strCC = "1"
@@ -348,9 +353,9 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdAge.Dispose()
+            If cmdAge IsNot Nothing Then cmdAge.Dispose()
             dapAge.Dispose()
-            darAge.Close()
+            If darAge IsNot Nothing Then darAge.Close()
             cnnBDOpeAge.Close()
             cnnBDOpeAge.Dispose()
         End Try
