@@ -478,12 +478,13 @@ Module sierra_norretix
         ' even if opeConnStr now points at a different catalog.
         If bolBDCheck Then Return True
 
+        Dim cnn As New SqlClient.SqlConnection
+
         Try
 
             Dim dt As DataTable
             Dim queryString As String
             Dim cmd As SqlClient.SqlCommand
-            Dim cnn As New SqlClient.SqlConnection
 
             cnn = New SqlClient.SqlConnection
             cmd = New SqlClient.SqlCommand
@@ -601,6 +602,7 @@ Module sierra_norretix
 
             WriteLog("RevisarBdOpe Error: " & ex.Message)
             BdMsgError = ex.Message
+            cnn.Dispose()
             Return False
 
         End Try
