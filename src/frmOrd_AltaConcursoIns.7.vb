@@ -150,7 +150,7 @@ Partial Public Class frmOrd_AltaConcursoIns
         Finally
             cmdConc.Dispose()
             dapConc.Dispose()
-            darConc.Close()
+            If darConc IsNot Nothing Then darConc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

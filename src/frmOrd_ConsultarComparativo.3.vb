@@ -170,7 +170,7 @@ Partial Public Class frmOrd_ConsultarComparativo
         Finally
             cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If darAlm IsNot Nothing Then darAlm.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -279,7 +279,7 @@ Partial Public Class frmOrd_ConsultarComparativo
         Finally
             cmdConc.Dispose()
             dapConc.Dispose()
-            darConc.Close()
+            If darConc IsNot Nothing Then darConc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -314,7 +314,7 @@ Partial Public Class frmOrd_ConsultarComparativo
         Finally
             cmdConc.Dispose()
             dapConc.Dispose()
-            darConc.Close()
+            If darConc IsNot Nothing Then darConc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -366,7 +366,7 @@ Partial Public Class frmOrd_ConsultarComparativo
         Finally
             cmdOco.Dispose()
             dapOco.Dispose()
-            darOco.Close()
+            If darOco IsNot Nothing Then darOco.Close()
             cnnBDOpeOco.Close()
             cnnBDOpeOco.Dispose()
         End Try
@@ -604,7 +604,7 @@ Partial Public Class frmOrd_ConsultarComparativo
         Finally
             cmdCdxIns2.Dispose()
             dapCdxIns2.Dispose()
-            darCdxIns2.Close()
+            If darCdxIns2 IsNot Nothing Then darCdxIns2.Close()
             cnnBDOpeCdxIns2.Close()
             cnnBDOpeCdxIns2.Dispose()
         End Try

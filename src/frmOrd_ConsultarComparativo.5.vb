@@ -73,7 +73,7 @@ Partial Public Class frmOrd_ConsultarComparativo
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -100,7 +100,7 @@ Partial Public Class frmOrd_ConsultarComparativo
         Finally
             cmdPorIva.Dispose()
             dapPorIva.Dispose()
-            darPorIva.Close()
+            If darPorIva IsNot Nothing Then darPorIva.Close()
             cnnBDOpePorIva.Close()
             cnnBDOpePorIva.Dispose()
         End Try
@@ -226,7 +226,7 @@ Partial Public Class frmOrd_ConsultarComparativo
         Finally
             cmdAge.Dispose()
             dapAge.Dispose()
-            darAge.Close()
+            If darAge IsNot Nothing Then darAge.Close()
             cnnBDOpeAge.Close()
             cnnBDOpeAge.Dispose()
         End Try

@@ -436,7 +436,7 @@ Public Class frmOrd_ConsultarConcPrv
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -482,7 +482,7 @@ Public Class frmOrd_ConsultarConcPrv
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpePorIva.Close()
             cnnBDOpePorIva.Dispose()
         End Try
@@ -520,7 +520,7 @@ Public Class frmOrd_ConsultarConcPrv
         Finally
             cmdPorIva.Dispose()
             dapPorIva.Dispose()
-            darPorIva.Close()
+            If darPorIva IsNot Nothing Then darPorIva.Close()
             cnnBDOpePorIva.Close()
             cnnBDOpePorIva.Dispose()
         End Try
@@ -568,7 +568,7 @@ Public Class frmOrd_ConsultarConcPrv
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

@@ -289,7 +289,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
         Finally
             cmdAge.Dispose()
             dapAge.Dispose()
-            darAge.Close()
+            If darAge IsNot Nothing Then darAge.Close()
             cnnBDOpeAge.Close()
             cnnBDOpeAge.Dispose()
         End Try
@@ -359,7 +359,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
         Finally
             cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If darAlm IsNot Nothing Then darAlm.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

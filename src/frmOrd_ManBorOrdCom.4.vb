@@ -28,7 +28,7 @@ Partial Public Class frmOrd_ManBorOrdCom
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -75,7 +75,7 @@ Partial Public Class frmOrd_ManBorOrdCom
         Finally
             cmdProveedores.Dispose()
             dapProveedores.Dispose()
-            darProveedores.Close()
+            If darProveedores IsNot Nothing Then darProveedores.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -111,7 +111,7 @@ Partial Public Class frmOrd_ManBorOrdCom
         Finally
             cmdCiudades.Dispose()
             dapCiudades.Dispose()
-            darCiudades.Close()
+            If darCiudades IsNot Nothing Then darCiudades.Close()
             cnnBDOpeCiu.Close()
             cnnBDOpeCiu.Dispose()
         End Try
@@ -237,7 +237,7 @@ Partial Public Class frmOrd_ManBorOrdCom
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

@@ -528,7 +528,7 @@ Partial Public Class frmOrd_ManBorOrdCom
         Finally
             cmdAge.Dispose()
             dapAge.Dispose()
-            darAge.Close()
+            If darAge IsNot Nothing Then darAge.Close()
             cnnBDOpeAge.Close()
             cnnBDOpeAge.Dispose()
         End Try

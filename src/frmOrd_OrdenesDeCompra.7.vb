@@ -103,7 +103,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdProveedores.Dispose()
             dapProveedores.Dispose()
-            darProveedores.Close()
+            If darProveedores IsNot Nothing Then darProveedores.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -135,7 +135,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdProveedores.Dispose()
             dapProveedores.Dispose()
-            darProveedores.Close()
+            If darProveedores IsNot Nothing Then darProveedores.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -164,7 +164,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdCiudades.Dispose()
             dapCiudades.Dispose()
-            darCiudades.Close()
+            If darCiudades IsNot Nothing Then darCiudades.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -503,7 +503,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                         ' read and incremented here, never written back.
                         intFolio = darOpe.GetInt32(9) 'Orden de compra
                     Catch ex As Exception
-                        strFolio = "0"
+                        intFolio = 0
                     End Try
                     intFolio += 1
                     strFolio = intFolio.ToString
@@ -518,7 +518,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
         Finally
             cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
