@@ -94,7 +94,7 @@ Partial Public Class frmOrd_AltaConcursoIns
                     Catch ex As Exception
                         'Se modifico esto por que el día default para Abril es 1/abril/2007 o sea, su yyyy = modAno - 1
                         'y para los que dieron de alta en el 2008 no dejaba hacer ninguna modificacion
-                        dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, StrDup(2 - Len(Today.Day.ToString), "0") & Today.Day.ToString)
+                        dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, Math.Min(Today.Day, Date.DaysInMonth(CInt(modAno), CInt(modMesOpe))))
                     End Try
                     Try
                         ' A null exchange rate or VAT throws on GetDecimal and is shown as zero.
@@ -131,7 +131,7 @@ Partial Public Class frmOrd_AltaConcursoIns
                     If modAno = Today.Year Then
                         dtpFec.Text = Today.ToShortDateString
                     Else
-                        dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, StrDup(2 - Len(Today.Day.ToString), "0") & Today.Day.ToString)
+                        dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, Math.Min(Today.Day, Date.DaysInMonth(CInt(modAno), CInt(modMesOpe))))
                     End If
                 End If
 
@@ -141,7 +141,7 @@ Partial Public Class frmOrd_AltaConcursoIns
                 If modAno = Today.Year Then
                     dtpFec.Text = Today.ToShortDateString
                 Else
-                    dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, StrDup(2 - Len(Today.Day.ToString), "0") & Today.Day.ToString)
+                    dtpFec.Value = DateSerial(modAno, StrDup(2 - Len(modMesOpe), "0") & modMesOpe, Math.Min(Today.Day, Date.DaysInMonth(CInt(modAno), CInt(modMesOpe))))
                 End If
 
             End If
