@@ -137,6 +137,7 @@ Partial Public Class frmOrd_ConsultarComparativo
                 End If
                 Call Grabar_Mail()
                 frm2.Hide()
+                frm2.Dispose()
             End If
         End If
     End Sub

@@ -42,6 +42,7 @@ Public Class frmOrd_ManEmail2
             frmEnv.Show("Enviando Email...")
             Enviar_Email()
             frmEnv.Hide()
+            frmEnv.Dispose()
 
             If bolInter = False Then
                 Beep()
