@@ -460,6 +460,27 @@ Public Class OrdenCompraTests
     End Sub
 
     <Fact>
+    Public Sub Orden_copiada_de_otra_con_empaque_lleva_su_cantidad_y_precio()
+        ' Insumo en cajas de 12: 2 cajas a 120 se graban como 24 a 10; la copia (menú Consultar órdenes) no
+        ' aplica el factor otra vez, ni con la posición 173 (Verifica_Empaque2 ya la pasa a cajas).
+        Entorno.Consulta(modstrcnnBDOpe, "UPDATE OpeIns SET OpeIns_Emp = 12, OpeIns_Uem = 'CAJA' WHERE OpeIns_Cve = '100001'")
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001"
+        Linea(frm, "00001", "2", "120")
+        frm.GuardarToolStripButton.PerformClick()
+        For Each strCve In {"000002", "000003"}
+            If strCve = "000003" Then Mid(modVecCom, 173, 1) = "1"
+            frm.txtPrv.Text = "00010" : frm.txtAlm.Text = "001"
+            EnDialogo(Of frmOrd_ConsultarOrdCom)(AddressOf frm.mnuConOrdCom.PerformClick, Sub(f) f.InsertarToolStripButton.PerformClick())
+            frm.GuardarToolStripButton.PerformClick()
+            Assert.Equal({"100001 24 10 00010"}, Lineas(strAno & strCve))
+        Next
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    <Fact>
     Public Sub Presupuesto_elegido_tras_un_filtro_sin_presupuestos_se_carga()
         For Each strSql As String In {"DELETE FROM OpePre", "DELETE FROM OpeMpr", "DELETE FROM OpeCli", "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom, OpeCli_Ciu) VALUES ('00001', 'CLIENTE SA', '0001')"}
             Entorno.Consulta(modstrcnnBDOpe, strSql)
