@@ -481,6 +481,23 @@ Public Class OrdenCompraTests
     End Sub
 
     <Fact>
+    Public Sub Presupuesto_con_renglon_surtido_de_mas_lo_carga_en_cero()
+        For Each strSql As String In {"DELETE FROM OpePre", "DELETE FROM OpeMpr", "DELETE FROM OpeCli", "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom, OpeCli_Ciu) VALUES ('00001', 'CLIENTE SA', '0001')"}
+            Entorno.Consulta(modstrcnnBDOpe, strSql)
+        Next
+        Ejecuta("INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Mon, OpePre_Tiv, OpePre_Sfa, OpePre_Sta) VALUES (@p0, '00001', @p1, '0', '1', '1', '0')", strAno & "000001", Today)
+        For Each v In {({"100001", 7}), ({"100002", 2})}
+            Ejecuta("INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Iva, OpeMpr_Txt) VALUES (@p0, @p1, 5, 10, @p2, 16, 'PIEZA')", strAno & "000001", v(0), v(1))
+        Next
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        EnDialogo(Of frmOrd_ConsultarPresupuestos)(AddressOf frm.ConsultarPreupuestosToolStripMenuItem.PerformClick, Sub(f) f.InsertarToolStripButton.PerformClick())
+        ' Pendiente = pedido - surtido: 5 - 7 queda en 0, no en -2.
+        Assert.Equal({"0", "3"}, CType(frm.grdCdx.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CDec(r("aCan")).ToString("0.##")).ToArray)
+        frm.Close()
+    End Sub
+
+    <Fact>
     Public Sub Presupuesto_elegido_tras_un_filtro_sin_presupuestos_se_carga()
         For Each strSql As String In {"DELETE FROM OpePre", "DELETE FROM OpeMpr", "DELETE FROM OpeCli", "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom, OpeCli_Ciu) VALUES ('00001', 'CLIENTE SA', '0001')"}
             Entorno.Consulta(modstrcnnBDOpe, strSql)
