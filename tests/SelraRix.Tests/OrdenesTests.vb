@@ -347,6 +347,21 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
+    ' Con empaque (posición 173 de modVecCom), la rejilla de Modificar guarda piezas como OpeMoc: el clic muestra
+    ' cajas y grabar sin cambios deja el renglón como estaba.
+    <Fact>
+    Public Sub Modificar_con_empaque_graba_el_renglon_en_piezas()
+        modVecCom = StrDup(172, "0") & "1" & StrDup(77, "0")
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100001", 24, 10, 0})
+        Dim frm = Modificar(strAno & "000001")
+        ClicRenglon(frm.grdCdx, 0)
+        Assert.Equal("2.0000 120.0000", frm.txtCan.Text & " " & frm.txtUni.Text) ' 24 piezas a 10 = 2 cajas de 12 a 120
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal("24:10", Format(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeMoc_Can FROM OpeMoc"), "0") & ":" & Format(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeMoc_Uni FROM OpeMoc"), "0"))
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
     <Fact>
     Public Sub Modificar_actualiza_el_status_de_todas_las_ordenes()
         Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100002", 4, 50, 4})
