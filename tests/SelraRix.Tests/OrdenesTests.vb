@@ -248,6 +248,29 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
+    ' Un renglón sin surtido registrado (NULL) deja la orden como pendiente: "Borrar todo" no la borra.
+    <Fact>
+    Public Sub Borrar_todo_no_borra_la_orden_con_un_renglon_sin_surtido()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 2, 10, 2}, {"100002", 1, 5, 0})
+        Ejecuta("UPDATE OpeMoc SET OpeMoc_Sur = NULL WHERE OpeMoc_Ins = '100002'")
+        Dim frm = Borrar()
+        frm.BorrarTodoToolStripButton.PerformClick()
+        Assert.NotNull(Campo(strAno & "000001", "OpeOco_Cve"))
+        frm.Close()
+    End Sub
+
+    ' Un filtro que vacía la lista deja los renglones y los totales vacíos, sin mensaje.
+    <Fact>
+    Public Sub Borrar_filtro_que_vacia_la_lista_limpia_renglones_y_totales()
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 0}, {"100002", 1, 5, 0})
+        Dim frm = Borrar()
+        Elige(frm.grdDoc, strAno & "000002")
+        frm.txtNombre.Text = "NADIE"
+        Assert.Equal("0 0 0.00", frm.lblDoc.Text & " " & frm.lblReg.Text & " " & frm.lblSub.Text)
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
     ''' <summary>GAPS §9 #4: un proveedor sin nombre deja su clave y limpia el nombre anterior.</summary>
     <Fact>
     Public Sub Borrar_proveedor_sin_nombre()
@@ -344,6 +367,30 @@ Public Class OrdenesTests
         Assert.Equal({"5:200", "1:40"}, dav.Cast(Of DataRowView).Select(Function(r) CDec(r("aCan")).ToString("0") & ":" & CDec(r("aUni")).ToString("0")).ToArray)
         Assert.Equal("1", Campo(strAno & "000003", "OpeOco_Mon"))
         Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    ' En dólares, con un renglón borrado, el que sigue también se graba en pesos.
+    <Fact>
+    Public Sub Modificar_orden_en_dolares_con_un_renglon_borrado_graba_el_resto_en_pesos()
+        Orden(strAno & "000003", "00010", Today, "1", 20D, "1", {"100002", 3, 200, 0}, {"100002", 1, 40, 0})
+        Dim frm = Modificar(strAno & "000003")
+        ClicRenglon(frm.grdCdx, 0)
+        frm.btnBorrar.PerformClick()
+        frm.GuardarToolStripButton.PerformClick()
+        Assert.Equal("1:40", Format(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeMoc_Can FROM OpeMoc"), "0") & ":" & Format(Entorno.Consulta(modstrcnnBDOpe, "SELECT OpeMoc_Uni FROM OpeMoc"), "0"))
+        Assert.Equal("", avi.Todos())
+        frm.Close()
+    End Sub
+
+    ' Con empaque, la orden impresa lleva la unidad de cada renglón según su propio factor.
+    <Fact>
+    Public Sub Modificar_con_empaque_imprime_la_unidad_de_cada_renglon()
+        modVecCom = StrDup(172, "0") & "1" & StrDup(77, "0")
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100001", 24, 10, 0}, {"100002", 4, 50, 0})
+        Dim frm = Modificar(strAno & "000001")
+        ClicRenglon(frm.grdCdx, 0)
+        Assert.Equal("37:CAJA,PZA", Imprime(frm.ImprimirToolStripButton, "aUco"))
         frm.Close()
     End Sub
 
