@@ -383,6 +383,18 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
+    ' Con empaque y un insumo de factor 0, elegir su renglón lo muestra como está, sin dividir entre cero.
+    <Fact>
+    Public Sub Modificar_con_empaque_y_factor_cero_elige_el_renglon()
+        modVecCom = StrDup(172, "0") & "1" & StrDup(77, "0")
+        Ejecuta("UPDATE OpeIns SET OpeIns_Emp = 0 WHERE OpeIns_Cve = '100001'")
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100001", 24, 10, 0})
+        Dim frm = Modificar(strAno & "000001")
+        ClicRenglon(frm.grdCdx, 0)
+        Assert.Equal("24.0000 10.0000", frm.txtCan.Text & " " & frm.txtUni.Text)
+        frm.Close()
+    End Sub
+
     ' Con empaque, la orden impresa lleva la unidad de cada renglón según su propio factor.
     <Fact>
     Public Sub Modificar_con_empaque_imprime_la_unidad_de_cada_renglon()
