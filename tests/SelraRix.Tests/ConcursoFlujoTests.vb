@@ -218,6 +218,26 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"100001 9 14.4"}, Filas("SELECT OpeMct_Ins, OpeMct_Uni, OpeMct_Iva FROM OpeMct"))
     End Sub
 
+    ' En dólares el precio de cada renglón se grababa en pesos y su iva seguía en dólares.
+    <Fact>
+    Public Sub Concurso_y_cotizacion_en_dolares_graban_el_iva_de_sus_renglones_en_pesos()
+        Mid(modVecCom, 4, 1) = "1" : modTca = 20
+        Dim frm As New frmOrd_AltaConcursoIns
+        frm.Show()
+        Renglon(frm, "100001", "10", "8")
+        frm.GuardarToolStripButton.PerformClick()
+        frm.Close()
+        Dim frmCot = Cotizacion("1", "10")
+        frmCot.txtTipIns.Text = "1" : frmCot.txtIns.Text = "00001"
+        Captura(frmCot.txtCan, "10")
+        Captura(frmCot.txtUni, "8")
+        frmCot.GuardarToolStripButton.PerformClick()
+        frmCot.Close()
+        ' 10 × 8 = 80 dólares, iva 16 % = 12.80; a 20 por dólar: 160 y 256 pesos, como el iva del encabezado.
+        Assert.Equal({"160 256 256"}, Filas("SELECT OpeMco_Uni, OpeMco_Iva, OpeCon_Iva FROM OpeMco INNER JOIN OpeCon ON OpeCon_Cve = OpeMco_Cve"))
+        Assert.Equal({"160 256 256"}, Filas("SELECT OpeMct_Uni, OpeMct_Iva, OpeCot_Iva FROM OpeMct INNER JOIN OpeCot ON OpeCot_CveCot = OpeMct_Cve"))
+    End Sub
+
     ''' <summary>
     ''' Concurso 000001 del año dado (10 piezas de cada insumo) con sus proveedores invitados y cotizaciones,
     ''' escrito en la base: "00010,8,12" = el proveedor cotiza 8 el 100001 y 12 el 100002 ("" = no cotiza).
