@@ -173,6 +173,25 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
+    ''' <summary>Si la autorización no llega a la base, la orden sigue autorizada en la lista (filtrada por autorizadas) y no se anota en la bitácora.</summary>
+    <Fact>
+    Public Sub Consultar_desautorizar_sin_conexion_deja_la_orden_como_estaba()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        Orden(strAno & "000002", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 0})
+        Dim frm = Consultar()
+        frm.cmbAut.SelectedIndex = 1
+        Dim strBitacora As String = Bitacora(), strCnn As String = modstrcnnBDOpe
+        modstrcnnBDOpe = "Data Source=127.0.0.1,1;User ID=sa;Password=sa;Initial Catalog=" & modstrBDOpe & ";POOLING=FALSE"
+        Try
+            Elige(frm.grdDoc, strAno & "000001", True)
+        Finally
+            modstrcnnBDOpe = strCnn
+        End Try
+        Assert.Equal({"1", "1"}, Columna(CType(frm.grdDoc.DataSource, DataView), "aSfa"))
+        Assert.Equal(strBitacora, Bitacora())
+        frm.Close()
+    End Sub
+
     ''' <summary>GAPS §9 #22: el folio repetido de otro año no hace pendiente a la orden surtida.</summary>
     <Fact>
     Public Sub Pendientes_por_orden_no_por_folio()
