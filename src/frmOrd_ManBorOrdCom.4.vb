@@ -6,6 +6,8 @@ Partial Public Class frmOrd_ManBorOrdCom
     Inherits System.Windows.Forms.Form
 #Region " Windows Form Designer generated code "
 #End Region
+    Private blnErrStaSur As Boolean = False
+    Private bolErrAvisado As Boolean = False   ' One error message per pass through the list
     ''' <summary>
     ''' This sets bolExisteDoc only when an OpeOco row exists for strClave.
     ''' </summary>
@@ -375,6 +377,7 @@ Partial Public Class frmOrd_ManBorOrdCom
             cnnBDOpeCdxIns.Open()
             ' intMax sets the length of the progress bar, with one step per listed order.
             intMax = davDoc.Count
+            bolErrAvisado = False
             Parametros_ProgressBar()
             ' All SUM queries share the single connection opened above, which is closed after the
             ' loop.
@@ -395,7 +398,7 @@ Partial Public Class frmOrd_ManBorOrdCom
                         Try
                             Dim u As Object
                             ' SUM returns NULL for an order with no lines, and that becomes 0. A
-                            ' failed query also gives 0, so that order still gets a row total.
+                            ' failed query is reported and leaves the amounts empty.
                             u = cmdSum.ExecuteScalar()
                             'si es dbnull asignar cero 
                             If IsDBNull(u) Then
@@ -404,7 +407,11 @@ Partial Public Class frmOrd_ManBorOrdCom
                                 decSub = CDec(u)
                             End If
                         Catch exCdx As Exception
-                            decSub = 0
+                            If Not bolErrAvisado Then MessageBox.Show(exCdx.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            bolErrAvisado = True
+                            dr1.Item("aSub") = DBNull.Value
+                            dr1.Item("aTot") = DBNull.Value
+                            Continue For
                         End Try
                         dr1.Item("aSub") = decSub
                         ' The total adds the stored aIva without currency conversion. For example,
@@ -438,6 +445,7 @@ Partial Public Class frmOrd_ManBorOrdCom
             cnnBDOpeCoc.ConnectionString = modstrcnnBDOpe
             cnnBDOpeCoc.Open()
             intMax = davDoc.Count
+            bolErrAvisado = False
             Parametros_ProgressBar()
             For intJ = 0 To davDoc.Count - 1
                 PBar1.PerformStep()
@@ -454,6 +462,7 @@ Partial Public Class frmOrd_ManBorOrdCom
                 End Try
                 'lee definición de status
                 Leer_StaSur()
+                If blnErrStaSur Then Continue For
                 'Carga valor de status
                 If davCoc.Count > 0 Then
                     strSta = "0"
@@ -475,7 +484,9 @@ Partial Public Class frmOrd_ManBorOrdCom
     End Sub
     Private Sub Leer_StaSur()
         Try
-            ' Earlier results are cleared before the next folio is queried.
+            ' Earlier results are cleared before the next folio is queried. A failure is reported
+            ' and the order keeps its status.
+            blnErrStaSur = False
             dasCoc.Clear()
             'Verifica registros de la kardex de compras (Coc) con el folio de la 
             'orden de compra y si son menores al documento compara a nivel partida
@@ -491,6 +502,9 @@ Partial Public Class frmOrd_ManBorOrdCom
                 davCoc = dasCoc.Tables("tabCoc").DefaultView
             End If
         Catch exCoc As Exception
+            blnErrStaSur = True
+            If Not bolErrAvisado Then MessageBox.Show(exCoc.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            bolErrAvisado = True
         Finally
             dapCoc.Dispose()
             dasCoc.Dispose()
