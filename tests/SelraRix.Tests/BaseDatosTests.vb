@@ -10,7 +10,7 @@ Public Class BaseDatosTests
         Entorno.Preparar("000003")
     End Sub
 
-    ''' <summary>Como Genera_folio (frmOrd_OrdenesDeCompra.7.vb): EXEC sin parámetros y ExecuteScalar a Integer.</summary>
+    ''' <summary>Como Genera_folio (frmOrd_OrdenesDeCompra.Utilerias.vb): EXEC sin parámetros y ExecuteScalar a Integer.</summary>
     Private Function Folio(ByVal strIncFolio As String) As Integer
         Dim intFolio As Integer
         Using cnn As New SqlConnection(modstrcnnBDOpe)
@@ -21,7 +21,7 @@ Public Class BaseDatosTests
         Return intFolio
     End Function
 
-    ''' <summary>Lee un ordinal de OpeFol "0001" como Leer_OrdenDeCompra (frmOrd_OrdenesDeCompra.7.vb).</summary>
+    ''' <summary>Lee un ordinal de OpeFol "0001" como Leer_OrdenDeCompra (frmOrd_OrdenesDeCompra.Utilerias.vb).</summary>
     Private Function Contador(ByVal intOrdinal As Integer) As Integer
         Using cnn As New SqlConnection(modstrcnnBDOpe)
             cnn.Open()
@@ -75,13 +75,13 @@ Public Class BaseDatosTests
         Ejecuta("DELETE FROM OpeIns WHERE OpeIns_Cve = '100003'")
         Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('100003', 'VARILLA 3/8', 'PZA', '0')")
 
-        ' Como Grabar_Doc de frmOrd_OrdenesDeCompra.5.vb: folio, clave y el INSERT de 14 valores.
+        ' Como Grabar_Doc de frmOrd_OrdenesDeCompra.Grabado.vb: folio, clave y el INSERT de 14 valores.
         Dim intFolio As Integer = Folio("EXEC dbo.sp_FolioOco ")
         Dim strClave As String = modAno + StrDup(6 - Len(intFolio.ToString), "0") + intFolio.ToString
         Dim strFechaG As String = Format(Today, "yyyyMMdd")
         Ejecuta("INSERT INTO OpeOco VALUES ('" + strClave + "','00003','" + strFechaG + "','1','16','32','0','0','0','__________','" + strFechaG + "','1','001','0001')")
 
-        ' Sus renglones, como el InsertCommand de Grabar_Cdx (frmOrd_OrdenesDeCompra.6.vb).
+        ' Sus renglones, como el InsertCommand de Grabar_Cdx (frmOrd_OrdenesDeCompra.Datos.vb).
         Using cnn As New SqlConnection(modstrcnnBDOpe)
             cnn.Open()
             Dim cmdMoc As New SqlCommand("Insert OpeMoc (OpeMoc_Cve,OpeMoc_Ins,OpeMoc_Can,OpeMoc_Uni,OpeMoc_Sur,OpeMoc_Iva,OpeMoc_Txt)" & " values " & "(@aCve,@aIns,@aCan,@aUni,@aSur,@aIva,@aTxt)", cnn)
@@ -112,7 +112,7 @@ Public Class BaseDatosTests
             Assert.Equal("0001", dr("aAge").ToString)
             Assert.Equal(Today, CDate(dr("aFec")).Date)
 
-            ' Y por ordinal, como Leer_Documento de frmOrd_ConsultarOrdCom.4.vb.
+            ' Y por ordinal, como Leer_Documento de frmOrd_ConsultarOrdCom.Documento.vb.
             Using darDoc As SqlDataReader = New SqlCommand("SELECT * FROM OpeOco WHERE OpeOco_Cve = '" & strClave & "'", cnn).ExecuteReader()
                 Assert.True(darDoc.Read())
                 Assert.Equal("00003", darDoc.GetString(2).Trim)

@@ -170,7 +170,7 @@ Public Class ReportesTests
         mCli = "ACEROS SA" : mFac = "000045" : mFec = Format(Today, "dd-MM-yyyy")
         modMoneda = "PESOS" : modStaRei = "" : modMsgTra = "" : mMail = "Documento PDF enviado a: compras@prv.test" : mReq = 0 : mTipRep = 0
         Abrir(37, VistaMoc()).Close()
-        ' La misma ruta que arma Enviar_Email3 (frmOrd_OrdenesDeCompra.9.vb)
+        ' La misma ruta que arma Enviar_Email3 (frmOrd_OrdenesDeCompra.Correo.vb)
         Dim strPath1 As String = mPathOrdCom & Today.Year.ToString & "\" & mFac & " " & mFec & " " & mCli & ".pdf"
         Assert.True(File.Exists(strPath1))
         Dim strTexto As String = File.ReadAllText(strPath1)
