@@ -51,7 +51,7 @@ Public Class ArranqueTests
 
     <Fact>
     Public Sub Cerrar_sesion_borra_el_acceso_guardado()
-        ' GAPS 9 #1: el acceso del día se guarda en SierraDocs\User.dat; "Sí" en Cerrar sesión lo borra.
+        ' El acceso del día se guarda en SierraDocs\User.dat; "Sí" en Cerrar sesión lo borra.
         Dim strUsuario As String = Mid(CurDir(), 1, 2) & "\SierraDocs\User.dat"
         IO.Directory.CreateDirectory(Mid(CurDir(), 1, 2) & "\SierraDocs")
         IO.File.WriteAllText(strUsuario, "0T11" & Today.ToShortDateString & "COMPRAS PRUEBA")
@@ -135,7 +135,7 @@ Public Class ArranqueTests
 
     <Fact>
     Public Sub Autoriza_Opciones_habilita_solo_lo_que_permite_el_vector()
-        ' Posición 1: captura de órdenes; 25: su reporte (GAPS 9 #3), distintas; las demás alternadas.
+        ' Posición 1: captura de órdenes; 25: su reporte, distintas; las demás alternadas.
         Dim strVector As String = "1010010011000100101100000101001010000"
         Dim frm As New frmOrd_MenuPrincipal
         Arrancar(frm, strVector, "Autoriza_Opciones")

@@ -164,7 +164,7 @@ Public Class ConcursoFlujoTests
         Return frm
     End Function
 
-    ' GAPS §9 #15: tras consultar un concurso, el siguiente nuevo tomaba el camino de modificación.
+    ' Tras consultar un concurso, el siguiente nuevo tomaba el camino de modificación.
     <Fact>
     Public Sub Concurso_nuevo_tras_consultar_otro_se_da_de_alta()
         Dim frm = Concurso_consultado()
@@ -175,7 +175,7 @@ Public Class ConcursoFlujoTests
         Assert.Equal({strAno & "000001 100001", strAno & "000002 100002"}, Filas("SELECT OpeCon_Cve, OpeMco_Ins FROM OpeCon INNER JOIN OpeMco ON OpeMco_Cve = OpeCon_Cve ORDER BY OpeCon_Cve"))
     End Sub
 
-    ' GAPS §9 #16: imprimir un concurso consultado imprimía los renglones del folio siguiente.
+    ' Imprimir un concurso consultado imprimía los renglones del folio siguiente.
     <Fact>
     Public Sub Imprimir_un_concurso_consultado_imprime_sus_renglones()
         Dim frm = Concurso_consultado()
@@ -184,7 +184,7 @@ Public Class ConcursoFlujoTests
         frm.Close()
     End Sub
 
-    ' GAPS §9 #28: la bitácora anotaba el folio que muestra la pantalla ya limpia, no el impreso.
+    ' La bitácora anotaba el folio que muestra la pantalla ya limpia, no el impreso.
     <Fact>
     Public Sub Bitacora_de_impresion_anota_el_concurso_impreso()
         Dim frm = Concurso_consultado()
@@ -193,7 +193,7 @@ Public Class ConcursoFlujoTests
         Assert.StartsWith("Reporte: Concurso 000001,", UltimaBitacora("Reporte: Concurso"))
     End Sub
 
-    ' GAPS §9 #17: el renglón tecleado en la cotización se grababa sin descripción (OpeMct_Txt).
+    ' El renglón tecleado en la cotización se grababa sin descripción (OpeMct_Txt).
     <Fact>
     Public Sub Renglon_tecleado_en_la_cotizacion_guarda_su_descripcion()
         Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
@@ -206,7 +206,7 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"100001 8 TORNILLO"}, Filas("SELECT OpeMct_Ins, OpeMct_Uni, OpeMct_Txt FROM OpeMct"))
     End Sub
 
-    ' GAPS §9 #19: los renglones que "Cargar concurso" trae se grababan con OpeMct_Iva NULL.
+    ' Los renglones que "Cargar concurso" trae se grababan con OpeMct_Iva NULL.
     <Fact>
     Public Sub Concurso_cargado_en_la_cotizacion_guarda_el_iva_de_sus_renglones()
         Ejecuta("INSERT INTO OpeCon (OpeCon_Cve, OpeCon_Fec, OpeCon_Mon, OpeCon_Tiv) VALUES (@p0, @p1, '0', '1')", strAno & "000001", Today)
@@ -279,7 +279,7 @@ Public Class ConcursoFlujoTests
         Return Filas("SELECT OpeOco_Num, OpeMoc_Ins FROM OpeOco INNER JOIN OpeMoc ON OpeMoc_Cve = OpeOco_Cve ORDER BY OpeOco_Num, OpeMoc_Ins")
     End Function
 
-    ' GAPS §9 #9: un proveedor sin cotización al final de la lista dejaba el insumo sin proveedor.
+    ' Un proveedor sin cotización al final de la lista dejaba el insumo sin proveedor.
     <Fact>
     Public Sub Insumo_que_el_ultimo_proveedor_no_cotiza_va_al_mas_barato()
         Concurso_cotizado(strAno, "00010,8,12", "00020,,11")
@@ -289,7 +289,7 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"00010 100001", "00020 100002"}, Ordenes())
     End Sub
 
-    ' GAPS §9 #10: un segundo "Generar" en la misma pantalla sumaba las órdenes del primero en OpeCon_NumOc.
+    ' Un segundo "Generar" en la misma pantalla sumaba las órdenes del primero en OpeCon_NumOc.
     <Fact>
     Public Sub Segundo_generar_anota_solo_sus_ordenes()
         Concurso_cotizado(strAno, "00010,8,12", "00020,9,11")
@@ -300,7 +300,7 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"2"}, Filas("SELECT OpeCon_NumOc FROM OpeCon"))
     End Sub
 
-    ' GAPS §9 #11: con iva por insumo, la tasa se buscaba con modTabIva y no con la tabla del insumo.
+    ' Con iva por insumo, la tasa se buscaba con modTabIva y no con la tabla del insumo.
     <Fact>
     Public Sub Orden_generada_lleva_el_iva_de_la_tabla_del_insumo()
         Concurso_cotizado(strAno, "00010,8,12", "00020,9,11")
@@ -311,7 +311,7 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"00010 12.8", "00020 17.6"}, Filas("SELECT OpeOco_Num, OpeOco_Iva FROM OpeOco ORDER BY OpeOco_Num"))
     End Sub
 
-    ' GAPS §9 #13: el comparativo tomaba también los renglones del concurso del mismo número de otro año.
+    ' El comparativo tomaba también los renglones del concurso del mismo número de otro año.
     <Fact>
     Public Sub Comparativo_solo_toma_el_concurso_del_año()
         Concurso_cotizado(strAno, "00010,8,12")
@@ -322,7 +322,7 @@ Public Class ConcursoFlujoTests
         frm.Close()
     End Sub
 
-    ' GAPS §9 #12 y #14: cada orden impresa lleva su importe con letra y el correo adjunta su PDF de la carpeta del año.
+    ' Cada orden impresa lleva su importe con letra y el correo adjunta su PDF de la carpeta del año.
     <Fact>
     Public Sub Generar_imprime_cada_orden_con_su_importe_y_la_envia_por_correo()
         Concurso_cotizado(strAno, "00010,8,12", "00020,9,11")
@@ -399,7 +399,7 @@ Public Class ConcursoFlujoTests
         Assert.Empty(Filas("SELECT * FROM OpePco"))
     End Sub
 
-    ' GAPS §9 #23: con el filtro puesto, "Calcular" ponía los subtotales de otros concursos.
+    ' Con el filtro puesto, "Calcular" ponía los subtotales de otros concursos.
     <Fact>
     Public Sub Calcular_con_filtro_da_el_subtotal_del_concurso_que_se_ve()
         Dos_concursos()
@@ -431,7 +431,7 @@ Public Class ConcursoFlujoTests
         frm.Close()
     End Sub
 
-    ' GAPS §9 #27: el menú abría Borrar concursos sin modRep, e Imprimir repetía el reporte anterior.
+    ' El menú abría Borrar concursos sin modRep, e Imprimir repetía el reporte anterior.
     <Fact>
     Public Sub Borrar_concursos_desde_el_menu_imprime_el_concurso()
         Dos_concursos()
@@ -448,7 +448,7 @@ Public Class ConcursoFlujoTests
         Assert.Equal("100002", modDataView(0)("aIns").ToString.Trim)
     End Sub
 
-    ' GAPS §9 #28: la bitácora anotaba el folio de la última consulta (modClave), no el impreso.
+    ' La bitácora anotaba el folio de la última consulta (modClave), no el impreso.
     <Fact>
     Public Sub Bitacoras_de_impresion_anotan_el_concurso_mostrado()
         Dos_concursos()
@@ -537,7 +537,7 @@ Public Class ConcursoFlujoTests
         Next
         frm.Close()
     End Sub
-    ' GAPS §9 #18: copiar una orden sobre el renglón elegido dejaba el texto viejo (escribía aDes, se graba aTxt).
+    ' Copiar una orden sobre el renglón elegido dejaba el texto viejo (escribía aDes, se graba aTxt).
     <Fact>
     Public Sub Orden_copiada_sobre_un_renglon_elegido_graba_su_texto()
         Ejecuta("INSERT INTO OpeOco (OpeOco_Cve, OpeOco_Num, OpeOco_Fec, OpeOco_Tca, OpeOco_Mon, OpeOco_Tiv, OpeOco_Sta, OpeOco_Sfa) VALUES (@p0, '00010', @p1, 1, '0', '1', '0', '0')", strAno & "000001", Today)

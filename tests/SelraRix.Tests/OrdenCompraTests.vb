@@ -210,7 +210,7 @@ Public Class OrdenCompraTests
     End Sub
     <Fact>
     Public Sub Proveedor_sin_nombre_deja_su_clave_y_limpia_el_nombre_anterior()
-        ' GAPS 9 #4: el Catch del nombre limpiaba la clave (txtPrv) y dejaba el nombre del proveedor anterior.
+        ' El Catch del nombre limpiaba la clave (txtPrv) y dejaba el nombre del proveedor anterior.
         Entorno.Consulta(modstrcnnBDOpe, "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Ciu) VALUES ('00030', '0001')")
         Dim frm As New frmOrd_OrdenesDeCompra
         frm.Show()
@@ -222,7 +222,7 @@ Public Class OrdenCompraTests
 
     <Fact>
     Public Sub Proveedor_bloqueado_con_nombre_de_cuenta_se_rechaza()
-        ' GAPS 9 #6: la prueba del "*" leía strNomPrv, que Leer_Prv sobrescribe con el nombre de la cuenta (ordinal 17).
+        ' La prueba del "*" leía strNomPrv, que Leer_Prv sobrescribe con el nombre de la cuenta (ordinal 17).
         Entorno.Consulta(modstrcnnBDOpe, "INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom, OpePrv_Ciu, OpePrv_NomCta) VALUES ('00040', '*BLOQUEADO', '0001', 'BANCO DEL NORTE')")
         Dim frm As New frmOrd_OrdenesDeCompra
         frm.Show()
@@ -233,7 +233,7 @@ Public Class OrdenCompraTests
 
     <Fact>
     Public Sub Exhibir_rechazado_no_cambia_el_folio_de_la_siguiente_orden()
-        ' GAPS 9 #7: las salidas de "Exhibir" dejaban bolImp en True y Guardar tomaba el folio de sp_FolioImp.
+        ' Las salidas de "Exhibir" dejaban bolImp en True y Guardar tomaba el folio de sp_FolioImp.
         Mid(modVecCom, 15, 1) = "0" ' no se permiten órdenes en cero
         Dim frm As New frmOrd_OrdenesDeCompra
         frm.Show()
@@ -249,7 +249,7 @@ Public Class OrdenCompraTests
 
     <Fact>
     Public Sub Baja_de_ordenes_abre_despues_de_la_consulta_de_insumos()
-        ' GAPS 9 #24: la consulta de insumos deja modTip en 4 y frmOrd_ManBorOrdCom lo usa como índice de cmbTipo.
+        ' La consulta de insumos deja modTip en 4 y frmOrd_ManBorOrdCom lo usa como índice de cmbTipo.
         Dim frm = Orden("00010")
         frm.GuardarToolStripButton.PerformClick()
         EnDialogo(Of frmOrd_ConsultaInsumos)(AddressOf frm.mnuConIns.PerformClick, Sub(f) f.Close())
@@ -265,7 +265,7 @@ Public Class OrdenCompraTests
 
     <Fact>
     Public Sub Reenvio_por_WhatsApp_va_al_numero_escrito()
-        ' GAPS 9 #26: el WhatsApp iba a strTel (último proveedor leído), no al número de txtPara.
+        ' El WhatsApp iba a strTel (último proveedor leído), no al número de txtPara.
         Dim strBuzon As String = Path.Combine(Path.GetTempPath(), "buzon" & Guid.NewGuid.ToString("N"))
         Environment.SetEnvironmentVariable("MENSAJERIA_BUZON", strBuzon)
         mVecAutPdv = StrDup(39, "0") & "1"
@@ -322,7 +322,7 @@ Public Class OrdenCompraTests
 
     <Fact>
     Public Sub Correo_con_cuenta_alterna_entra_con_su_propia_clave()
-        ' GAPS 9 #8: con la cuenta alterna (Correo_ord.txt) el correo al grabar y el reenvío entraban con la clave de OpePrm.
+        ' Con la cuenta alterna (Correo_ord.txt) el correo al grabar y el reenvío entraban con la clave de OpePrm.
         Dim lstLogin As New List(Of String)
         mPtoSmtp = ServidorConClave(lstLogin)
         mDeEmiAlt = "alterno@selrarix.test" : mPswEmiAlt = "claveAlt"

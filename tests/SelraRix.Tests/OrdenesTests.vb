@@ -163,7 +163,7 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ''' <summary>GAPS §9 #21: la clave del año de operación con fecha de otro año se autoriza igual.</summary>
+    ''' <summary>La clave del año de operación con fecha de otro año se autoriza igual.</summary>
     <Fact>
     Public Sub Consultar_autoriza_la_orden_por_su_clave_aunque_la_fecha_sea_de_otro_año()
         Orden(strAno & "000004", "00010", New Date(CInt(strAno) - 1, 12, 31), "0", 1D, "0", {"100001", 1, 5, 0})
@@ -192,7 +192,7 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ''' <summary>GAPS §9 #22: el folio repetido de otro año no hace pendiente a la orden surtida.</summary>
+    ''' <summary>El folio repetido de otro año no hace pendiente a la orden surtida.</summary>
     <Fact>
     Public Sub Pendientes_por_orden_no_por_folio()
         Orden(CInt(strAno) - 1 & "000005", "00010", Today, "0", 1D, "1", {"100001", 5, 5, 0})
@@ -203,7 +203,7 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ''' <summary>GAPS §9 #28: la bitácora de la impresión lleva el folio impreso, no el de la última consulta.</summary>
+    ''' <summary>La bitácora de la impresión lleva el folio impreso, no el de la última consulta.</summary>
     <Fact>
     Public Sub Consultar_registra_el_folio_impreso()
         Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
@@ -241,7 +241,7 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ''' <summary>GAPS §9 #21 en frmOrd_ManBorOrdCom: autoriza por la clave del renglón.</summary>
+    ''' <summary>frmOrd_ManBorOrdCom autoriza por la clave del renglón.</summary>
     <Fact>
     Public Sub Borrar_autoriza_la_orden_por_su_clave()
         Orden(strAno & "000004", "00010", New Date(CInt(strAno) - 1, 12, 31), "0", 1D, "0", {"100001", 1, 5, 0})
@@ -251,7 +251,7 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ''' <summary>GAPS §9 #23: "Borrar todo" sólo borra las órdenes surtidas que muestra el filtro.</summary>
+    ''' <summary>"Borrar todo" sólo borra las órdenes surtidas que muestra el filtro.</summary>
     <Fact>
     Public Sub Borrar_todo_solo_las_surtidas_que_se_ven()
         Orden(strAno & "000001", "00020", Today, "0", 1D, "1", {"100001", 2, 10, 2})
@@ -290,7 +290,7 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ''' <summary>GAPS §9 #4: un proveedor sin nombre deja su clave y limpia el nombre anterior.</summary>
+    ''' <summary>Un proveedor sin nombre deja su clave y limpia el nombre anterior.</summary>
     <Fact>
     Public Sub Borrar_proveedor_sin_nombre()
         Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Ciu) VALUES ('00030', '0001')")
@@ -304,7 +304,7 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ''' <summary>GAPS §9 #28 en frmOrd_ManBorOrdCom.</summary>
+    ''' <summary>La bitácora de la impresión en frmOrd_ManBorOrdCom lleva el folio impreso.</summary>
     <Fact>
     Public Sub Borrar_registra_el_folio_impreso()
         Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
@@ -359,7 +359,7 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ''' <summary>GAPS §9 #28 en frmOrd_ManModOrdCom: Imprimir graba, imprime la orden (37) y registra su folio.</summary>
+    ''' <summary>frmOrd_ManModOrdCom: Imprimir graba, imprime la orden (37) y registra su folio.</summary>
     <Fact>
     Public Sub Modificar_imprime_y_registra_el_folio()
         Orden(strAno & "000001", "00010", Today, "0", 1D, "0", {"100002", 4, 50, 0})
