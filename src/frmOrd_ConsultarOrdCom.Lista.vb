@@ -9,8 +9,8 @@ Partial Public Class frmOrd_ConsultarOrdCom
     ' ************************************************************************************************
     ' ************************************************************************************************
 
-    Private blnErrStaSur As Boolean = False
-    Private bolErrAvisado As Boolean = False   ' Un solo aviso de error por recorrido de la lista
+    Private bolErrStaSur As Boolean = False
+    Private bolErrAvisado As Boolean = False   ' One error message per pass through the list
 
 #End Region
 
@@ -184,7 +184,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
                     strFol = ""
                 End Try
                 Leer_StaSur()
-                If blnErrStaSur Then
+                If bolErrStaSur Then
                     Continue For
                 End If
                 If davCoc.Count > 0 Then
@@ -218,7 +218,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
         Try
             ' Clearing first empties the rows davCoc still points to, so a failed Fill leaves no
             ' items from the previous order. A failure is reported and the order status is kept.
-            blnErrStaSur = False
+            bolErrStaSur = False
             dasCoc.Clear()
             strCoc = "SELECT * FROM vwMoc WHERE aCve = @aCve AND aSur < aCan"
             dapCoc.SelectCommand = New SqlCommand(strCoc, cnnBDOpeCoc)
@@ -231,7 +231,7 @@ Partial Public Class frmOrd_ConsultarOrdCom
                 davCoc = dasCoc.Tables("tabCoc").DefaultView
             End If
         Catch ex As Exception
-            blnErrStaSur = True
+            bolErrStaSur = True
             If Not bolErrAvisado Then MessageBox.Show(ex.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             bolErrAvisado = True
         Finally

@@ -6,7 +6,7 @@ Partial Public Class frmOrd_ManBorOrdCom
     Inherits System.Windows.Forms.Form
 #Region " Windows Form Designer generated code "
 #End Region
-    Private blnErrStaSur As Boolean = False
+    Private bolErrStaSur As Boolean = False
     Private bolErrAvisado As Boolean = False   ' One error message per pass through the list
     ''' <summary>
     ''' This sets bolExisteDoc only when an OpeOco row exists for strClave.
@@ -462,7 +462,7 @@ Partial Public Class frmOrd_ManBorOrdCom
                 End Try
                 'lee definición de status
                 Leer_StaSur()
-                If blnErrStaSur Then Continue For
+                If bolErrStaSur Then Continue For
                 'Carga valor de status
                 If davCoc.Count > 0 Then
                     strSta = "0"
@@ -486,7 +486,7 @@ Partial Public Class frmOrd_ManBorOrdCom
         Try
             ' Earlier results are cleared before the next folio is queried. A failure is reported
             ' and the order keeps its status.
-            blnErrStaSur = False
+            bolErrStaSur = False
             dasCoc.Clear()
             'Verifica registros de la kardex de compras (Coc) con el folio de la 
             'orden de compra y si son menores al documento compara a nivel partida
@@ -502,7 +502,7 @@ Partial Public Class frmOrd_ManBorOrdCom
                 davCoc = dasCoc.Tables("tabCoc").DefaultView
             End If
         Catch exCoc As Exception
-            blnErrStaSur = True
+            bolErrStaSur = True
             If Not bolErrAvisado Then MessageBox.Show(exCoc.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             bolErrAvisado = True
         Finally
