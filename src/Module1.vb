@@ -593,6 +593,14 @@ Module Module1
         For intR As Integer = 0 To dav.Count - 1 : grd.UnSelect(intR) : Next
     End Sub
 
+    ''' <summary>
+    ''' Texto tecleado para un LIKE de RowFilter: * % [ ] van entre corchetes y cuentan como letras
+    ''' (un comodín en medio o un corchete suelto hacen inválido el patrón).
+    ''' </summary>
+    Public Function Texto_Like(ByVal strTexto As String) As String
+        Return System.Text.RegularExpressions.Regex.Replace(strTexto, "[\[\]*%]", "[$0]")
+    End Function
+
 #Region "Estructuras del Sistema"
 
     'Registro de Empresa que se carga al seleccionar una Empresa

@@ -250,8 +250,8 @@ Public MustInherit Class frmOrd_ConsultaCatalogo
     ''' strColNom), cuando se escribe, en cualquier parte.
     ''' </summary>
     Protected Function Filtro_Lista(ByVal strColNom As String) As String
-        strFilClave = "(" & strColClave & " LIKE " & PreparaStr(txtClave.Text & "*") & ")"
-        strFilNombre = "(" & strColNom & " LIKE " & PreparaStr("*" & txtNombre.Text & "*") & ")"
+        strFilClave = "(" & strColClave & " LIKE " & PreparaStr(Texto_Like(txtClave.Text) & "*") & ")"
+        strFilNombre = "(" & strColNom & " LIKE " & PreparaStr("*" & Texto_Like(txtNombre.Text) & "*") & ")"
         Filtro_Lista = strFilClave
         If txtNombre.Text.Trim() <> "" Then
             Filtro_Lista = Filtro_Lista & " AND " & strFilNombre

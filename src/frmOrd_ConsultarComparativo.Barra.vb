@@ -285,6 +285,7 @@ Partial Public Class frmOrd_ConsultarComparativo
                     .From = New System.Net.Mail.MailAddress(mDeEmi)
                     .To.Add(strEmail1)
                     strEmaGrl = (mCopia)
+                    If Len(strEmaGrl) > 0 Then .CC.Add(strEmaGrl)
                     .Subject = "Orden de Compra OC F" & mFac & " " & strFechaG & " de " & modNombreEmpresa
                     .Body = "  ** Se adjunta Orden de Compra **"
                     .Attachments.Add(attFile)

@@ -591,7 +591,7 @@ Partial Public Class frmOrd_ConsultarComparativo
                     Try
                         decPre = darCdxIns2.GetDecimal(4)
                     Catch ex As Exception
-                        decPre = "9999"
+                        Return ' sin precio cuenta como no cotizado
                     End Try
                     If decPre < decBajo Then
                         decBajo = decPre

@@ -739,7 +739,7 @@ Public Class frmOrd_ConsultarConcPrv
     ''' expression to the report.
     ''' </summary>
     Private Sub Ejecuta_Filtro()
-        strFilFac = "(aFol LIKE " + PreparaStr(txtFactura.Text & "*") + ")"
+        strFilFac = "(aFol LIKE " + PreparaStr(Texto_Like(txtFactura.Text) & "*") + ")"
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date, "yyyyMMdd")
         strFilFecha = "(aFec >= " + PreparaStr(dtpFechaIni.Value.ToShortDateString()) + " AND " + "aFec <= " + PreparaStr(dtpFechaFin.Value.ToShortDateString()) + ")"

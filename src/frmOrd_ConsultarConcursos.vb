@@ -126,7 +126,7 @@ Public Class frmOrd_ConsultarConcursos
     Protected Overrides Function Filtro_Docs() As String
         strFiltro = Filtro_Fechas()
         If txtFactura.Text.Trim <> "" Then
-            strFiltro = strFiltro & " AND (aFol LIKE '" & Replace(txtFactura.Text.Trim, "'", "''") & "*')"
+            strFiltro = strFiltro & " AND (aFol LIKE '" & Replace(Texto_Like(txtFactura.Text.Trim), "'", "''") & "*')"
         End If
         modStrFiltro = strFiltro
         Return strFiltro

@@ -52,7 +52,7 @@ Public Class frmOrd_ConsultarCotizaciones
         If txtConc.Text.Trim = "" Then
             Return ""
         Else
-            Return "aConc LIKE '" & Replace(txtConc.Text.Trim, "'", "''") & "*'"
+            Return "aConc LIKE '" & Replace(Texto_Like(txtConc.Text.Trim), "'", "''") & "*'"
         End If
     End Function
 #End Region

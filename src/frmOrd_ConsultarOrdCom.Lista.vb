@@ -307,11 +307,11 @@ Partial Public Class frmOrd_ConsultarOrdCom
 
         ' A trailing * makes each text filter a prefix match. Each one is only added when its box
         ' is not empty.
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
-        strFilAlm = "(aAlm LIKE " & PreparaStr(txtAlm.Text & "*") & ")"
-        strFilAge = "(aAge LIKE " & PreparaStr(txtAge.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(Texto_Like(txtNombre.Text) & "*") & ")"
+        strFilAlm = "(aAlm LIKE " & PreparaStr(Texto_Like(txtAlm.Text) & "*") & ")"
+        strFilAge = "(aAge LIKE " & PreparaStr(Texto_Like(txtAge.Text) & "*") & ")"
 
-        strFilFac = "(aFac LIKE " & PreparaStr(txtFactura.Text & "*") & ")"
+        strFilFac = "(aFac LIKE " & PreparaStr(Texto_Like(txtFactura.Text) & "*") & ")"
 
         strFecha1 = Format(dtpFechaIni.Value.Date(), "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date(), "yyyyMMdd")
@@ -423,9 +423,9 @@ Partial Public Class frmOrd_ConsultarOrdCom
 
     Private Sub Ejecuta_FiltroCoc()
 
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
-        strFilAlm = "(aAlm LIKE " & PreparaStr(txtAlm.Text & "*") & ")"
-        strFilAge = "(aAge LIKE " & PreparaStr(txtAge.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(Texto_Like(txtNombre.Text) & "*") & ")"
+        strFilAlm = "(aAlm LIKE " & PreparaStr(Texto_Like(txtAlm.Text) & "*") & ")"
+        strFilAge = "(aAge LIKE " & PreparaStr(Texto_Like(txtAge.Text) & "*") & ")"
 
         strFecha1 = Format(dtpFechaIni.Value.Date(), "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date(), "yyyyMMdd")

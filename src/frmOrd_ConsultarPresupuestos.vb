@@ -51,7 +51,7 @@ Public Class frmOrd_ConsultarPresupuestos
         End If
         If txtFactura.Text.Trim <> "" Then
             If strFiltro <> "" Then strFiltro = strFiltro & " AND "
-            strFiltro = strFiltro & "(aFac LIKE '" & Replace(txtFactura.Text.Trim, "'", "''") & "*')"
+            strFiltro = strFiltro & "(aFac LIKE '" & Replace(Texto_Like(txtFactura.Text.Trim), "'", "''") & "*')"
         End If
         Return strFiltro
     End Function

@@ -104,9 +104,9 @@ Public Class frmOrd_ConsultarTabRef
         ' Single quotes are doubled so a typed apostrophe does not end the RowFilter literal. The
         ' * on each side matches the text anywhere in the value.
         If modAc = 0 Then
-            strFilNombre = "(aDes LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+            strFilNombre = "(aDes LIKE '*" & Replace(Texto_Like(txtNombre.Text), "'", "''") & "*')"
         Else
-            strFilNombre = "(aNom LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+            strFilNombre = "(aNom LIKE '*" & Replace(Texto_Like(txtNombre.Text), "'", "''") & "*')"
         End If
         strFiltro = ""
 

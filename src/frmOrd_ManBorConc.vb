@@ -944,7 +944,7 @@ Public Class frmOrd_ManBorConc
     ''' '*', which matches every contest.
     ''' </summary>
     Private Sub Ejecuta_Filtro()
-        strFilFac = "(aFol LIKE " & PreparaStr(txtFactura.Text & "*") & ")"
+        strFilFac = "(aFol LIKE " & PreparaStr(Texto_Like(txtFactura.Text) & "*") & ")"
 
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date, "yyyyMMdd")

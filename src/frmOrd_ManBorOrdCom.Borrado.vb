@@ -12,10 +12,10 @@ Partial Public Class frmOrd_ManBorOrdCom
     Private Sub Ejecuta_Filtro()
         ' The '*' on both sides matches the name anywhere; the other text boxes only get a
         ' trailing '*', so they match from the start.
-        strFilNombre = "(aNom LIKE '*" & txtNombre.Text & "*')"
-        strFilAlm = "(aAlm LIKE " & PreparaStr(txtAlm.Text & "*") & ")"
-        strFilAge = "(aAge LIKE " & PreparaStr(txtAge.Text & "*") & ")"
-        strFilFac = "(aFac LIKE " & PreparaStr(txtFactura.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr("*" & Texto_Like(txtNombre.Text) & "*") & ")"
+        strFilAlm = "(aAlm LIKE " & PreparaStr(Texto_Like(txtAlm.Text) & "*") & ")"
+        strFilAge = "(aAge LIKE " & PreparaStr(Texto_Like(txtAge.Text) & "*") & ")"
+        strFilFac = "(aFac LIKE " & PreparaStr(Texto_Like(txtFactura.Text) & "*") & ")"
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date, "yyyyMMdd")
         strFilFecha = "(aFec >= " & PreparaStr(dtpFechaIni.Value.ToShortDateString) & " AND aFec <= " & PreparaStr(dtpFechaFin.Value.ToShortDateString) & ")"
@@ -115,9 +115,9 @@ Partial Public Class frmOrd_ManBorOrdCom
     ''' to davCoc.RowFilter has no Try, so a rejected expression is raised to the caller.
     ''' </summary>
     Private Sub Ejecuta_FiltroCoc()
-        strFilNombre = "(aNom LIKE '*" & txtNombre.Text & "*')"
-        strFilAlm = "(aAlm LIKE " & PreparaStr(txtAlm.Text & "*") & ")"
-        strFilAge = "(aAge LIKE " & PreparaStr(txtAge.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr("*" & Texto_Like(txtNombre.Text) & "*") & ")"
+        strFilAlm = "(aAlm LIKE " & PreparaStr(Texto_Like(txtAlm.Text) & "*") & ")"
+        strFilAge = "(aAge LIKE " & PreparaStr(Texto_Like(txtAge.Text) & "*") & ")"
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date, "yyyyMMdd")
         strFilFecha = "(aFec >= " & PreparaStr(dtpFechaIni.Value.ToShortDateString) & " AND aFec <= " & PreparaStr(dtpFechaFin.Value.ToShortDateString) & ")"

@@ -64,7 +64,10 @@ Partial Public Class frmOrd_ManBorOrdCom
                     strCiu = ""
                 End Try
                 ' Leer_Ciudad must run first, because it fills lblCiu with the city name and
-                ' strEdo with the state that are joined below.
+                ' strEdo with the state that are joined below. If the city is not found, both stay
+                ' empty.
+                lblCiu.Text = ""
+                strEdo = ""
                 Leer_Ciudad()
                 'Coloca clave de ciudad a nombre y estado
                 lblCiu.Text = lblCiu.Text.Trim + ", " + strEdo

@@ -308,6 +308,7 @@ Partial Public Class frmOrd_ManModOrdCom
                     Catch ex As Exception
                         strCiu = ""
                     End Try
+                    lblCiu.Text = "" ' queda vacía si la ciudad no existe
                     Leer_Ciudad()
 
                     'guarda la ciudad del proveedor para su uso posterior

@@ -58,6 +58,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                         .CC.Add(strEmail2)
                     End If
                     strEmaGrl = mCopia
+                    If Len(strEmaGrl) > 0 Then .CC.Add(strEmaGrl)
                     .Subject = "Orden de Compra OC F" & txtFac.Text & " " & strFechaG & " de " & modNombreEmpresa
                     .Body = "  ** Se adjunta Orden de Compra **"
                     .Attachments.Add(attachment)

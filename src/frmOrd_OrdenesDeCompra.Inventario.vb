@@ -564,6 +564,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                     .From = New MailAddress(mDeEmi)
                     .To.Add(strEmail1)
                     strEmaGrl = mCopia
+                    If Len(strEmaGrl) > 0 Then .CC.Add(strEmaGrl)
                     ' The subject repeats the CSV file name pattern.
                     .Subject = "Orden de Compra " & "OC F" & txtFac.Text & " " & strFechaG & " P" & txtPrv.Text & " C" & mCveIdeCli & " de " & modNombreEmpresa
                     .Body = "  ** Se adjunta Orden de Compra **"

@@ -48,7 +48,9 @@ Partial Public Class frmOrd_OrdenesDeCompra
                         strCiu = ""
                     End Try
                     ' Leer_Ciudad looks up strCiu, so it must run after column 5 is read. It uses
-                    ' cnnBDOpe, so the supplier reader stays open on its own connection.
+                    ' cnnBDOpe, so the supplier reader stays open on its own connection. A city
+                    ' that is not found leaves lblCiu empty.
+                    lblCiu.Text = ""
                     Leer_Ciudad()
                     modCiu = lblCiu.Text.Trim
                     Try
@@ -64,7 +66,7 @@ Partial Public Class frmOrd_OrdenesDeCompra
                     Try
                         strCtaPrv = darProveedores.GetString(16).Trim()
                     Catch ex As Exception
-                        strCiu = ""
+                        strCtaPrv = ""
                     End Try
                     Try
                         strNomPrv = darProveedores.GetString(17).Trim()

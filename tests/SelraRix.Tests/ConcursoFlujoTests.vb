@@ -289,6 +289,17 @@ Public Class ConcursoFlujoTests
         Assert.Equal({"00010 100001", "00020 100002"}, Ordenes())
     End Sub
 
+    ' Un renglón cotizado sin precio ganaba con un precio de 9999: cuenta como no cotizado.
+    <Fact>
+    Public Sub Insumo_cotizado_sin_precio_no_va_a_ningun_proveedor()
+        Concurso_cotizado(strAno, "00010,8,12", "00020,,11")
+        Ejecuta("UPDATE OpeMct SET OpeMct_Uni = NULL WHERE OpeMct_Ins = '100001'")
+        Dim frm = Comparativo()
+        Generar(frm)
+        frm.Close()
+        Assert.Equal({"00020 100002"}, Ordenes())
+    End Sub
+
     ' Un segundo "Generar" en la misma pantalla sumaba las órdenes del primero en OpeCon_NumOc.
     <Fact>
     Public Sub Segundo_generar_anota_solo_sus_ordenes()
@@ -328,7 +339,7 @@ Public Class ConcursoFlujoTests
         Concurso_cotizado(strAno, "00010,8,12", "00020,9,11")
         Dim strCorreos As String = If(Environment.GetEnvironmentVariable("SELRARIX_CORREO_DIR"), "/tmp/selrarix-correo")
         mSvrSmtp = "127.0.0.1" : mPtoSmtp = If(Environment.GetEnvironmentVariable("SELRARIX_SMTP_PORT"), "2525") : mSegSmtp = "1"
-        mDeEmi = "compras@selrarix.test" : mPswEmi = "clave" : mDeEmiAlt = "" : mCopia = "" : modNombreEmpresa = "EMPRESA DE PRUEBA"
+        mDeEmi = "compras@selrarix.test" : mPswEmi = "clave" : mDeEmiAlt = "" : mCopia = "copia.conc@selrarix.test" : modNombreEmpresa = "EMPRESA DE PRUEBA"
         mPathOrdCom = IO.Path.Combine(IO.Path.GetTempPath(), "concflujo-" & Guid.NewGuid.ToString("N")) & "/"
         Mid(modVecCom, 103, 1) = "1"
         Dim frm = Comparativo()
@@ -348,7 +359,7 @@ Public Class ConcursoFlujoTests
         Assert.Equal(2, lstImporte.Count)
         Assert.All(lstImporte, Sub(t) Assert.Matches("^37 \(.+ PESOS \d\d/100 ", t))
         Assert.Equal({"00010 ventas@aceros.test Documento PDF enviado - Ord.", "00020 ventas@fierros.test Documento PDF enviado - Ord."}, Filas("SELECT OpeEnv_Prv, OpeEnv_Ema, OpeEnv_Msg FROM OpeEnv ORDER BY OpeEnv_Prv"))
-        Assert.Contains(IO.Directory.GetFiles(IO.Path.Combine(strCorreos, "new")).Select(Function(f) IO.File.ReadAllText(f)), Function(t) t.Contains("ventas@fierros.test") AndAlso t.Contains(".pdf"))
+        Assert.Contains(IO.Directory.GetFiles(IO.Path.Combine(strCorreos, "new")).Select(Function(f) IO.File.ReadAllText(f)), Function(t) t.Contains("ventas@fierros.test") AndAlso t.Contains(".pdf") AndAlso t.Contains("copia.conc@selrarix.test"))
     End Sub
 
     ''' <summary>Cierra cada frmOrd_ImpReportes que se abra mientras corre accion; regresa "modRep:renglones de modDataView" de cada uno.</summary>
@@ -481,6 +492,20 @@ Public Class ConcursoFlujoTests
         frm.Close()
         Assert.Equal({"12:2", "13:2"}, lst)
         Assert.Equal({"00010", "00020"}, modDataView.Cast(Of DataRowView).Select(Function(r) r("aPrv").ToString.Trim).ToArray)
+    End Sub
+
+    ' Un corchete o un comodín tecleados en el folio se buscan como letras (consulta y borrado de concursos).
+    <Fact>
+    Public Sub Proveedores_en_concursos_filtra_con_corchete_o_comodin()
+        Dos_concursos()
+        Dim frm As New frmOrd_ConsultarConcPrv
+        frm.Show()
+        Dim frmB = Borrar_concursos()
+        For Each strTexto In {"0[", "0*1", "0%"}
+            frm.txtFactura.Text = strTexto : frmB.txtFactura.Text = strTexto
+            Assert.Equal(0, CType(frm.grdDoc.DataSource, DataView).Count + CType(frmB.grdDoc.DataSource, DataView).Count)
+        Next
+        frm.Close() : frmB.Close()
     End Sub
 
     ' Un concurso sin proveedores aún, primero en la lista: su rejilla vacía cerraba el programa al tomar el foco

@@ -142,6 +142,27 @@ Public Class ConcursosTests
         Assert.True(frm.IsDisposed)
     End Sub
 
+    ' Un corchete o un comodín tecleados en el filtro se buscan como letras: el patrón inválido lanzaba.
+    <Fact>
+    Public Sub Consultas_filtran_con_corchete_o_comodin()
+        Concurso("000001", Today, 0, "100001")
+        Ejecuta("INSERT INTO OpeCot (OpeCot_CveCot, OpeCot_Prv, OpeCot_Conc, OpeCot_Cot, OpeCot_FecCot) VALUES (@p0, '00010', '000001', 'C1', @p1)", "00010" & strAno & "000001", Today)
+        Ejecuta("INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Mon) VALUES (@p0, '00001', @p1, '0')", strAno & "000001", Today)
+        modAut = 0
+        Dim Filtra = Sub(frm As Form, txt As TextBox, grd As DataGrid)
+                         frm.Show()
+                         For Each strTexto In {"0[", "0*1", "0%"}
+                             txt.Text = strTexto
+                             Assert.Equal(0, CType(grd.DataSource, DataView).Count)
+                         Next
+                         frm.Close()
+                     End Sub
+        Dim frmConc As New frmOrd_ConsultarConcursos : Filtra(frmConc, frmConc.txtFactura, frmConc.grdDoc)
+        Dim frmCot As New frmOrd_ConsultarCotizaciones : Filtra(frmCot, frmCot.txtConc, frmCot.grdDoc)
+        Dim frmPre As New frmOrd_ConsultarPresupuestos : Filtra(frmPre, frmPre.txtFactura, frmPre.grdDoc)
+        Dim frmPrv As New frmOrd_ConsultaProveedores : Filtra(frmPrv, frmPrv.txtNombre, frmPrv.grdCat)
+    End Sub
+
     <Fact>
     Public Sub Reporte_de_insumos_en_concurso()
         Concurso("000001", Today, 0, "100001")

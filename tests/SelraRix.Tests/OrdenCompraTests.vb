@@ -119,6 +119,18 @@ Public Class OrdenCompraTests
         Return Directory.GetFiles(strDirCorreo).Select(Function(f) File.ReadAllText(f)).Where(Function(t) t.Contains("To: " & strPara)).ToArray
     End Function
 
+    ' Un proveedor con una ciudad que no está en el catálogo no se queda con la del proveedor anterior.
+    <Fact>
+    Public Sub Proveedor_con_ciudad_inexistente_no_toma_la_del_anterior()
+        Entorno.Consulta(modstrcnnBDOpe, "UPDATE OpePrv SET OpePrv_Ciu = '0099' WHERE OpePrv_Cve = '00020'")
+        Dim frm As New frmOrd_OrdenesDeCompra
+        frm.Show()
+        frm.txtPrv.Text = "00010"
+        frm.txtPrv.Text = "00020"
+        Assert.Equal("", frm.lblCiu.Text)
+        frm.Close()
+    End Sub
+
     <Fact>
     Public Sub Orden_con_correo_llega_con_su_pdf_y_queda_en_OpeEnv()
         Mid(modVecCom, 103, 1) = "1" : Mid(modVecFac, 91, 1) = "1" ' correo al imprimir (PDF) y al grabar (CSV)
@@ -126,12 +138,14 @@ Public Class OrdenCompraTests
         Dim strBuzon As String = Path.Combine(Path.GetTempPath(), "buzon" & Guid.NewGuid.ToString("N"))
         Environment.SetEnvironmentVariable("MENSAJERIA_BUZON", strBuzon)
         Dim strPara = "prv" & Guid.NewGuid.ToString("N").Substring(0, 8) & "@example.test"
+        mCopia = "copia." & strPara ' la copia de OpePrm va en los dos correos
         Entorno.Consulta(modstrcnnBDOpe, "UPDATE OpePrv SET OpePrv_Ema = '" & strPara & "', OpePrv_Tel = '5215550001111' WHERE OpePrv_Cve = '00010'")
         Dim frm = Orden("00010")
         Imprime(frm.ImprimirToolStripButton)
         Assert.Equal("", avi.Todos())
         Dim strMsgs = Correos(strPara)
         Assert.Equal(2, strMsgs.Length)
+        Assert.All(strMsgs, Sub(m) Assert.Contains("copia." & strPara, m))
         Assert.Contains(strMsgs, Function(m) m.Contains(".csv") AndAlso m.Contains("Subject: Orden de Compra OC F000001"))
         Assert.Equal({"000001," & Format(Today, "dd-MM-yyyy") & ",00010,", "100001,10.00", "100002,4.00"}, File.ReadAllLines(Directory.GetFiles(strDir & "Emisor").Single()))
         Dim strPdf = strMsgs.Single(Function(m) m.Contains(".pdf"))

@@ -290,10 +290,13 @@ Public Class OrdenesTests
         frm.Close()
     End Sub
 
-    ''' <summary>Un proveedor sin nombre deja su clave y limpia el nombre anterior.</summary>
+    ''' <summary>
+    ''' Un proveedor sin nombre y con una ciudad que no está en el catálogo deja su clave y limpia el
+    ''' nombre y la ciudad de la orden anterior (también en Modificar).
+    ''' </summary>
     <Fact>
-    Public Sub Borrar_proveedor_sin_nombre()
-        Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Ciu) VALUES ('00030', '0001')")
+    Public Sub Borrar_proveedor_sin_nombre_ni_ciudad()
+        Ejecuta("INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Ciu) VALUES ('00030', '0099')")
         Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
         Orden(strAno & "000002", "00030", Today, "0", 1D, "1", {"100001", 2, 10, 0})
         Dim frm = Borrar()
@@ -301,7 +304,27 @@ Public Class OrdenesTests
         Elige(frm.grdDoc, strAno & "000002")
         Assert.Equal("00030", frm.txtPrv.Text)
         Assert.Equal("", frm.lblPrv.Text)
+        Assert.DoesNotContain("MONTERREY", frm.lblCiu.Text)
         frm.Close()
+        Dim frmM = Modificar(strAno & "000002", Modificar(strAno & "000001"))
+        Assert.Equal("", frmM.lblCiu.Text)
+        frmM.Close()
+    End Sub
+
+    ' Un apóstrofo, un corchete o un comodín tecleados en los filtros se buscan como letras.
+    <Fact>
+    Public Sub Consultar_y_borrar_filtran_con_apostrofo_corchete_o_comodin()
+        Orden(strAno & "000001", "00010", Today, "0", 1D, "1", {"100001", 4, 50, 0})
+        Dim frmC = Consultar()
+        Dim frmB = Borrar()
+        For Each strTexto In {"A'", "A[", "A*C", "A%"}
+            frmC.txtNombre.Text = strTexto : frmB.txtNombre.Text = strTexto
+            Assert.Equal(0, CType(frmC.grdDoc.DataSource, DataView).Count + CType(frmB.grdDoc.DataSource, DataView).Count)
+        Next
+        frmB.txtNombre.Text = "ACEROS" : frmC.txtNombre.Text = "ACEROS"
+        Assert.Equal(2, CType(frmC.grdDoc.DataSource, DataView).Count + CType(frmB.grdDoc.DataSource, DataView).Count)
+        Assert.Equal("", avi.Todos())
+        frmC.Close() : frmB.Close()
     End Sub
 
     ''' <summary>La bitácora de la impresión en frmOrd_ManBorOrdCom lleva el folio impreso.</summary>
